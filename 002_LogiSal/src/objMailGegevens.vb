@@ -17,6 +17,22 @@ Public Class objMailGegevens
         SerieLoonAangiftes = 2
         SerieJaarOpgaves = 3
         EnkeleMail = 4
+        Onbekend = EnkeleMail
+        Algemeen = EnkeleMail
+        MailMetAttachment = EnkeleMail
+        StuurUitMetAttachement = EnkeleMail
+        ControlAndQuit = EnkeleMail
+        PrintEmailAttachmentWait = EnkeleMail
+        VoorGebruiker = EnkeleMail
+        SendFromApplication = EnkeleMail
+        alleenMail = EnkeleMail
+        teMail = EnkeleMail
+        File = EnkeleMail
+        Mailen = EnkeleMail
+        Overig = EnkeleMail
+        SerieLa = SerieLoonAangiftes
+        alsBuffer = SerieLoonAangiftes
+        SerieJo = SerieJaarOpgaves
     End Enum
 
     Private _werkNemerNaam As String
@@ -341,9 +357,9 @@ Public Class objMailGegevens
             Select Case optie
                 Case eOptie.EnkeleMail
                     If userName <> Nothing Then '<<< Multi user
-                        ligeFile = "Emeel" & userName & ".txt" '<<< Multi user
+                        ligeFile = "emeel" & userName & ".txt" '<<< Multi user
                     Else                                               '<<< Multi user
-                        ligeFile = "Emeel.txt"
+                        ligeFile = "emeel.txt"
                     End If                                             '<<< Multi user
                     ' Writes the address, subject and body each on its own line, then one line per
                     ' attachment, which is the layout ReadFile expects for EnkeleMail. Text
@@ -468,9 +484,9 @@ Public Class objMailGegevens
                         IO.File.Delete(mailgegevens.Attachment)
                     Next
                     If userName = Nothing Then  '<<< Multi user
-                        ligeFile = "LogiMailKostprijs.tmp"
+                        ligeFile = "LogiMailKostPrijs.tmp"
                     Else    '<<< Multi user
-                        ligeFile = "LogiMailKostprijs" & userName & ".tmp"     '<<< Multi user
+                        ligeFile = "LogiMailKostPrijs" & userName & ".tmp"     '<<< Multi user
                     End If '<<< Multi user
                     IO.File.Delete(Pad & ligeFile)
 

@@ -1,0 +1,79 @@
+Imports System.IO
+
+''' <summary>
+''' De gedeelde functies en globale gegevens van alle LogiSal-programma's.
+''' </summary>
+Partial Public Module GeneralFunctions
+    Public Fase As Integer
+    Public ErBnaam As String = ""
+    Public ErModule As String = ""
+    Public Pad As String = ""
+    Public applicationTitle As String = "LogiSal"
+    Public instellingen As New objInstellingen
+    Public gebruiker As New objUser
+    Public StarterAlGedaan As Boolean
+    Public quitingApplication As Boolean
+    Public EmpLaatste As Integer
+
+    ''' <summary>Meldt een fout met fase, bestand en module.</summary>
+    Public Sub ErPres()
+        Dim melding As String = "Er is een fout opgetreden." & vbCrLf & "Module: " & ErModule & vbCrLf & "Fase: " & Fase.ToString
+        If ErBnaam <> "" Then melding &= vbCrLf & "Bestand: " & ErBnaam
+        If Err.Description <> "" Then melding &= vbCrLf & Err.Description
+        MessageBox.Show(melding, applicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+    End Sub
+
+    ''' <summary>Zet Pad, leest de instellingen en, bij meerdere gebruikers, de gebruiker.</summary>
+    Public Sub StartAltijd()
+        Try
+            Fase = 1
+            Pad = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("\"c, "/"c) & "\"
+            instellingen.ReadFile()
+            gebruiker.ReadFile(instellingen)
+        Catch ex As Exception
+            ErModule = "GeneralFunctions - StartAltijd"
+            ErPres()
+        End Try
+    End Sub
+
+    Public Sub QuitApplication()
+        quitingApplication = True
+        Application.Exit()
+    End Sub
+
+    Public Sub CloseForm(ByVal formNaam As String)
+        Dim frm As Form = Application.OpenForms(formNaam)
+        If frm IsNot Nothing Then frm.Close()
+    End Sub
+
+    Public Function ConvertToInt32(ByVal waarde As Object) As Int32
+        Dim getal As Double
+        If waarde Is Nothing OrElse Not Double.TryParse(waarde.ToString.Trim, getal) Then Return 0
+        Return Convert.ToInt32(getal)
+    End Function
+
+    Public Function ConvertToDouble(ByVal waarde As Object) As Double
+        Dim getal As Double
+        If waarde Is Nothing OrElse Not Double.TryParse(waarde.ToString.Trim, getal) Then Return 0
+        Return getal
+    End Function
+
+    Public Function ConvertToBoolean(ByVal waarde As Object) As Boolean
+        If waarde Is Nothing Then Return False
+        Select Case waarde.ToString.Trim.ToUpper
+            Case "1", "J", "JA", "TRUE" : Return True
+            Case Else : Return False
+        End Select
+    End Function
+
+    Public Function ConvertToJaNee(ByVal waarde As Object) As String
+        Return If(ConvertToBoolean(waarde), "Ja", "Nee")
+    End Function
+
+    ''' <summary>Zet een datum "dd/mm/jjjj" om; een lege of foute datum geeft False.</summary>
+    Public Function ConvertToDate(ByVal waarde As String, ByRef datum As Date, Optional ByVal leeg As String = "00/00/0000", Optional ByVal meldFout As Boolean = False, Optional ByVal melding As String = "") As Boolean
+        If waarde IsNot Nothing AndAlso waarde.Trim <> leeg AndAlso Date.TryParseExact(waarde.Trim, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, datum) Then Return True
+        If meldFout Then MessageBox.Show(melding, applicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Return False
+    End Function
+End Module
