@@ -108,10 +108,10 @@ Partial Class frm_PdfWachtwoord
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents lblVraag As System.Windows.Forms.Label
-    Friend WithEvents txtWw As System.Windows.Forms.TextBox
-    Friend WithEvents chkOpslaan As System.Windows.Forms.CheckBox
+    Public WithEvents lblVraag As System.Windows.Forms.Label
+    Public WithEvents txtWw As System.Windows.Forms.TextBox
+    Public WithEvents chkOpslaan As System.Windows.Forms.CheckBox
     Friend WithEvents cmd_OkKlein As System.Windows.Forms.Button
     Friend WithEvents btnLeeg As System.Windows.Forms.Button
-    Friend WithEvents ChkNietVragen As System.Windows.Forms.CheckBox
+    Public WithEvents ChkNietVragen As System.Windows.Forms.CheckBox
 End Class

@@ -23,12 +23,13 @@ Partial Public Module GeneralFunctions
         MessageBox.Show(melding, applicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
-    ''' <summary>Zet Pad, leest de instellingen en, bij meerdere gebruikers, de gebruiker.</summary>
+    ''' <summary>Zet Pad, leest de instellingen (en het boekjaar) en, bij meerdere gebruikers, de gebruiker.</summary>
     Public Sub StartAltijd()
         Try
             Fase = 1
             Pad = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("\"c, "/"c) & "\"
             instellingen.ReadFile()
+            ditJaar = ConvertToInt32(instellingen.boekJaar)
             gebruiker.ReadFile(instellingen)
         Catch ex As Exception
             ErModule = "GeneralFunctions - StartAltijd"
