@@ -1,5 +1,5 @@
 Imports System.Windows.Forms
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Dialog that edits the settings string LK4(currentLoonCode - 100) in place. Load decodes single

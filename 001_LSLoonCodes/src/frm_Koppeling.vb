@@ -1,4 +1,4 @@
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Lets the user pick which deduction the current wage code is linked to, and stores the choice as

@@ -135,7 +135,7 @@ Partial Public Module GeneralFunctions
     End Function
 
     Public Function CheckEmail(ByVal email As String, ByVal melden As Boolean) As Boolean
-        Dim goed As Boolean = Text.RegularExpressions.Regex.IsMatch(If(email, "").Trim, "^[^@\s;]+@[^@\s;]+\.[^@\s;]+$")
+        Dim goed As Boolean = Text.RegularExpressions.Regex.IsMatch(If(email, "").Trim, "^[^@\s;]+@[^@\s;]+\.[^@\s;]+(\s*;\s*[^@\s;]+@[^@\s;]+\.[^@\s;]+)*;?$")
         If Not goed AndAlso melden Then MessageBox.Show("Het e-mailadres '" & email & "' is niet juist.", applicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Return goed
     End Function

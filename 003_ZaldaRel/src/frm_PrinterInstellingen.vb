@@ -1,5 +1,5 @@
-Imports SelnoDor
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal
+Imports LogiSal.GeneralFunctions
 
 Partial Public Class frm_PrinterInstellingen
     ''' <summary>

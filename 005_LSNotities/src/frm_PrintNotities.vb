@@ -1,5 +1,5 @@
-Imports SelnoDor
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal
+Imports LogiSal.GeneralFunctions
 
 Public Class frm_PrintNotities
 
@@ -8,7 +8,7 @@ Public Class frm_PrintNotities
     ''' Setup, PDF and E-mail buttons all print or export this same instance without rebuilding it.
     ''' </summary>
     Private report As New C1.C1Preview.C1PrintDocument
-    Private reportFunctions As New SelnoDor.ReportFunctions
+    Private reportFunctions As New LogiSal.ReportFunctions
     Private notities As objNotities
 
     ''' <summary>
@@ -65,7 +65,7 @@ Public Class frm_PrintNotities
     End Sub
 
     Private Sub frm_PrintNotities_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim reportItems As SelnoDor.ReportLayOutItems
+        Dim reportItems As LogiSal.ReportLayOutItems
 
         Try
             Fase = 0
@@ -309,7 +309,7 @@ Public Class frm_PrintNotities
     ''' AddLegeRegel and AddTable uses whatever position, font and table settings are current, so a
     ''' flag changed for one item stays in force for all later items until it is set again.
     ''' </summary>
-    Private Sub PrintActions(reportItems As SelnoDor.ReportLayOutItems)
+    Private Sub PrintActions(reportItems As LogiSal.ReportLayOutItems)
 
         Dim tabelNaam As String
         Dim tabelIndex As Int32 = 1
@@ -349,6 +349,7 @@ Public Class frm_PrintNotities
                 reportItems.fontBold = True
                 reportFunctions.AddLegeRegel(report, reportItems, 2)
                 reportFunctions.AddText(report, reportItems, "Melding bij bereken:")
+                reportItems.fontBold = False
                 reportFunctions.AddText(report, reportItems, notities.meldingBereken)
             End If
 
@@ -368,6 +369,7 @@ Public Class frm_PrintNotities
                 reportItems.positionToPreviousControl = True
                 reportFunctions.AddLegeRegel(report, reportItems, 2)
                 reportFunctions.AddText(report, reportItems, "Notities werkgever:")
+                reportItems.fontBold = False
                 reportFunctions.AddText(report, reportItems, notities.notitiesWerkGever)
             End If
 
@@ -375,6 +377,7 @@ Public Class frm_PrintNotities
             reportItems.positionLeft = 10
             reportItems.fontBold = True
             reportFunctions.AddText(report, reportItems, "Info per werknemer:")
+            reportItems.fontBold = False
             ' Line spacing grows by 2 once, before the loop, so it holds for every employee block
             ' that follows.
             reportItems.lineSpacing += 2
@@ -401,23 +404,23 @@ Public Class frm_PrintNotities
                 reportItems.alignment = {CType(0, C1.C1Preview.AlignHorzEnum), CType(0, C1.C1Preview.AlignHorzEnum), CType(2, C1.C1Preview.AlignHorzEnum), CType(2, C1.C1Preview.AlignHorzEnum), CType(2, C1.C1Preview.AlignHorzEnum),
                                          CType(2, C1.C1Preview.AlignHorzEnum), CType(2, C1.C1Preview.AlignHorzEnum), CType(2, C1.C1Preview.AlignHorzEnum), CType(2, C1.C1Preview.AlignHorzEnum)}
                 reportFunctions.AddTable(report, reportItems)
-                ' Each cell is filled by table name, tabelIndex and column number 0 to 8, in the
-                ' same order as the column headers above.
-                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerNummer, tabelIndex, 0, False)
-                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerNaam, tabelIndex, 1, False)
-                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerGeslacht, tabelIndex, 2, False)
-                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerAfdeling, tabelIndex, 3, False)
-                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerBsn, tabelIndex, 4, False)
-                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerGeboortedatum, tabelIndex, 5, False)
-                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerInDienst, tabelIndex, 6, False)
-                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerUitDienst, tabelIndex, 7, False)
-                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerOntslag, tabelIndex, 8, False)
+                ' Each cell is filled by table name, row 1 of this employee's own table and column
+                ' number 0 to 8, in the same order as the column headers above.
+                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerNummer, 1, 0, False)
+                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerNaam, 1, 1, False)
+                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerGeslacht, 1, 2, False)
+                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerAfdeling, 1, 3, False)
+                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerBsn, 1, 4, False)
+                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerGeboortedatum, 1, 5, False)
+                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerInDienst, 1, 6, False)
+                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerUitDienst, 1, 7, False)
+                reportFunctions.FillTableCell(report, tabelNaam, werkNemer.werkNemerOntslag, 1, 8, False)
                 ' Both remark texts are printed below the employee's table with the current
                 ' reportItems settings; each is added only if present.
                 If Not werkNemer.werkNemerOpmerkingen Is Nothing Then
                     reportFunctions.AddText(report, reportItems, werkNemer.werkNemerOpmerkingen)
                 End If
-                If werkNemer.werkNemerOpmerkingenBereken.Length > 0 Then
+                If werkNemer.werkNemerOpmerkingenBereken.Length > 0 AndAlso werkNemer.werkNemerOpmerkingenBereken.Trim <> werkNemer.werkNemerOpmerkingen.Trim Then
                     reportFunctions.AddText(report, reportItems, werkNemer.werkNemerOpmerkingenBereken)
                 End If
                 tabelIndex += 1

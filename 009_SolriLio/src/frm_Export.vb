@@ -1,5 +1,5 @@
 Imports System.IO
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Export window that receives the employee list through ExportGegevens and writes it in one of
@@ -466,25 +466,25 @@ Public Class frm_Export
                                             Select Case EmpGegevens(Regel, 14).Trim.ToUpper
                                                 Case "DIENSTVERBAND"
                                                     ErBnaam = "Dienstverband " + listNum.ToString
-                                                    vluit = lstDienstVerband.Item(listNum)
+                                                    vluit = lstDienstVerband(listNum)
                                                 Case "BIJTELLING"
                                                     ErBnaam = "Bijtelling " + listNum.ToString
-                                                    vluit = lstBijtelling.Item(listNum)
+                                                    vluit = lstBijtelling(listNum)
                                                 Case "INVLOED"
                                                     ErBnaam = "Invloed " + listNum.ToString
-                                                    vluit = lstInvloed.Item(listNum)
+                                                    vluit = lstInvloed(listNum)
                                                 Case "LAGERLOON"
                                                     ErBnaam = "Lagerloon " + listNum.ToString
-                                                    vluit = lstLagerLoon.Item(listNum)
+                                                    vluit = lstLagerLoon(listNum)
                                                 Case "EINDEFLEX"
                                                     ErBnaam = "EindeFlex " + listNum.ToString
-                                                    vluit = lstEindeFlex.Item(listNum)
+                                                    vluit = lstEindeFlex(listNum)
                                                 Case "FASEFZ"
                                                     ErBnaam = "Fasefz " + listNum.ToString
-                                                    vluit = lstFaseFZ.Item(listNum)
+                                                    vluit = lstFaseFZ(listNum)
                                                 Case "BYZCAT"
                                                     ErBnaam = "Byzcat " + listNum.ToString
-                                                    vluit = lstByzCat.Item(listNum)
+                                                    vluit = lstByzCat(listNum)
                                             End Select
                                         Else
                                             vluit = ""

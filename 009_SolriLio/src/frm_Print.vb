@@ -1,5 +1,5 @@
-Imports SelnoDor
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Preview window for the employee list. The single C1PrintDocument held in report is built once
@@ -12,7 +12,7 @@ Public Class frm_Print
     ''' One helper instance serves all report building here: margins, header and footer, texts, the
     ''' table, and the preview's buttons and size.
     ''' </summary>
-    Private reportFunctions As New SelnoDor.ReportFunctions                  ' Class met generieke functies t.b.v. rapportage
+    Private reportFunctions As New LogiSal.ReportFunctions                  ' Class met generieke functies t.b.v. rapportage
     ''' <summary>
     ''' Created with the form and filled only by PrintActions, so every output path below sends the
     ''' same content that the preview shows.
@@ -54,7 +54,7 @@ Public Class frm_Print
             ' Set by the Einde button just before Close, so CloseForm is asked to close
             ' frm_KiesWerkGever instead of showing the previous dialog again.
             If quitingApplication Then  ' Ga naar de start van de workflow
-                CloseForm("frm_KiesWerkGever")
+                CloseForm("frm_KiesWerkgever")
             Else
                 'Terug naar de vorige dialoog
                 Application.OpenForms.Item("frm_SorteringOpties").Visible = True
@@ -146,7 +146,7 @@ Public Class frm_Print
     ''' margins, and only then PrintActions, which fills the document and hands it to the preview.
     ''' </summary>
     Private Sub frm_Print_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
-        Dim reportItems As SelnoDor.ReportLayOutItems = Nothing
+        Dim reportItems As LogiSal.ReportLayOutItems = Nothing
 
         Try
             Fase = 0
@@ -260,7 +260,7 @@ Public Class frm_Print
     ''' properties are set at that moment, and a setting stays until it is changed, so the order of
     ''' the assignments below decides how every item appears.
     ''' </summary>
-    Private Sub PrintActions(ByVal reportItems As SelnoDor.ReportLayOutItems)
+    Private Sub PrintActions(ByVal reportItems As LogiSal.ReportLayOutItems)
         Try
             Fase = 0
             ErBnaam = ""

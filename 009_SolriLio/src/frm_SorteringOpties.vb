@@ -1,5 +1,5 @@
-Imports SelnoDor
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Lets the user pick one sort order and two inclusion options, then builds a list of employee
@@ -492,8 +492,8 @@ Public Class frm_SorteringOpties
         Try
             Fase = 0
             ' Example: with WgNr "12" and employee number "0007", the path is Pad &
-            ' "12\12lk0007.dat".
-            ErBnaam = Pad & WgNr & "\" & WgNr & "lk" & werkNemer.nummer & ".dat"
+            ' "12\12LK0007.dat".
+            ErBnaam = Pad & WgNr & "\" & WgNr & "LK" & werkNemer.nummer & ".dat"
             If Not System.IO.File.Exists(ErBnaam) Then Exit Sub
             Using objReader As New System.IO.StreamReader(ErBnaam)
                 Do While Not objReader.EndOfStream

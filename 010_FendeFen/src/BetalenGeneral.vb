@@ -1,7 +1,7 @@
 Imports System.Windows.Forms.Control
 Imports System.IO
-Imports SelnoDor
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Holds the payment module's shared state and helpers: opening and closing the module, reading the

@@ -1803,7 +1803,7 @@ Public Class frm_06BetaalSlipPeriode
                         Getal = Val(SL(loonRegel, 3))
 
                         For index = 1 To 8
-                            If Val(SL(loonRegel, 4)) = AoPerc(index, 0) Then
+                            If AoPerc(index, 0) <> 0 AndAlso Val(SL(loonRegel, 4)) = AoPerc(index, 0) Then
                                 Getal = AoPerc(index, 1) / AoPerc(index, 0) * Getal
                             End If
                         Next
@@ -1830,6 +1830,7 @@ Public Class frm_06BetaalSlipPeriode
                         ' The account is padded to 44 characters before ClieOfSepa, the same width
                         ' GetGegevensBouwLonenTsf passes.
                         ClieOfSepa(kasStaatGegevens, eenBorRegel, AddCharToString(eenBorRegel.iban, " ", 44, GeneralFunctions.StartPosition.Left, 0), maakSepaBestand)
+                        kasStaatGegevens.listKasstaatGegevens.Add(eenBorRegel)
                     End If
                 End If
             Loop
@@ -1894,7 +1895,7 @@ Public Class frm_06BetaalSlipPeriode
                         ' Same scaling as in GetGegevensBor, but Exit For applies only the first
                         ' matching percentage.
                         For i = 1 To 8
-                            If Val(SL(loonRegel, 4)) = AoPerc(i, 0) Then
+                            If AoPerc(i, 0) <> 0 AndAlso Val(SL(loonRegel, 4)) = AoPerc(i, 0) Then
                                 Getal = AoPerc(i, 1) / AoPerc(i, 0) * Getal
                                 Exit For
                             End If
@@ -2082,10 +2083,10 @@ Public Class frm_06BetaalSlipPeriode
             eenNettoRegel.NettoLoon1 = True
             Fase = 12
             Try
-                If Emp(16).Substring(45, 30).Trim <> "" And
-                   Emp(16).Substring(45, 30).Trim <> "0" Then
+                If Emp(16).Substring(45, 31).Trim <> "" And
+                   Emp(16).Substring(45, 31).Trim <> "0" Then
                     Fase = 15
-                    eenNettoRegel.omschrijving = Emp(16).Substring(45, 30).Trim
+                    eenNettoRegel.omschrijving = Emp(16).Substring(45, 31).Trim
 
 
                 Else
@@ -2141,9 +2142,9 @@ Public Class frm_06BetaalSlipPeriode
             Fase = 0
             ErBnaam = "" ' Geen fout.
 
-            If Emp(16).Length >= 117 Then
-                If Emp(16).Substring(97, 20).Trim.Length > 2 Then ' Alleen als de woonplaats wordt ingevuld bij uitbetaald salaris
-                    Return Emp(16).Substring(97, 20).Trim
+            If Emp(16).Length >= 119 Then
+                If Emp(16).Substring(97, 22).Trim.Length > 2 Then ' Alleen als de woonplaats wordt ingevuld bij uitbetaald salaris
+                    Return Emp(16).Substring(97, 22).Trim
                 Else
                     Return Emp(6).Trim
                 End If
@@ -2172,7 +2173,7 @@ Public Class frm_06BetaalSlipPeriode
             Fase = 0
             ErBnaam = "" ' Geen fout.
 
-            omschrijving = bankRegel.Substring(45, 30).Trim
+            omschrijving = bankRegel.Substring(45, 31).Trim
 
             If omschrijving.Length = 0 Then
                 If omschrijvingInSlip.Length Then
@@ -2202,7 +2203,7 @@ Public Class frm_06BetaalSlipPeriode
             Fase = 0
             ErBnaam = "" ' Geen fout.
 
-            plaats = bankRegel.Substring(97, 20).Trim
+            plaats = bankRegel.Substring(97, 22).Trim
 
             If plaats.Length = 0 Then
                 plaats = GetWoonPlaats()
@@ -2230,7 +2231,7 @@ Public Class frm_06BetaalSlipPeriode
             Fase = 0
             ErBnaam = "" ' Geen fout.
 
-            naam = bankRegel.Substring(77, 19).Trim
+            naam = bankRegel.Substring(77, 20).Trim
 
             If naam.Length = 0 Then
                 naam = GetNaamWerknemer()
@@ -2259,8 +2260,8 @@ Public Class frm_06BetaalSlipPeriode
             Fase = 0
             ErBnaam = "" ' Geen fout.
 
-            If Emp(16).Substring(77, 19).Trim.Length > 3 Then
-                eenNaam = Emp(16).Substring(77, 19).Trim
+            If Emp(16).Substring(77, 20).Trim.Length > 3 Then
+                eenNaam = Emp(16).Substring(77, 20).Trim
                 Return eenNaam
             End If
 

@@ -1,5 +1,5 @@
-Imports SelnoDor
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Shows the payment statement in a print-preview control and lets the user print it, pick a

@@ -1,5 +1,5 @@
-Imports SelnoDor
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Lets the user choose which booked premium lines to correct, and checks that choice before moving
@@ -230,7 +230,7 @@ Public Class Frm4Periode
             GPerTm.Text = WG(27)
 
             MebDdVan.Text = "01/01"
-            MebDdTm.Text = Left(WG(28), 5)
+            MebDdTm.Text = Microsoft.VisualBasic.Left(WG(28), 5)
             Call WelNietZichtbaar()
         Catch ex As Exception
             ErModule = "PremieKorr(DN) - Frm4Periode - Sub Keuzeklik"

@@ -1,5 +1,5 @@
 Imports System.Windows.Forms
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Shows the mail log and handles its buttons: Print passes a copy of the log text to a modal

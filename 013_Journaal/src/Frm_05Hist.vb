@@ -1,4 +1,4 @@
-Imports SelnoDor
+Imports LogiSal
 
 Public Class frm_05Hist
 
@@ -13,8 +13,8 @@ Public Class frm_05Hist
     Private Sub frm_05Hist_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             ' Closing the form by any route resets Fase and ErBnaam before the form goes away.
-            SelnoDor.GeneralFunctions.Fase = 0
-            SelnoDor.GeneralFunctions.ErBnaam = ""
+            LogiSal.GeneralFunctions.Fase = 0
+            LogiSal.GeneralFunctions.ErBnaam = ""
         Catch ex As Exception
             GeneralFunctions.ErModule = "Journaal(DN) - FrmHist - frm_05Hist_FormClosing"
             GeneralFunctions.ErPres()
@@ -26,7 +26,7 @@ Public Class frm_05Hist
     Private Sub frmHist_KeyDown(ByVal sender As Object,
 ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         GeneralFunctions.Fase = 0
-        SelnoDor.GeneralFunctions.ErBnaam = ""
+        LogiSal.GeneralFunctions.ErBnaam = ""
         Try
             ' Enter is turned into a Tab so that it moves focus to the next control, and the
             ' original keypress is suppressed so the focused button is not also clicked.
@@ -46,8 +46,8 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
     Private Sub frmHist_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            SelnoDor.GeneralFunctions.Fase = 0
-            SelnoDor.GeneralFunctions.ErBnaam = ""
+            LogiSal.GeneralFunctions.Fase = 0
+            LogiSal.GeneralFunctions.ErBnaam = ""
 
             GeneralFunctions.Fase = 3
             ' The header text is built in Oude, which serves here as a scratch string, and it

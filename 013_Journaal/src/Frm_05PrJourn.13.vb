@@ -1,6 +1,6 @@
 Imports SelnoDor.CustomControls
 Imports SelnoDor.DataClasses
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 Imports C1.Win.C1Report
 Partial Public Class Frm_05PrJourn
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,6 @@
 Imports SelnoDor.BaseForm
 Imports SelnoDor.DataClasses
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 Imports SelnoDor.CustomControls
 Partial Public Class Frm_05PrJourn
     Inherits System.Windows.Forms.Form

@@ -494,7 +494,7 @@ Partial Public Class Frm_05PrJourn
                 MessBody = Oude : MessKop = "LogiSal Omschrijving" : InpBoxDefault = ""
                 ' An empty answer, including a cancelled box, leaves BHP(6) empty. XXOSFinancials
                 ' then builds the description itself instead of using a literal one.
-                InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault, -1, -1)
+                InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault, -1, -1)
                 If InpBoxAntw = "" Then InpBoxAntw = InpBoxDefault
                 BHP(6) = InpBoxAntw : Bhp6Was2 = True
             End If

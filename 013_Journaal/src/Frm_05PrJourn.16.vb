@@ -12,7 +12,7 @@ Partial Public Class Frm_05PrJourn
             ResR = ""
             ' The account text is cut to the length given in BHP(3); a non-numeric BHP(3) throws
             ' and goes to the handler.
-            Fase = 6 : ResR = ResR & Left(grt(xT), Convert.ToInt32(BHP(3))) : ResR = ResR & ","               'grootboekrekening
+            Fase = 6 : ResR = ResR & Strings.Left(grt(xT), Convert.ToInt32(BHP(3))) : ResR = ResR & ","               'grootboekrekening
             Fase = 8 : Oude = xY.ToString : ResR = ResR & Oude & ","           'jaartal
             Fase = 10 '------- Maand --------------------------- dd-mm-jjjj
             ' Keuze 0 takes the date for period xPerPr from PerList; any other value uses the

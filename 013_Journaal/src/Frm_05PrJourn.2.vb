@@ -1,4 +1,4 @@
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 Partial Public Class Frm_05PrJourn
     Inherits System.Windows.Forms.Form
@@ -300,7 +300,7 @@ Partial Public Class Frm_05PrJourn
                 ' A trailing backslash is added to ExtraMap when it has none, because the file
                 ' name is joined to it directly.
                 If System.IO.Directory.Exists(ExtraMap) = True Then
-                    If Right(ExtraMap, 1) = "\" Then
+                    If Strings.Right(ExtraMap, 1) = "\" Then
                     Else
                         ExtraMap = ExtraMap & "\"
                     End If

@@ -54,7 +54,7 @@ Partial Public Class Frm_05PrJourn
 
 
             Case "HULST COMPUTER SYSTEMS"
-                XXHulstCS(xPerPr, xT, xY)
+                XXBriverenCS(xPerPr, xT, xY)
 
             Case "INFORMER"
                 XXInformer(xPerPr, xT, xY)

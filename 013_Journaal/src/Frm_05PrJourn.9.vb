@@ -1,4 +1,4 @@
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 Imports Microsoft.VisualBasic.Strings
 Imports Microsoft.VisualBasic.Interaction
 

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports Microsoft.VisualBasic.FileIO
-Imports SelnoDor
+Imports LogiSal
 
 Module ModJournaal
     '===========================================================================================================

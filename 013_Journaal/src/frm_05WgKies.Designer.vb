@@ -174,7 +174,7 @@ Partial Class Frm_05WgKies
         Me.Controls.Add(Me.lbl_KiesWerkgever)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.KeyPreview = True
-        Me.Name = "Frm_05WgKies"
+        Me.Name = "frm_05WgKies"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Journaal"
         Me.FraWgVolg.ResumeLayout(False)

@@ -1,4 +1,4 @@
-Imports SelnoDor
+Imports LogiSal
 ''' <summary>
 ''' Lets the user pick an employer and then branches to the journal, analysis, history, batch series
 ''' or ledger program, or, when started with a command line, prints one journal at once and closes.

@@ -226,7 +226,7 @@ Public Class FrmEH
             Dim werkGever As New LogiSal.objListWerkGever
             listWerkGevers = werkGever.ReadFile(instellingen, gebruiker, "")
             werkGever.Sorteer(listWerkGevers, OptNr0.Checked)
-            For Each wg In listWerkGevers
+            For Each wg As LogiSal.objListWerkGever In listWerkGevers
                 counter += 1
                 ' Every item must begin with the three-character employer number, because the rest
                 ' of the class takes Substring(0, 3) of the list text as WgNr. An item "012 Name"

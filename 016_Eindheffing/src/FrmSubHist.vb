@@ -1,5 +1,5 @@
 Option Explicit On
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 Imports System.IO
 ''' <summary>
 ''' Lists the rows of the shared SB table (rows 1 to SBlaatste, columns 1 to 5) in LH. Deleting

@@ -19,7 +19,6 @@ Module ModBas
     Public Antw As System.Windows.Forms.DialogResult
     Public EmoluStoppen As Boolean
 
-    Public instellingen As objInstellingen = New objInstellingen
     Public EmpSel(10000) As String
     Public InpBoxDefault As String
     Public InpBoxAntw As String
@@ -47,7 +46,6 @@ Module ModBas
     Public ByzLH As Double
 
     Public LFase As Boolean
-    Public StarterAlGedaan As Boolean
     Public EHBLaatste As Integer
 
     Public Volg As Integer
@@ -75,6 +73,18 @@ Module ModBas
     Public AowRechtPD As Boolean
 
     Public VorigeEmp As String
+    Public VorigeWG As String = ""
+    ''' <summary>De volledige werknemersindex zoals LeesEmpDex hem net las; VulListWerknemer filtert daarna EmpDex.</summary>
+    Public ReadOnly Property OrigEDex As String()
+        Get
+            Return EmpDex
+        End Get
+    End Property
+    Public ReadOnly Property OEDlaatste As Integer
+        Get
+            Return EmpLaatste
+        End Get
+    End Property
 
     Public myHelpProvider As New HelpProvider
     Public HelpAdres As String

@@ -1,4 +1,4 @@
-Imports SelnoDor
+Imports LogiSal
 ''' <summary>
 ''' Screen for picking an employer and employee and starting booking removal. Choosing an employer
 ''' loads that employer's employees. The global fields WgNr and EmpNr carry the choice on to the

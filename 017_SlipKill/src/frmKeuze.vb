@@ -1,5 +1,5 @@
 Imports System.Environment
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 Imports SelnoDor.Instellingen
 Public Class FrmKeuze
 
@@ -165,7 +165,7 @@ Public Class FrmKeuze
                     ' Zero-pads the sequence number to three digits: "7" becomes "0007", then
                     ' Right keeps "007". Numbers longer than three digits lose their leading
                     ' digits.
-                    Oude = Right(Oude, 3)
+                    Oude = Microsoft.VisualBasic.Right(Oude, 3)
                     r = Oude
                     r = r + "  " + SL(1, 3) 'periodedd
 
@@ -175,7 +175,7 @@ Public Class FrmKeuze
                     ' "1234.50" gets 3 leading spaces; anything longer than 10 characters is cut
                     ' from the left.
                     Oude = "          " + Oude
-                    Oude = Right(Oude, 10)
+                    Oude = Microsoft.VisualBasic.Right(Oude, 10)
                     r = r + "  " + Oude
 
                     'eerste lk
@@ -186,7 +186,7 @@ Public Class FrmKeuze
                     Oude = "          " + Oude
                     ' Padded with ten spaces but cut to 12, so a value of 10 characters or fewer
                     ' shows at least two leading spaces. A 7-character value gets 5.
-                    Oude = Right(Oude, 12)
+                    Oude = Microsoft.VisualBasic.Right(Oude, 12)
                     r = r + "  " + Oude
 
                     'Maakdatum/tijd*****

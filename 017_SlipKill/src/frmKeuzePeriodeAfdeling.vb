@@ -30,7 +30,7 @@ Public Class frmKeuzePeriodeAfdeling
             fase = 0
             ErBnaam = ""
             If Not SlipKillBas.quitingApplication Then
-                Application.OpenForms.Item("frmEmpKies").Visible = True
+                Application.OpenForms.Item("FrmEmpKies").Visible = True
             End If
 
         Catch ex As Exception
@@ -115,7 +115,7 @@ Public Class frmKeuzePeriodeAfdeling
             fase = 0
             ErBnaam = ""
             SlipKillBas.quitingApplication = True
-            CloseForm("frmEmpKies")
+            CloseForm("FrmEmpKies")
             Me.Close()
         Catch ex As Exception
             ErModule = "Verwijder boekingen - frmKeuzePeriodeAfdeling - cmd_Einde_Click"
@@ -320,9 +320,9 @@ Public Class frmKeuzePeriodeAfdeling
             Next
 
             ' Verwijder gets the period box's current value, not the row's stored periode. It
-            ' drops every booking of that employee in that period, so selecting one of two rows
-            ' for the same employee removes both. A second selected row for that employee then
-            ' reloads the already rewritten file and finds nothing left to drop.
+            ' drops the selected bookings of that employee in that period (found by their
+            ' creation time). A second selected row for that employee then reloads the already
+            ' rewritten file and finds nothing left to drop.
             For Each werknemerTeVerwijderen As objSlipsTeVerwijderen In listSlipsTeVerwijderen
                 If werknemerTeVerwijderen.verwijderen Then
                     LeesSlipFile(WgNr, werknemerTeVerwijderen.werkNemerNummer)
@@ -339,7 +339,7 @@ Public Class frmKeuzePeriodeAfdeling
     End Sub
 
     ''' <summary>
-    ''' Bookings outside PerKilNr are copied line by line into SLX, 15 fields per line, and then
+    ''' Bookings not selected in PerKilNr are copied line by line into SLX, 15 fields per line, and then
     ''' written back as the whole slip file. For example, bookings of 4, 4 and 5 lines with the
     ''' middle one in the period leave j at 9. Row and column 0 of SLX are unused. More than 10000
     ''' kept lines throw before SchrijfSlipFile, so the file is left unwritten.
@@ -380,12 +380,13 @@ Public Class frmKeuzePeriodeAfdeling
                 LeesBoeking(teller)
                 Oude = Pad & WgNr
                 fase = 7
-                If PerKilNr = CInt(SL(1, 2)) Then
+                If PerKilNr = CInt(SL(1, 2)) AndAlso listSlipsTeVerwijderen.Exists(Function(s) s.verwijderen AndAlso s.werkNemerNummer = werkNemerNummer AndAlso s.productieDatum = SL(1, 4)) Then
                     fase = 73
                     ' A dropped booking is sent to VerwijderBoekingInLess while SL still holds it.
                     ' The Less value is tested only after LeesEmpStam has run for that booking.
                     If bNmrVerw Then
                         If WG(40).Length >= 35 AndAlso WG(40).Substring(34, 1) = "1" Then
+                            EmpNr = werkNemerNummer
                             LeesEmpStam()
                             If sociaalInformatie.Less = 1 Then
                                 SlipKillBas.VerwijderBoekingInLess()

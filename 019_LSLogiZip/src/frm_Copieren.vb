@@ -37,6 +37,7 @@ Public Class frm_Copieren
             Fase = 0
             ErBnaam = ""
             instellingen.WriteFile(gebruiker)
+            LogiZipGeneral.CheckReorg()
         Catch ex As Exception
             ErModule = "LogiZip - frm_Copieren - frm_Copieren_FormClosing"
             ErPres()
@@ -291,16 +292,16 @@ Public Class frm_Copieren
                     Fase = 53
                     ErBnaam = WerkGevers.Item(i).nummer
                     ' The name is the destination, LogiSal, the number, dd, the short date with
-                    ' slashes turned into dashes, a dash, then hour and minute without padding, so
-                    ' 9:05 gives 95 and 9:50 gives 950, followed by .zip.
+                    ' slashes turned into dashes, a dash, then hour and minute in two digits each, so
+                    ' 9:05 gives 0905 and 9:50 gives 0950, followed by .zip.
                     Zipnaam = Bestemming _
                         & "LogiSal" _
                         & WerkGevers.Item(i).nummer _
                         & "dd" _
                         & Date.Now.ToShortDateString.Replace("/", "-") _
                         & "-" _
-                        & TimeOfDay.Hour & _
-                        TimeOfDay.Minute & _
+                        & TimeOfDay.Hour.ToString("00") & _
+                        TimeOfDay.Minute.ToString("00") & _
                         ".zip"
                     Fase = 54
 
@@ -345,8 +346,8 @@ Public Class frm_Copieren
                     & "dd" _
                     & Date.Now.ToShortDateString.Replace("/", "-") _
                     & "-" _
-                    & TimeOfDay.Hour & _
-                    TimeOfDay.Minute & _
+                    & TimeOfDay.Hour.ToString("00") & _
+                    TimeOfDay.Minute.ToString("00") & _
                     ".zip"
 
                 ErBnaam = Zipnaam

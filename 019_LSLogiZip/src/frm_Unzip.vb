@@ -1,5 +1,5 @@
 Imports C1.C1Zip
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 Public Class frm_Unzip
     ''' <summary>
@@ -432,7 +432,7 @@ Public Class frm_Unzip
     ''' </summary>
     Private Function LigtBinnen(basis As String, doel As String) As Boolean
         Try
-            Dim basisVol As String = IO.Path.GetFullPath(If(String.IsNullOrEmpty(basis), ".", basis)).TrimEnd("\"c) + "\"
+            Dim basisVol As String = IO.Path.GetFullPath(If(String.IsNullOrEmpty(basis), ".", basis)).TrimEnd("\"c, "/"c) + IO.Path.DirectorySeparatorChar
             Dim doelVol As String = IO.Path.GetFullPath(doel)
             Return doelVol.Length > basisVol.Length AndAlso doelVol.StartsWith(basisVol, StringComparison.OrdinalIgnoreCase)
         Catch ex As Exception

@@ -31,7 +31,8 @@ Public Module TestHelpers
                                 AddHandler timer.Tick, Sub()
                                                            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                                                If f.Modal Then
-                                                                   Beantwoord.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                                                   Dim tekst = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                                                   Beantwoord.Add(f.Text & ": " & If(tekst IsNot Nothing, tekst.GetValue(f), "") & " " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
                                                                    f.DialogResult = antwoord
                                                                    f.Close()
                                                                End If
