@@ -31,6 +31,7 @@ Partial Class frm_KiesWerkgever
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lbl_WerkGever, Me.lst_WerkGevers, Me.chk_Master, Me.cmd_LoonCodes, Me.cmd_Einde})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MaximizeBox = False
+        Me.Name = "frm_KiesWerkgever"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Looncodes - kies werkgever"
         Me.ResumeLayout(False)

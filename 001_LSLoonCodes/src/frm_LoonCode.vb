@@ -1010,9 +1010,9 @@ Public Class frm_LoonCode
 
     Private Sub txt_Naam_LostFocus(sender As Object, e As EventArgs) Handles txt_Naam.LostFocus
         Try
-            ' The box is compared with the whole row text, and on a difference the name is stored
+            ' The box is compared with the slot's name, and on a difference the name is stored
             ' padded to 30 characters. For example "Salaris" is stored with 23 trailing spaces.
-            If txt_Naam.Text.Trim <> lst_LoonCodes.Text.Trim Then
+            If txt_Naam.Text.Trim <> LK2(lst_LoonCodes.SelectedIndex).Trim Then
                 ' The list index is used as the slot, which holds because the list is always built
                 ' in slot order 0 to 99.
                 Dim tell As Integer = lst_LoonCodes.SelectedIndex
@@ -1096,14 +1096,15 @@ Public Class frm_LoonCode
 
         Try
             ' A zero amount is stored as an empty string, which FillListBoxen trims and loads
-            ' back. Any other amount is stored as the number's text in the current culture. Every
-            ' exit from the box marks the data as changed.
+            ' back. Any other amount is stored as the number's text in the current culture. Only
+            ' an exit that changes the amount marks the data as changed.
+            Dim oud As String = LK8(currentLoonCode - 100)
             If lgs_LoonCodeBedrag.GetalAsDouble = 0 Then
                 LK8(currentLoonCode - 100) = ""
             Else
                 LK8(currentLoonCode - 100) = lgs_LoonCodeBedrag.GetalAsDouble.ToString
             End If
-            gegevensGewijzigd = True
+            If LK8(currentLoonCode - 100) <> oud Then gegevensGewijzigd = True
 
         Catch ex As Exception
             ErModule = "LoonCodes-frm_LoonCode-lgs_OverUren_Leave" : ErPres()

@@ -21,6 +21,7 @@ Partial Class frm_PrintLoonCode
         Me.cpp_PrintPreview.Location = New System.Drawing.Point(10, 50)
         Me.ClientSize = New System.Drawing.Size(1000, 700)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.cmd_Print, Me.cmd_PDF, Me.cmd_Terug, Me.cpp_PrintPreview})
+        Me.Name = "frm_PrintLoonCode"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Looncodes printen"
         Me.ResumeLayout(False)

@@ -12,14 +12,14 @@ Partial Public Module GeneralFunctions
     Private bhpWgNr As String
 
     ''' <summary>
-    ''' De exportinstellingen (boekhoudpakket) van werkgever WgNr, gelezen zodra WgNr wijzigt: regel n van
+    ''' De exportinstellingen (boekhoudpakket) van werkgever WgNr, gelezen zodra Pad of WgNr wijzigt: regel n van
     ''' Pad\NNN\NNNbhp.dat in BHP(n). Zonder bestand: 1 = "Geen" (geen pakket), 2 = "" (exportbestand),
     ''' 3-15 = "0".
     ''' </summary>
     Public ReadOnly Property BHP As List(Of String)
         Get
-            If bhpLijst Is Nothing OrElse bhpWgNr <> WgNr Then
-                bhpWgNr = WgNr
+            If bhpLijst Is Nothing OrElse bhpWgNr <> Pad & WgNr Then
+                bhpWgNr = Pad & WgNr
                 bhpLijst = New List(Of String) From {"", "Geen", ""}
                 bhpLijst.AddRange(Enumerable.Repeat("0", 13))
                 Dim bestand As String = Pad & WgNr & "\" & WgNr & "bhp.dat"

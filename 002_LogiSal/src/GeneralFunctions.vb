@@ -23,23 +23,34 @@ Partial Public Module GeneralFunctions
         MessageBox.Show(melding, applicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
-    ''' <summary>Zet Pad, leest de instellingen (en het boekjaar) en, bij meerdere gebruikers, de gebruiker.</summary>
+    ''' <summary>Zet Pad, leest de instellingen (en het boekjaar), bij meerdere gebruikers de gebruiker, algperc.fix (AP) en de werkgeversindex (WGdex).</summary>
     Public Sub StartAltijd()
         Try
             Fase = 1
-            Pad = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("\"c, "/"c) & "\"
+            Pad = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("\"c, "/"c) & Path.DirectorySeparatorChar
             instellingen.ReadFile()
             ditJaar = ConvertToInt32(instellingen.boekJaar)
             gebruiker.ReadFile(instellingen)
+            LeesAlgpercFix()
+            If File.Exists(Pad & "dexwg.kop") Then LeesWgDex()
         Catch ex As Exception
             ErModule = "GeneralFunctions - StartAltijd"
             ErPres()
         End Try
     End Sub
 
+    Private afsluitenBezig As Boolean
+
+    ''' <summary>Sluit alle vensters; een aanroep uit FormClosing tijdens het afsluiten doet niets meer (Mono roept dan opnieuw FormClosing aan).</summary>
     Public Sub QuitApplication()
         quitingApplication = True
-        Application.Exit()
+        If afsluitenBezig Then Exit Sub
+        afsluitenBezig = True
+        Try
+            Application.Exit()
+        Finally
+            afsluitenBezig = False
+        End Try
     End Sub
 
     Public Sub CloseForm(ByVal formNaam As String)
@@ -71,9 +82,9 @@ Partial Public Module GeneralFunctions
         Return If(ConvertToBoolean(waarde), "Ja", "Nee")
     End Function
 
-    ''' <summary>Zet een datum "dd/mm/jjjj" om; een lege of foute datum geeft False.</summary>
+    ''' <summary>Zet een datum "dd/mm/jjjj" om (ook de andere vormen van LeesDatum); een lege of foute datum geeft False.</summary>
     Public Function ConvertToDate(ByVal waarde As String, ByRef datum As Date, Optional ByVal leeg As String = "00/00/0000", Optional ByVal meldFout As Boolean = False, Optional ByVal melding As String = "") As Boolean
-        If waarde IsNot Nothing AndAlso waarde.Trim <> leeg AndAlso Date.TryParseExact(waarde.Trim, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, datum) Then Return True
+        If waarde IsNot Nothing AndAlso waarde.Trim <> leeg AndAlso LeesDatum(waarde, datum) Then Return True
         If meldFout Then MessageBox.Show(melding, applicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Return False
     End Function

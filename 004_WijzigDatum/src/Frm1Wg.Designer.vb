@@ -26,6 +26,7 @@ Partial Class Frm1Wg
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblWg, Me.LstWg, Me.cmd_Volgende, Me.cmd_Einde})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MaximizeBox = False
+        Me.Name = "Frm1Wg"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Wijzigen periodedatum"
         Me.ResumeLayout(False)

@@ -16,6 +16,7 @@ Partial Class Frm3Doen
         Me.CmdCancel.Text = "Sluiten"
         Me.ClientSize = New System.Drawing.Size(578, 330)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lbl_FormTitle, Me.LA, Me.CmdCancel})
+        Me.Name = "Frm3Doen"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Wijzigen periodedatum"
         Me.ResumeLayout(False)

@@ -168,7 +168,7 @@ Module ImpAdmGeneral
             Else
                 For Each folder In folders
                     ReDim Preserve subFolders(aantal)
-                    subFolders(aantal) = folder.Substring(folder.LastIndexOf("\") + 1) & If(backSlashAtEnd = True, "\", "")
+                    subFolders(aantal) = folder.Substring(folder.LastIndexOfAny({"\"c, "/"c}) + 1) & If(backSlashAtEnd = True, "\", "")
                     aantal = aantal + 1
                 Next
                 Return subFolders
@@ -299,13 +299,13 @@ Module ImpAdmGeneral
 
             If administratie.nieuw Then
                 'nieuwe administratie
-                ErBnaam = Pad & administratie.nummer & "\" & administratie.nummer & "RESER.dat"
+                ErBnaam = Pad & administratie.nummer & "\" & administratie.nummer & "reser.dat"
             ElseIf administratie.nieuwNummer = Nothing Then
                 'bestaande dotnet administratie met hetzelfde administratienummer
-                ErBnaam = Pad & administratie.nummer & "\" & administratie.nummer & "RESER.dat"
+                ErBnaam = Pad & administratie.nummer & "\" & administratie.nummer & "reser.dat"
             Else
                 'bestaande dotnet administratie met nieuw administratienummer
-                ErBnaam = Pad & administratie.nieuwNummer & "\" & administratie.nieuwNummer & "RESER.dat"
+                ErBnaam = Pad & administratie.nieuwNummer & "\" & administratie.nieuwNummer & "reser.dat"
             End If
 
             Using outSchrijven As New IO.StreamWriter(ErBnaam)
@@ -442,13 +442,13 @@ Module ImpAdmGeneral
 
             If administratie.nieuw Then
                 ' nieuwe administratie
-                ErBnaam = Pad & administratie.nummer & "\" & administratie.nummer & "LK.dat"
+                ErBnaam = Pad & administratie.nummer & "\" & administratie.nummer & "lk.dat"
             ElseIf administratie.nieuwNummer = Nothing Then
                 ' bestaande dotnet administratie met hetzelfde administratienummer
-                ErBnaam = Pad & administratie.nummer & "\" & administratie.nummer & "LK.dat"
+                ErBnaam = Pad & administratie.nummer & "\" & administratie.nummer & "lk.dat"
             Else
                 ' bestaande dotnet administratie met nieuw administratienummer
-                ErBnaam = Pad & administratie.nieuwNummer & "\" & administratie.nieuwNummer & "LK.dat"
+                ErBnaam = Pad & administratie.nieuwNummer & "\" & administratie.nieuwNummer & "lk.dat"
             End If
 
             Using outSchrijven As New IO.StreamWriter(ErBnaam)

@@ -11,8 +11,8 @@ Public Class frm_01Start
     Private Sub frm_01Start_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         'dit is de haak voor de afhandeling van de toetsen
         Try
-            SelnoDor.GeneralFunctions.Fase = 836
-            SelnoDor.GeneralFunctions.ErBnaam = ""
+            LogiSal.GeneralFunctions.Fase = 836
+            LogiSal.GeneralFunctions.ErBnaam = ""
 
             'op receptie trapt alleen receptie af
             If e.KeyCode = Keys.Enter Then
@@ -28,22 +28,22 @@ Public Class frm_01Start
             End If
 
         Catch ex As Exception
-            SelnoDor.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - frm_01Start_KeyDown"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - frm_01Start_KeyDown"
+            LogiSal.GeneralFunctions.ErPres()
         End Try
     End Sub
 
     Private Sub frm_01Start_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
-            SelnoDor.GeneralFunctions.Fase = 837
-            SelnoDor.GeneralFunctions.ErBnaam = ""
+            LogiSal.GeneralFunctions.Fase = 837
+            LogiSal.GeneralFunctions.ErBnaam = ""
             ' The start-up routines run only once, guarded by StarterAlGedaan, so reopening this
             ' form does not repeat them.
-            If SelnoDor.GeneralFunctions.StarterAlGedaan = False Then
-                SelnoDor.GeneralFunctions.StartAltijd()
+            If LogiSal.GeneralFunctions.StarterAlGedaan = False Then
+                LogiSal.GeneralFunctions.StartAltijd()
                 ImpAdmGeneral.Starter()
             End If
-            SelnoDor.GeneralFunctions.Fase = 10
+            LogiSal.GeneralFunctions.Fase = 10
 
             ' This title uses importJaar as it stands before the registry lookup below assigns it.
             Text = "Importeren administraties uit " & ImpAdmGeneral.importSettings.importJaar & " naar " & ImpAdmGeneral.importSettings.huidigJaar & "."
@@ -55,12 +55,12 @@ Public Class frm_01Start
                       & "Deze import verandert niets aan de bestanden uit de andere administraties" & Environment.NewLine _
                       & "U kunt in vorig jaar gewoon doorwerken."
 
-            SelnoDor.GeneralFunctions.Fase = 20
+            LogiSal.GeneralFunctions.Fase = 20
 
             Try
                 ' The year before ditJaar is searched, so a ditJaar of 2024 gives importJaar 2023
                 ' and a key path ending in 2023\Settings.
-                ImpAdmGeneral.importSettings.importJaar = SelnoDor.GeneralFunctions.ditJaar - 1
+                ImpAdmGeneral.importSettings.importJaar = LogiSal.GeneralFunctions.ditJaar - 1
                 Dim x As Object = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\SelnoDor" & ImpAdmGeneral.importSettings.importJaar & "\Settings", "OpgestartIn", "")
                 ' Registry.GetValue returns Nothing when the key itself is missing, and the ""
                 ' default when only the value is missing, so Nothing here means no install of that
@@ -90,40 +90,40 @@ Public Class frm_01Start
             End Try
 
         Catch ex As Exception
-            SelnoDor.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - frm_01Start_Load"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - frm_01Start_Load"
+            LogiSal.GeneralFunctions.ErPres()
         End Try
 
     End Sub
 
     Private Sub cmd_Einde_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Einde.Click
         Try
-            SelnoDor.GeneralFunctions.Fase = 838
-            SelnoDor.GeneralFunctions.ErBnaam = ""
+            LogiSal.GeneralFunctions.Fase = 838
+            LogiSal.GeneralFunctions.ErBnaam = ""
             Me.Close()
         Catch ex As Exception
-            SelnoDor.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - cmd_Einde_Click"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - cmd_Einde_Click"
+            LogiSal.GeneralFunctions.ErPres()
         End Try
     End Sub
 
     Private Sub frm_01Start_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Try
-            SelnoDor.GeneralFunctions.Fase = 839
-            SelnoDor.GeneralFunctions.ErBnaam = ""
+            LogiSal.GeneralFunctions.Fase = 839
+            LogiSal.GeneralFunctions.ErBnaam = ""
             ' The separator line is placed 85 pixels above the bottom of the form's outer size,
             ' above the button row.
             e.Graphics.DrawLine(Pens.Black, 10, Me.Height - 85, Me.Width - 20, Me.Height - 85)
         Catch ex As Exception
-            SelnoDor.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - frm_01Start_Paint"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - frm_01Start_Paint"
+            LogiSal.GeneralFunctions.ErPres()
         End Try
     End Sub
 
     Private Sub cmd_GetFolder_Click(sender As Object, e As EventArgs) Handles cmd_GetFolder.Click
         Try
-            SelnoDor.GeneralFunctions.Fase = 840
-            SelnoDor.GeneralFunctions.ErBnaam = ""
+            LogiSal.GeneralFunctions.Fase = 840
+            LogiSal.GeneralFunctions.ErBnaam = ""
             ' The dialog starts at the current text, which may be the not-found message rather
             ' than a path.
             fbd_FindFolder.SelectedPath = txt_Bron.Text
@@ -134,24 +134,24 @@ Public Class frm_01Start
                 txt_Bron.Text = ImpAdmGeneral.importSettings.bron
             End If
         Catch ex As Exception
-            SelnoDor.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - cmd_GetFolder_Click"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - cmd_GetFolder_Click"
+            LogiSal.GeneralFunctions.ErPres()
         End Try
     End Sub
 
     Private Sub cmd_Volgende_Click(sender As Object, e As EventArgs) Handles cmd_Volgende.Click
         Try
-            SelnoDor.GeneralFunctions.Fase = 841
-            SelnoDor.GeneralFunctions.ErBnaam = ""
+            LogiSal.GeneralFunctions.Fase = 841
+            LogiSal.GeneralFunctions.ErBnaam = ""
             ' This tests the stored bron, not the text box, so the not-found message in txt_Bron
             ' never passes as a folder.
             If ImpAdmGeneral.importSettings.bron.Length = 0 Then
                 MessageBox.Show("Geef de folder waar de data van dit jaar of vorig jaar te vinden is", "SelnoDor", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 Exit Sub
             End If
-            SelnoDor.GeneralFunctions.Fase = 843
+            LogiSal.GeneralFunctions.Fase = 843
             ImpAdmGeneral.importSettings.bron = txt_Bron.Text
-            SelnoDor.GeneralFunctions.Fase = 845
+            LogiSal.GeneralFunctions.Fase = 845
             ' This relies on bron ending in a separator. For example, C:\Prog\ becomes
             ' C:\Prog\algperc.fix.
             If System.IO.File.Exists(ImpAdmGeneral.importSettings.bron & "algperc.fix") Then
@@ -177,7 +177,7 @@ Public Class frm_01Start
                         dr = MessageBox.Show(s, "Importeren", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If dr = Windows.Forms.DialogResult.Yes Then
                             ImpAdmGeneral.importSettings.bron = x
-                            ChDir(SelnoDor.GeneralFunctions.Pad)
+                            ChDir(LogiSal.GeneralFunctions.Pad)
                         End If
                     End If
 
@@ -186,15 +186,15 @@ Public Class frm_01Start
                 End Try
 
             End If
-            SelnoDor.GeneralFunctions.Fase = 7
+            LogiSal.GeneralFunctions.Fase = 7
             ' The file path is stored in ErBnaam before reading, so a failure inside
             ' GetJaarFromAlgPerc is reported with that file name.
-            SelnoDor.GeneralFunctions.ErBnaam = ImpAdmGeneral.importSettings.bron & "algperc.fix"
-            Dim jaarAlgemeen As Integer = ImpAdmGeneral.GetJaarFromAlgPerc(SelnoDor.GeneralFunctions.ErBnaam)
+            LogiSal.GeneralFunctions.ErBnaam = ImpAdmGeneral.importSettings.bron & "algperc.fix"
+            Dim jaarAlgemeen As Integer = ImpAdmGeneral.GetJaarFromAlgPerc(LogiSal.GeneralFunctions.ErBnaam)
             ' The year read from the file is accepted if it equals importJaar or boekJaar. For
             ' example, with importJaar 2023 and boekJaar 2024, a file year of 2021 leads to the
             ' question below.
-            If jaarAlgemeen <> ImpAdmGeneral.importSettings.importJaar And jaarAlgemeen <> SelnoDor.GeneralFunctions.ConvertToInt32(SelnoDor.GeneralFunctions.instellingen.boekJaar) Then
+            If jaarAlgemeen <> ImpAdmGeneral.importSettings.importJaar And jaarAlgemeen <> LogiSal.GeneralFunctions.ConvertToInt32(LogiSal.GeneralFunctions.instellingen.boekJaar) Then
                 'twijfel
                 Dim antwoord As String = "SelnoDor kan niet vaststellen uit welk jaar deze administraties komen."
                 antwoord &= Environment.NewLine
@@ -220,20 +220,20 @@ Public Class frm_01Start
             ' The next form is shown before this one closes.
             Me.Close()
         Catch ex As Exception
-            SelnoDor.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - cmd_Volgende_Click"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - cmd_Volgende_Click"
+            LogiSal.GeneralFunctions.ErPres()
         End Try
 
     End Sub
 
     Private Sub cmd_Help_Click(sender As Object, e As EventArgs) Handles cmd_Help.Click
         Try
-            SelnoDor.GeneralFunctions.Fase = 842
-            SelnoDor.GeneralFunctions.ErBnaam = ""
+            LogiSal.GeneralFunctions.Fase = 842
+            LogiSal.GeneralFunctions.ErBnaam = ""
             Help.ShowHelp(Me, "http://www.helpsite.example/html/helpdesk/" & ImpAdmGeneral.localHelp)
         Catch ex As Exception
-            SelnoDor.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - cmd_Help_Click"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - cmd_Help_Click"
+            LogiSal.GeneralFunctions.ErPres()
         End Try
     End Sub
 
@@ -243,8 +243,8 @@ Public Class frm_01Start
             ' "..." button.
             Me.cmd_GetFolder.PerformClick()
         Catch ex As Exception
-            SelnoDor.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - txt_Bron_Click"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErModule = "ElvoTo - frm_01Start - txt_Bron_Click"
+            LogiSal.GeneralFunctions.ErPres()
         End Try
     End Sub
 End Class

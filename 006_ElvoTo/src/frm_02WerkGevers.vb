@@ -1,8 +1,8 @@
 Imports System.IO
 
-Imports SelnoDor
+Imports LogiSal
 Imports ElvoTo.ImpAdmGeneral
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 Public Class frm_02WerkGevers
 
@@ -90,7 +90,7 @@ Public Class frm_02WerkGevers
                     Dim nieuweAdministratie As New objAdministratie
                     ' The number is the last path segment. For example, "C:\Bron\0123" gives
                     ' "0123", which also prefixes the index and slip file names below.
-                    nieuweAdministratie.nummer = listFolders(index).Substring(listFolders(index).LastIndexOf("\") + 1)
+                    nieuweAdministratie.nummer = listFolders(index).Substring(listFolders(index).LastIndexOfAny({"\"c, "/"c}) + 1)
                     nieuweAdministratie.directory = listFolders(index)
                     ' The order of the following calls matters: CheckSlipFiles walks
                     ' listWerknemers, which only LeesWgDexForImport fills.
@@ -312,7 +312,7 @@ Public Class frm_02WerkGevers
             For Each werknemer In administratie.listWerknemers
                 ' One slip file per employee, for example "C:\Bron\0123\0123sl0042.dat" for
                 ' employee 0042.
-                slipFile = administratie.directory & "\" & administratie.nummer & "sl" & werknemer.nummer & ".dat"
+                slipFile = administratie.directory & "\" & administratie.nummer & "SL" & werknemer.nummer & ".dat"
 
                 If Not CheckJaarInSlipFile(slipFile) Then
                     administratie.geweigerd = True

@@ -1,6 +1,6 @@
 Imports SelnoDorCustomControls
 Imports SelnoDor.TextBoxenC
-Imports SelnoDor
+Imports LogiSal
 
 ''' <summary>
 ''' Wizard step that lists the administrations handed over through SetData, lets the user select
@@ -350,7 +350,7 @@ Public Class frm_03KiesWerkGever
 				P = InStr(item.ToUpper, naam)
 				If P > 0 Then
 					lst_Werkgevers.SetSelected(I, True)
-					SelnoDor.GeneralFunctions.Fase = 991
+					LogiSal.GeneralFunctions.Fase = 991
 					Exit Sub
 				Else
 					GeneralFunctions.Fase = 3

@@ -1,4 +1,4 @@
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Shows the employees of one chosen administration for selection, records the choice on the shared

@@ -1,4 +1,4 @@
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 Imports ElvoTo.ImpAdmGeneral
 
 ''' <summary>

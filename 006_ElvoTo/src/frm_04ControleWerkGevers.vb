@@ -1,4 +1,4 @@
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 Public Class frm_04ControleWerkGevers
     ''' <summary>

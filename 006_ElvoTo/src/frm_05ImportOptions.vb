@@ -1,4 +1,4 @@
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Lets the user switch import options on or off. It reads them from the shared importSettings when

@@ -1,4 +1,4 @@
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Shows a read-only summary of the employers whose userSelected flag is set in the list handed in

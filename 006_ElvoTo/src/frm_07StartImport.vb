@@ -1,6 +1,6 @@
 Imports System.IO
-Imports SelnoDor
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Wizard step that runs the import on the first click of its main button and finalises on the
@@ -252,7 +252,7 @@ Public Class frm_07StartImport
             lst_Log.Items.Add("Printen/Wachtwoord/Smtp overgezet")
             ' Overwrites any MAIL.FIX already in the target. A missing source throws into the
             ' Catch after the settings have already been saved.
-            File.Copy(importSettings.bron & "MAIL.FIX", Pad & "MAIL.FIX", True)
+            File.Copy(importSettings.bron & "mail.fix", Pad & "mail.fix", True)
             lst_Log.Items.Add("Mail gegevens overgezet")
         Catch ex As Exception
             ErModule = "ElvoTo - frm_07StartImport - ZetInstellingenOver"
@@ -581,9 +581,9 @@ Public Class frm_07StartImport
             ' Each optional file goes through SchrijfBestandForImport, which skips a missing
             ' source. The subsidy and end files are copied only when importing within the same
             ' year.
-            SchrijfBestandForImport(administratie, administratie.directory + "\" + administratie.nummer + "grt2.dat", "GRT2.dat")
-            SchrijfBestandForImport(administratie, administratie.directory + "\" + administratie.nummer + "afd.dat", "AFD.dat")
-            SchrijfBestandForImport(administratie, administratie.directory + "\" + administratie.nummer + "grsl.dat", "GRSL.dat")
+            SchrijfBestandForImport(administratie, administratie.directory + "\" + administratie.nummer + "grt2.dat", "grt2.dat")
+            SchrijfBestandForImport(administratie, administratie.directory + "\" + administratie.nummer + "afd.dat", "afd.dat")
+            SchrijfBestandForImport(administratie, administratie.directory + "\" + administratie.nummer + "grsl.dat", "grsl.dat")
             SchrijfBestandForImport(administratie, administratie.directory + "\" + administratie.nummer + "te.dat", "TE.dat")
             If importSettings.huidigJaar = importSettings.importJaar Then
                 SchrijfBestandForImport(administratie, administratie.directory + "\" + administratie.nummer + "subs.dat", "subs.dat")
@@ -933,7 +933,7 @@ Public Class frm_07StartImport
                     If WerkNemerChecks(werkNemer) = True Then
                         Fase = 105
                         SchrijfWerknemerBestand(administratie, werkNemer, "LK")
-                        SchrijfWerknemerBestand(administratie, werkNemer, "TE")
+                        SchrijfWerknemerBestand(administratie, werkNemer, "te")
 
                         Fase = 115
                         ErBnaam = "emp93 " & Emp(93)
@@ -1686,7 +1686,7 @@ Public Class frm_07StartImport
 
                 ' Unlike in ZetInstellingenOver, this copy is not guarded, so a missing MAIL.FIX
                 ' throws into this method's Catch.
-                File.Copy(importSettings.bron & "MAIL.FIX", Pad & "MAIL.FIX", True)
+                File.Copy(importSettings.bron & "mail.fix", Pad & "mail.fix", True)
 
 
             Else
@@ -1728,10 +1728,10 @@ Public Class frm_07StartImport
         Try
             Dim KopFiles(30) As String
             Fase = 44
-            KopFiles(1) = "MASGRT.FIX"
-            KopFiles(2) = "MASGRT2.FIX"
+            KopFiles(1) = "masgrt.fix"
+            KopFiles(2) = "masgrt2.fix"
             KopFiles(3) = "LICGEG.KOP"
-            KopFiles(4) = "MASLK.FIX"
+            KopFiles(4) = "maslk.fix"
             KopFiles(5) = "SCRIPT1.KOP"
             KopFiles(6) = "SCRIPT2.KOP"
             KopFiles(7) = "SCRIPT3.KOP"
@@ -1844,7 +1844,7 @@ Public Class frm_07StartImport
             End Using
 
             Fase = 741
-            ErBnaam = Pad & "LAYOUT.KOP"
+            ErBnaam = Pad & "layout.kop"
             ' On the case-insensitive Windows file system this is the same file copied above. It
             ' is rewritten with exactly 6000 quoted lines, and entries past the end of the source
             ' become empty quoted lines.

@@ -1,5 +1,5 @@
 Imports System.IO
-Imports SelnoDor
+Imports LogiSal
 
 ''' <summary>
 ''' Formulier om een afgedrukte lijst met boekingen  op het scherm te laten zien

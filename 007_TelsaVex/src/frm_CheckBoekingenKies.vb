@@ -1,4 +1,4 @@
-Imports SelnoDor
+Imports LogiSal
 Imports System.IO
 
 ''' <summary>
@@ -461,7 +461,7 @@ Public Class frm_CheckBoekingenKies
                 GeneralFunctions.LeesEmpDex()
                 ' The employee index is sorted before the loop, so employees appear in the sorted
                 ' order of their EmpDex entries.
-                Array.Sort(GeneralFunctions.EmpDex, 0, GeneralFunctions.EmpLaatste)
+                Array.Sort(GeneralFunctions.EmpDex, 0, GeneralFunctions.EmpLaatste + 1)
 
                 For teller As Integer = 1 To GeneralFunctions.EmpLaatste
 

@@ -1,5 +1,5 @@
-Imports SelnoDor
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal
+Imports LogiSal.GeneralFunctions
 
 
 Public Class frm_CheckList

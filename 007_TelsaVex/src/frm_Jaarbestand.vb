@@ -208,19 +208,19 @@ Public Class frm_JaarBestand
                 If GeneralFunctions.WG(apIndex * 30 + 22).IndexOf("WNSWA*") <> -1 Then
                     GeneralFunctions.WG(apIndex * 30 + 23) = GeneralFunctions.AP(90).ToString
                     GeneralFunctions.WG(apIndex * 30 + 24) = GeneralFunctions.AP(95).ToString
-                ElseIf GeneralFunctions.WG(apIndex * 30 + 42).IndexOf("WNSWAO*") <> -1 Then
+                ElseIf GeneralFunctions.WG(apIndex * 30 + 22).IndexOf("WNSWAO*") <> -1 Then
                     GeneralFunctions.WG(apIndex * 30 + 23) = GeneralFunctions.AP(120).ToString
                     GeneralFunctions.WG(apIndex * 30 + 24) = GeneralFunctions.AP(125).ToString
-                ElseIf GeneralFunctions.WG(apIndex * 30 + 42).IndexOf("WNSWAODIFF*") <> -1 Then
+                ElseIf GeneralFunctions.WG(apIndex * 30 + 22).IndexOf("WNSWAODIFF*") <> -1 Then
                     GeneralFunctions.WG(apIndex * 30 + 23) = GeneralFunctions.AP(120).ToString
                     GeneralFunctions.WG(apIndex * 30 + 24) = GeneralFunctions.AP(125).ToString
-                ElseIf GeneralFunctions.WG(apIndex * 30 + 42).IndexOf("WNSWE*") <> -1 Then
+                ElseIf GeneralFunctions.WG(apIndex * 30 + 22).IndexOf("WNSWE*") <> -1 Then
                     GeneralFunctions.WG(apIndex * 30 + 23) = GeneralFunctions.AP(100).ToString
                     GeneralFunctions.WG(apIndex * 30 + 24) = GeneralFunctions.AP(105).ToString
-                ElseIf GeneralFunctions.WG(apIndex * 30 + 42).IndexOf("WNSZVW*") <> -1 Then
+                ElseIf GeneralFunctions.WG(apIndex * 30 + 22).IndexOf("WNSZVW*") <> -1 Then
                     GeneralFunctions.WG(apIndex * 30 + 23) = GeneralFunctions.AP(110).ToString
                     GeneralFunctions.WG(apIndex * 30 + 24) = GeneralFunctions.AP(115).ToString
-                ElseIf GeneralFunctions.WG(apIndex * 30 + 42).IndexOf("WNSZVWV*") <> -1 Then
+                ElseIf GeneralFunctions.WG(apIndex * 30 + 22).IndexOf("WNSZVWV*") <> -1 Then
                     GeneralFunctions.WG(apIndex * 30 + 23) = GeneralFunctions.AP(110).ToString
                     GeneralFunctions.WG(apIndex * 30 + 24) = GeneralFunctions.AP(115).ToString
                 End If

@@ -1,4 +1,4 @@
-Imports SelnoDor
+Imports LogiSal
 
 Public Class frm_MinimumLonen
     ''' <summary>

@@ -415,8 +415,8 @@ Public Class frm_Reorg
             For Each d In di
                 ' Only the last path segment is kept, e.g. "...\001" gives "001". Later phases
                 ' rebuild paths as Pad & name & "\", so Pad has to end with a backslash.
-                WGdirs(index) = d.Substring(d.LastIndexOf("\") + 1)
-                lst_Logboek.Items.Add(d.Substring(d.LastIndexOf("\") + 1))
+                WGdirs(index) = Path.GetFileName(d)
+                lst_Logboek.Items.Add(Path.GetFileName(d))
                 lst_Logboek.SelectedIndex = lst_Logboek.Items.Count - 1
                 Me.Refresh()
                 index += 1
@@ -483,7 +483,7 @@ Public Class frm_Reorg
             dirs = Directory.GetFiles(wgPad)
             For Each dr In dirs
                 Fase = 207
-                bestanden(bestandTeller) = dr.Replace(wgPad, "").ToUpper
+                bestanden(bestandTeller) = Path.GetFileName(dr).ToUpper
                 bestandTeller += 1
             Next
             Fase = 209
@@ -671,7 +671,7 @@ Public Class frm_Reorg
                 lst_Logboek.Items.Add("UW OPDRACHT: Pas de namen van de afdelingen (zie WG) indien gewenst aan.")
                 lst_Logboek.SelectedIndex = lst_Logboek.Items.Count - 1
                 Me.Refresh()
-                CreateBestandAfdelingen(ConvertToInt32(WGdirs(index)))
+                CreateBestandAfdelingen(WGdirs(index))
             End If
             Fase = 100
             bestandGRT = False
@@ -911,7 +911,7 @@ Public Class frm_Reorg
 
     End Sub
 
-    Private Sub CreateBestandAfdelingen(ByVal wgNummer As Integer)
+    Private Sub CreateBestandAfdelingen(ByVal wgNummer As String)
         Dim afdelingen(150) As String
         Dim teller As Integer
 

@@ -1,4 +1,4 @@
-Imports SelnoDor
+Imports LogiSal
 ''' <summary>
 ''' Shows the sector and risk-group list in a preview pane and sends it to the printer, to a PDF
 ''' file or to the mail tool. On Load the buttons take their colour from the stored settings, the

@@ -145,7 +145,7 @@ Module BetalenGeneral
             ' A bank line shorter than 34 characters makes Substring throw, so neither total is
             ' updated and ErPres runs.
             werkNemerGegevens.iban = bankRegel.Substring(0, 34).Trim
-            werkNemerGegevens.bic = bankRegel.Substring(34).Trim
+            werkNemerGegevens.bic = bankRegel.PadRight(45).Substring(34, 11).Trim
             If werkNemerGegevens.bic.Length > 11 Then
                 werkNemerGegevens.bic = werkNemerGegevens.bic.Substring(0, 11).Trim
             End If

@@ -708,7 +708,7 @@ Public Class frm_06BetaalSlipPeriode
                     ' Convert.ToDateTime throws on text it cannot parse, such as an unfilled mask,
                     ' and the inner Catch reports this as a missing date. The date is compared
                     ' with Now.Date, so today passes and yesterday is rejected.
-                    nullDate = Convert.ToDateTime(lgs_BetaalDatum.Text)
+                    nullDate = Convert.ToDateTime(lgs_BetaalDatum.Text, New Globalization.CultureInfo("nl-NL"))
 
                     If (nullDate < Now.Date) Then
 
@@ -1394,7 +1394,7 @@ Public Class frm_06BetaalSlipPeriode
                 ' including the last backslash. It is named "Sepa" plus the pay date with slashes
                 ' turned into dashes, so dd/mm/yyyy gives Sepadd-mm-yyyy.zip. ErBnaam holds this
                 ' path while the zip is built.
-                Dim lastPosition As Integer = printOpties.sepaBestandsNaam.LastIndexOf("\")
+                Dim lastPosition As Integer = printOpties.sepaBestandsNaam.LastIndexOf(IO.Path.DirectorySeparatorChar)
                 Dim eenSepaMap As String = printOpties.sepaBestandsNaam.Substring(0, lastPosition + 1)
                 Dim eenDatum As String = printOpties.sepaBetaalDatum.Substring(0, 2) & printOpties.sepaBetaalDatum.Substring(3, 2)
                 Dim eenZipBestandsNaam As String = "Sepa" & printOpties.sepaBetaalDatum.Replace("\", "-").Replace("/", "-") & ".zip"

@@ -441,7 +441,7 @@ Public Class frm_06Sepa
                         ' The new entry is the 45-character value followed by the original's last
                         ' 74 characters. For a 119-character entry the total length stays the
                         ' same.
-                        Emp(werkNemerIndex) = wegTeVervangen & Emp(werkNemerIndex).Substring(Emp(werkNemerIndex).Length - 74)
+                        Emp(werkNemerIndex) = wegTeVervangen & Emp(werkNemerIndex).Substring(45)
 
                         Me.lst_Bestanden.Items.Add(EmpNr & " Veld" & werkNemerIndex & " " & SB(sbIndex, 2) & " " & SB(sbIndex, 3))
                     End If

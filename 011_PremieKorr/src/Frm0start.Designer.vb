@@ -21,6 +21,7 @@ Partial Class Frm0start
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lbl_FormTitle, Me.cmd_Volgende, Me.cmd_Einde})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MaximizeBox = False
+        Me.Name = "Frm0start"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Corrigeren geboekte premies"
         Me.ResumeLayout(False)

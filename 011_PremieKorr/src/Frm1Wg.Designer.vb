@@ -36,6 +36,7 @@ Partial Class Frm1Wg
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblWg, Me.LstWg, Me.ChkEmpDeel, Me.Cmd_Vorige, Me.cmd_Volgende, Me.cmd_Einde})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MaximizeBox = False
+        Me.Name = "Frm1Wg"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Corrigeren geboekte premies"
         Me.ResumeLayout(False)

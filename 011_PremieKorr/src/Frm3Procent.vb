@@ -130,11 +130,11 @@ Public Class Frm3Procent
 
     Private Sub cmd_Volgende_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmd_Volgende.Click
         Try
-            ' Val reads only the leading number, so empty or non-numeric text becomes 0. Equality
+            ' GetalAsDouble reads a decimal comma too; empty or non-numeric text becomes 0. Equality
             ' is tested first, so 0 against 0 gets the "equal" message rather than the zero
             ' message.
-            ProcOud = Val(GProcOud.Text)
-            ProcNw = Val(GProcNw.Text)
+            ProcOud = GProcOud.GetalAsDouble
+            ProcNw = GProcNw.GetalAsDouble
             ProcOudTx = GProcOud.Text
             ProcNwTx = GProcNw.Text
 

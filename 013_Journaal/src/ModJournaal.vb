@@ -395,14 +395,12 @@ Module ModJournaal
                                 Kolom = 1
                             End If
                             If jActie = 1 Then
-                                ' The writer stores decimals with a point. The point is turned
-                                ' back into a comma before CSng, which parses using the current
-                                ' culture.
-                                Aa(Kolom, Rij, PerNr) = Aa(Kolom, Rij, PerNr) + CSng(Replace(Regels(Teller2), ".", ","))
+                                ' The writer stores decimals with a point, which Val reads in any culture.
+                                Aa(Kolom, Rij, PerNr) = Aa(Kolom, Rij, PerNr) + Val(Regels(Teller2))
                             ElseIf jActie = 2 Then
-                                Aa(Kolom, Rij, PerNr) = Aa(Kolom, Rij, PerNr) - CSng(Replace(Regels(Teller2), ".", ","))
+                                Aa(Kolom, Rij, PerNr) = Aa(Kolom, Rij, PerNr) - Val(Regels(Teller2))
                             Else
-                                Aa(Kolom, Rij, PerNr) = CSng(Replace(Regels(Teller2), ".", ","))
+                                Aa(Kolom, Rij, PerNr) = Val(Regels(Teller2))
                             End If
                             ' Every cell is rounded to 2 decimals after each add, subtract or
                             ' overwrite, so sums of many files stay at cent precision.

@@ -1,4 +1,4 @@
-Imports SelnoDor
+Imports LogiSal
 Imports SelnoDor.SelnoDorTypes
 Imports System.ComponentModel
 Imports LessClass
@@ -76,7 +76,7 @@ Partial Public Class frm_WerkNemer
                 ' including an unedited "0000" when EmpNr differs, leads to the refusal message.
                 Messbody = "Voer het werknemernummer (4 posities) in. Deze werknemer kan de salarisspecificaties niet meer inzien."
                 defaultData = "0000"
-                checkEmpNumber = InputBox(Messbody, Messkop, defaultData)
+                checkEmpNumber = Interaction.InputBox(Messbody, Messkop, defaultData)
 
                 If checkEmpNumber = EmpNr Then
 
@@ -562,7 +562,7 @@ Partial Public Class frm_WerkNemer
                 Exit Sub
             End If
             If lgs_DatumInDienst.IsEmpty = False Then
-                If lgs_DatumEindContract.ControleOpDatum(lgs_DatumInDienst.DatumAsDate, SelnoDorDateBox.CheckOpties.VoorDatum) = True Then
+                If lgs_DatumEindContract.ControleOpDatum(lgs_DatumInDienst.DatumAsDate, LogiSal.LogiSalDateBox.CheckOpties.VoorDatum) = True Then
                     MessageBox.Show("Datum eind contract moet zijn op of na datum in dienst. Vul anders 00/00/0000 in.",
                                     "Datum eind contract",
                                     MessageBoxButtons.OK, MessageBoxIcon.Asterisk)

@@ -2,8 +2,8 @@ Imports System.Math
 Imports System.IO
 Imports System.Text
 Imports System.IO.File
-Imports SelnoDor
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Groups the employee card values as strings plus three Booleans; as a Structure, assigning it

@@ -639,7 +639,7 @@ Public Class frm_PrintWerknemer
         Try
             GeneralFunctions.Fase = 0                                               'tijdelijke fase
             GeneralFunctions.ErBnaam = ""                                           'naam te printen bestand => bestandsprint
-            response = InputBox("Leg het papier van uw keuze in de printer en kies hieronder: " & Environment.NewLine & "1 = Op blanco papier" & Environment.NewLine & "2 = Invullen op Gakformulier MSV" & Environment.NewLine & "3 = Invullen op Pienformulier melding arbeidsverhouding", "LogiSal", "1")
+            response = Interaction.InputBox("Leg het papier van uw keuze in de printer en kies hieronder: " & Environment.NewLine & "1 = Op blanco papier" & Environment.NewLine & "2 = Invullen op Gakformulier MSV" & Environment.NewLine & "3 = Invullen op Pienformulier melding arbeidsverhouding", "LogiSal", "1")
 
             ' Only "1", "2" or "3" add content. Cancel makes InputBox return an empty string, and
             ' any other answer also matches no case, so in both situations the document stays

@@ -1,4 +1,4 @@
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 Imports SelnoDor.IniFile
 Imports SelnoDor.SelnoDorKeuzeData
 Imports SelnoDor.Classes

@@ -1,4 +1,4 @@
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 Imports System.Math
 
 Partial Public Class frm_WerkNemer
@@ -105,7 +105,7 @@ Partial Public Class frm_WerkNemer
             Fase = 20
             ' The notes file uses "te" where the employee file uses "EM", for example Pad &
             ' "12\12te5.dat". ErBnaam holds this path while the rich text box loads it.
-            ErBnaam = Pad & WgNr & "\" & WgNr & "te" & EmpNr & ".dat"
+            ErBnaam = Pad & WgNr & "\" & WgNr & "TE" & EmpNr & ".dat"
             rtb_Notities.LoadFile(ErBnaam)
             LeesReserveringen(WgNr)
 
@@ -488,7 +488,7 @@ Partial Public Class frm_WerkNemer
             ' first 25 characters without spaces then replace edmAchterNaam, and its last 25
             ' characters without spaces replace edmVoorvoegsel.
             If str.Length <> 0 Then
-                If str.Length < 26 Then str = AddCharToString(str, " ", 26, StartPosition.Start, 0)
+                If str.Length < 26 Then str = AddCharToString(str, " ", 26, LogiSal.GeneralFunctions.StartPosition.Start, 0)
                 edmAchterNaam = DeleteChar(str.Substring(0, 25), " ", True)
                 edmVoorvoegsel = DeleteChar(str.Substring(str.Length - 25), " ", True)
             End If

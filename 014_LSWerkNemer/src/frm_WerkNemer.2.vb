@@ -1,7 +1,7 @@
 Imports System.Math
 Imports SelnoDorDataClasses
 Imports SelnoDorClasses
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 Imports SelnoDor.GeneralFunctionsSettings
 Imports C1.C1Excel
 

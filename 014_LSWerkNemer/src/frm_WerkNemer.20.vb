@@ -1,5 +1,5 @@
 Imports LessClass.Helpers
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 Partial Public Class frm_WerkNemer
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,5 @@
 Imports System.Windows.Forms
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 Imports LS_WerkNemer.WerknemerGeneral
 
 Partial Public Class frm_WerkNemer

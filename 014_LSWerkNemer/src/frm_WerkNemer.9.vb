@@ -174,7 +174,7 @@ Partial Public Class frm_WerkNemer
             Fase = 52
             ' Pad is joined with no separator added; with WgNr "12" and EmpNr "0034" the file is
             ' Pad & "12\12te0034.dat".
-            ErBnaam = Pad & WgNr & "\" & WgNr & "te" & EmpNr & ".dat"
+            ErBnaam = Pad & WgNr & "\" & WgNr & "TE" & EmpNr & ".dat"
             ' The single-argument SaveFile writes the text box content in RTF format.
             rtb_Notities.SaveFile(ErBnaam)
         Catch ex As Exception

@@ -386,7 +386,7 @@ Partial Public Class frm_WerkNemer
             Fase = 0
             ' The path is kept in ErBnaam, so it is still there if ErPres is reached. File.Exists
             ' returns False instead of throwing on a missing or malformed path.
-            ErBnaam = Pad & WgNr & "\" & WgNr & "sl" & EmpNr & ".dat"
+            ErBnaam = Pad & WgNr & "\" & WgNr & "SL" & EmpNr & ".dat"
             Return File.Exists(ErBnaam)
         Catch ex As Exception
             ErModule = "Emp-frm_Werknemer-SlipCheck"

@@ -14,8 +14,8 @@ Public Class FrmKeuze
     ''' </summary>
     Dim Vraag As Boolean            'Vraag tegemoet herstel
     ''' <summary>
-    ''' Read only in KiesSlip, where it decides whether the "no slips" message box appears when the
-    ''' end marker is met.
+    ''' Never set, so no longer read: KiesSlip shows the "no slips" message box only when the first
+    ''' booking read is the end marker.
     ''' </summary>
     Dim was88 As Boolean
 #Region "ff"
@@ -154,7 +154,7 @@ Public Class FrmKeuze
                 ' count in advance.
                 If SL(1, 1) = "LEEG" Then
                     BoeknEind = True
-                    If Not was88 Then
+                    If LKteller = 1 Then
                         MessageBox.Show("Geen slips voor deze werknemer")
 
                     End If

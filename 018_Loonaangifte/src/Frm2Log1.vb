@@ -1,5 +1,5 @@
-Imports SelnoDor
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal
+Imports LogiSal.GeneralFunctions
 Imports SelnoDor.PublicClass
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

@@ -1,4 +1,4 @@
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 Partial Public Class Frm5Log3
     Inherits System.Windows.Forms.Form
 

@@ -1,5 +1,5 @@
-Imports SelnoDor
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal
+Imports LogiSal.GeneralFunctions
 
 Partial Public Class Frm5Log3
     Dim Act2Gedaan As Boolean               'Geeft aan of actie 2 == T1009 verworking is uitgevoerd

@@ -112,7 +112,7 @@ Partial Public Class Frm6PrLA
                 MessBody = "Geef betaaldatum (DD-MM-JJJJ) "
                 MessKop = "Sepa"
                 InpBoxDefault = SepaBetaalDd
-                InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
+                InpBoxAntw = Interaction.InputBox(MessBody, MessKop, InpBoxDefault)
                 If InpBoxAntw = "" Then
                     Exit Sub
                 Else

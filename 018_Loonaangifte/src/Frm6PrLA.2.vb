@@ -1,6 +1,6 @@
 Option Explicit On
 
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 Partial Public Class Frm6PrLA
     Inherits System.Windows.Forms.Form
@@ -15,7 +15,7 @@ Partial Public Class Frm6PrLA
         Try
             ' The window position is saved first, so the next GetReportPosition call in
             ' FrmPrLA_Load reopens the preview in the same place.
-            SelnoDor.GeneralFunctions.SetReportPosition(Me)
+            LogiSal.GeneralFunctions.SetReportPosition(Me)
 
             ''en heel nieuw - kan het in september 2010 nog mis gaan?
             If CumulatiefLA = False Then
@@ -63,7 +63,7 @@ Partial Public Class Frm6PrLA
 
         Catch ex As Exception
             ErModule = "LA(dn) - FrmPrLa - FormClosed"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErPres()
         End Try
 
     End Sub
@@ -75,8 +75,8 @@ Partial Public Class Frm6PrLA
 
 
         Try
-            SelnoDor.GeneralFunctions.Fase = 0
-            SelnoDor.GeneralFunctions.ErBnaam = ""
+            LogiSal.GeneralFunctions.Fase = 0
+            LogiSal.GeneralFunctions.ErBnaam = ""
 
             ' With Enter turned into Tab, pressing Enter on a field moves focus forward the way
             ' Tab does.
@@ -115,7 +115,7 @@ Partial Public Class Frm6PrLA
             End If
         Catch ex As Exception
             ErModule = "LA(dn) - Frm6PrLA - Frm_KeyDown"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErPres()
         End Try
 
 
@@ -171,7 +171,7 @@ Partial Public Class Frm6PrLA
 
             ReportFunctions.SetPreviewControlButtons(Prev)
 
-            SelnoDor.GeneralFunctions.GetReportPosition(Me) ''vorige keer afgesloten positie ophalen in mol. variabelen
+            LogiSal.GeneralFunctions.GetReportPosition(Me) ''vorige keer afgesloten positie ophalen in mol. variabelen
 
             reportItems = ReportFunctions.GetReportDefaultItems()
 
@@ -420,7 +420,7 @@ Partial Public Class Frm6PrLA
 
         Catch ex As Exception
             ErModule = "LA(dn) - FrmPrLa - FormLoad"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErPres()
         End Try
 
     End Sub
@@ -432,7 +432,7 @@ Partial Public Class Frm6PrLA
 
         Catch ex As Exception
             ErModule = "LA(dn) - FrmPrLa - FormActivated"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErPres()
         End Try
 
     End Sub
@@ -448,7 +448,7 @@ Partial Public Class Frm6PrLA
 
         Catch ex As Exception
             ErModule = "LA(dn) - FrmPrLa - FrmPrLA_Resize"
-            SelnoDor.GeneralFunctions.ErPres()
+            LogiSal.GeneralFunctions.ErPres()
         End Try
 
     End Sub

@@ -427,7 +427,7 @@ Partial Public Class Frm6PrLA
                     End If
                 Else
                     ' ---------- Vraagbox ----------------------------------------------
-                    Dim WwBox As New frm_PdfWachtwoord
+                    Dim WwBox As New LogiSal.frm_PdfWachtwoord
 
                     LogiSal.GeneralFunctions.Fase = 12
                     WwBox.txtWw.Text = LogiSal.GeneralFunctions.WG(39).Trim
@@ -551,7 +551,7 @@ Partial Public Class Frm6PrLA
                 End If
             Else
                 ' ---------- Vraagbox ----------------------------------------------
-                Dim WwBox As New frm_PdfWachtwoord
+                Dim WwBox As New LogiSal.frm_PdfWachtwoord
 
                 LogiSal.GeneralFunctions.Fase = 12
                 WwBox.txtWw.Text = LogiSal.GeneralFunctions.WG(39).Trim

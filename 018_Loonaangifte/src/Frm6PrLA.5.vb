@@ -43,33 +43,33 @@ Partial Public Class Frm6PrLA
                 ' Z3 is the matching Ber line. The value is cut from it between positions P1 and
                 ' P2, parsed with Val and printed with no decimals and no digit grouping, so
                 ' 1234.6 prints as "1235".
-                Tabel(1, 0) = FormatNumber(Val(Mid(Ber.Item(Z3), P1, P2 - P1)), 0, False, False, False, 0)
+                Tabel(1, 0) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 0, False, False, False, 0)
                 ' The unrounded parsed value is stored, not the printed text.
-                If JeBentInPrintCorr = False Then WgIngLbPh = Val(Mid(Ber.Item(Z3), P1, P2 - P1))
+                If JeBentInPrintCorr = False Then WgIngLbPh = Val(Mid(Ber(Z3), P1, P2 - P1))
             Else
                 Tabel(1, 0) = "0"
             End If
 
             Z3 = ZoekInX("<PrWAOAof>", Z1, Z2)
             If Z3 > 0 Then
-                Tabel(1, 1) = FormatNumber(Val(Mid(Ber.Item(Z3), P1, P2 - P1)), 0, False, False, False, 0)
-                If JeBentInPrintCorr = False Then WgPrWaoAof = Val(Mid(Ber.Item(Z3), P1, P2 - P1))
+                Tabel(1, 1) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 0, False, False, False, 0)
+                If JeBentInPrintCorr = False Then WgPrWaoAof = Val(Mid(Ber(Z3), P1, P2 - P1))
             Else
                 Tabel(1, 1) = "0"
             End If
 
             Z3 = ZoekInX("<TotPrGediffWhk>", Z1, Z2)
             If Z3 > 0 Then
-                Tabel(1, 2) = FormatNumber(Val(Mid(Ber.Item(Z3), P1, P2 - P1)), 0, False, False, False, 0)
-                If JeBentInPrintCorr = False Then WgPrWgaWhk = Val(Mid(Ber.Item(Z3), P1, P2 - P1))
+                Tabel(1, 2) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 0, False, False, False, 0)
+                If JeBentInPrintCorr = False Then WgPrWgaWhk = Val(Mid(Ber(Z3), P1, P2 - P1))
             Else
                 Tabel(1, 2) = "0"
             End If
 
             Z3 = ZoekInX("<PrAWF>", Z1, Z2)
             If Z3 > 0 Then
-                Tabel(1, 3) = FormatNumber(Val(Mid(Ber.Item(Z3), P1, P2 - P1)), 0, False, False, False, 0)
-                If JeBentInPrintCorr = False Then WgPrAwf = Val(Mid(Ber.Item(Z3), P1, P2 - P1))
+                Tabel(1, 3) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 0, False, False, False, 0)
+                If JeBentInPrintCorr = False Then WgPrAwf = Val(Mid(Ber(Z3), P1, P2 - P1))
             Else
                 Tabel(1, 3) = "0"
             End If
@@ -80,7 +80,7 @@ Partial Public Class Frm6PrLA
             Do
                 Z3 = ZoekInX("<PrWgf>", i, Z2)
                 If Z3 > 0 Then
-                    Getal += Val(Mid(Ber.Item(Z3), P1, P2 - P1))
+                    Getal += Val(Mid(Ber(Z3), P1, P2 - P1))
                 End If
                 i = Z3 + 1
             Loop Until Z3 = 0
@@ -96,7 +96,7 @@ Partial Public Class Frm6PrLA
                 Z3 = ZoekInX("<PrUFO>", Z1, Z2)
                 If Z3 > 0 Then
                     Tabel(0, 4) = "PrUFO"
-                    Tabel(1, 4) = FormatNumber(Val(Mid(Ber.Item(Z3), P1, P2 - P1)), 0, False, False, False, 0)
+                    Tabel(1, 4) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 0, False, False, False, 0)
                 Else
                     Tabel(1, 4) = "0"
                 End If
@@ -105,16 +105,16 @@ Partial Public Class Frm6PrLA
             Fase = 79
             Z3 = ZoekInX("<TotWghZvw>", Z1, Z2)
             If Z3 > 0 Then
-                Tabel(1, 5) = FormatNumber(Val(Mid(Ber.Item(Z3), P1, P2 - P1)), 0, False, False, False, 0)
-                If JeBentInPrintCorr = False Then WgWghZvw = Val(Mid(Ber.Item(Z3), P1, P2 - P1))
+                Tabel(1, 5) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 0, False, False, False, 0)
+                If JeBentInPrintCorr = False Then WgWghZvw = Val(Mid(Ber(Z3), P1, P2 - P1))
             Else
                 Tabel(1, 5) = "0"
             End If
             Fase = 80
             Z3 = ZoekInX("<IngBijdrZvw>", Z1, Z2)
             If Z3 > 0 Then
-                Tabel(1, 6) = FormatNumber(Val(Mid(Ber.Item(Z3), P1, P2 - P1)), 0, False, False, False, 0)
-                If JeBentInPrintCorr = False Then WgBijdrZvw = Val(Mid(Ber.Item(Z3), P1, P2 - P1))
+                Tabel(1, 6) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 0, False, False, False, 0)
+                If JeBentInPrintCorr = False Then WgBijdrZvw = Val(Mid(Ber(Z3), P1, P2 - P1))
             Else
                 Tabel(1, 6) = "0"
             End If
@@ -124,7 +124,7 @@ Partial Public Class Frm6PrLA
             ' This value is not stored in any Wg total.
             Z3 = ZoekInX("<TotTeBet>", Z1, Z2)
             If Z3 > 0 Then
-                Tabel(1, 7) = FormatNumber(Val(Mid(Ber.Item(Z3), P1, P2 - P1)), 0, False, False, False, 0)
+                Tabel(1, 7) = FormatNumber(Val(Mid(Ber(Z3), P1, P2 - P1)), 0, False, False, False, 0)
             End If
 
             With TabCumla

@@ -1,5 +1,5 @@
 Imports System.IO
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 Imports System.Windows.Forms
 
 Partial Public Class Frm6PrLA

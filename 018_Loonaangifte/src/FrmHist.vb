@@ -1,5 +1,5 @@
 Imports System.IO
-Imports SelnoDor.GeneralFunctions
+Imports LogiSal.GeneralFunctions
 
 ''' <summary>
 ''' Lists the employer's stored wage tax returns, one row for each entry of XLHs from 1 to

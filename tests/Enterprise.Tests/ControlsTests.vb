@@ -49,7 +49,7 @@ Public Class ControlsTests
         Beantwoord.Clear()
         MetAntwoord(Sub() Verlaat(uitDienst))
         Assert.True(uitDienst.IsEmpty)
-        Assert.Single(Beantwoord)
+        Assert.Contains(Beantwoord, Function(t) t.Contains("bestaat niet"))
 
         Dim dagMaand As New LogiSalDateBox With {.Mask = "00/00"}
         dagMaand.AddValue(inDienst.DatumAsDagMaand)
@@ -76,7 +76,7 @@ Public Class ControlsTests
         Assert.Empty(Beantwoord)
         bsn.AddValue("123456789")
         MetAntwoord(Sub() Verlaat(bsn))
-        Assert.Single(Beantwoord)
+        Assert.Contains(Beantwoord, Function(t) t.Contains("elfproef"))
     End Sub
 
     <Fact>
@@ -84,15 +84,19 @@ Public Class ControlsTests
         Dim map As String = NieuwePad()
         File.WriteAllLines(map & "dexwg.kop", {"""002 Zeeman""", """001 Bakker""", """010 Aarts"""})
         Dim lijst As New objListWerkGever
-        Dim werkGevers As List(Of objListWerkGever) = lijst.ReadFile(instellingen, gebruiker, "")
+        Dim werkGevers, gefilterd, eigen As List(Of objListWerkGever)
+        MetAntwoord(Sub()
+                        werkGevers = lijst.ReadFile(instellingen, gebruiker, "")
+                        gefilterd = lijst.ReadFile(instellingen, gebruiker, "ak")
+                        instellingen.multiUser = "199959"
+                        gebruiker.alleenToegangTot = "002"
+                        eigen = lijst.ReadFile(instellingen, gebruiker, "")
+                    End Sub)
         lijst.Sorteer(werkGevers, True)
         Assert.Equal({"001", "002", "010"}, werkGevers.Select(Function(w) w.nummer))
         lijst.Sorteer(werkGevers, False)
         Assert.Equal({"Aarts", "Bakker", "Zeeman"}, werkGevers.Select(Function(w) w.naam))
-        Assert.Equal("Bakker", lijst.ReadFile(instellingen, gebruiker, "ak").Single.naam)
-
-        instellingen.multiUser = "199959"
-        gebruiker.alleenToegangTot = "002"
-        Assert.Equal("Zeeman", lijst.ReadFile(instellingen, gebruiker, "").Single.naam)
+        Assert.Equal("Bakker", gefilterd.Single.naam)
+        Assert.Equal("Zeeman", eigen.Single.naam)
     End Sub
 End Class

@@ -17,6 +17,7 @@ Public Module TestHelpers
         instellingen = New objInstellingen With {.boekJaar = "2026", .opties = "11111111", .werkGeverVolgorde = "0", .werkNemerVolgorde = "0"}
         gebruiker = New objUser
         StarterAlGedaan = True
+        OntslagenWgMeenemen = True
         Return map
     End Function
 

@@ -21,6 +21,10 @@ Public Class LogiSalScripts
         cbo_Script.Items.AddRange({"Script 1", "Script 2", "Script 3", "Script 4", "Script 5"})
         AddHandler cbo_Script.SelectedIndexChanged, AddressOf LeesScript
         AddHandler cmd_Opslaan.Click, AddressOf SchrijfScript
+        ' The hosting form handles the control's KeyDown (Enter as Tab, F1 help): pass the keys of its fields on.
+        For Each veld As Control In Controls
+            AddHandler veld.KeyDown, Sub(s, e) OnKeyDown(e)
+        Next
     End Sub
 
     Private Function ScriptBestand() As String

@@ -1,0 +1,194 @@
+Imports System.Reflection
+Imports FendeFen
+
+''' <summary>
+''' Betalen (010) via zijn eigen vensters: werkgever kiezen, de betaalstaat (scherm, print, pdf en mail), het
+''' Sepa-bestand met zip en de IBAN-conversie van alle werkgevers.
+''' </summary>
+Public Class FendeFenTests
+    Private Const Vlag As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+
+    Private Shared Function Veld(Of T As Control)(frm As Form, naam As String) As T
+        Return CType(frm.Controls.Find(naam, True)(0), T)
+    End Function
+
+    ''' <summary>Een bankregel zoals 014 hem schrijft: IBAN 34, BIC 11, omschrijving 31, vlag, naam 20, plaats 22, looncode.</summary>
+    Private Shared Function Slot(iban As String, Optional bic As String = "", Optional oms As String = "", Optional naam As String = "", Optional plaats As String = "", Optional code As String = "000") As String
+        Return iban.PadRight(34) & bic.PadRight(11) & oms.PadRight(31) & "0" & naam.PadRight(20) & plaats.PadRight(22) & code
+    End Function
+
+    ''' <summary>Schrijft aantal regels in Pad; regel n krijgt waarden(n), de andere zijn leeg.</summary>
+    Private Shared Sub Schrijf(bestand As String, aantal As Integer, waarden As Dictionary(Of Integer, String))
+        File.WriteAllLines(Pad.TrimEnd("\"c) & "/" & bestand, Enumerable.Range(1, aantal).Select(Function(n) If(waarden.ContainsKey(n), waarden(n), "")))
+    End Sub
+
+    Private Shared Sub Werknemer(bestand As String, naam As String, plaats As String, netto1 As String, Optional netto2 As String = "")
+        Schrijf(bestand, 211, New Dictionary(Of Integer, String) From {{1, naam}, {2, "P."}, {6, plaats}, {9, "123456782"},
+                {12, Slot("")}, {16, netto1}, {21, Slot("")}, {27, If(netto2 = "", Slot(""), netto2)}, {29, Slot("")}, {50, Slot("")}})
+    End Sub
+
+    ''' <summary>Een boeking: kopregel, netto in rij 3, regels vanaf rij 20.</summary>
+    Private Shared Function Boeking(per As String, datum As String, gemaakt As String, afd As String, netto As String, ParamArray regels() As String) As String()
+        Return {"STARTSLIP;" & per & ";" & datum & ";" & gemaakt & ";" & afd, ";", ";;;;" & netto}.Concat(Enumerable.Repeat(";", 16)).Concat(regels).Concat({"EINDESLIP"}).ToArray
+    End Function
+
+    ''' <summary>
+    ''' Werkgever 001 (bouw, sector 003) met twee werknemers in periode 1: 0001 netto, een tweede rekening (looncode
+    ''' 150), een TSF-reservering en een BOR-regel; 0002 netto in afdeling 2 en nog een boeking in periode 2.
+    ''' Werkgever 002 heeft nog oude rekeningnummers.
+    ''' </summary>
+    Private Shared Function Opzet(Optional wachtwoord As String = "") As String
+        Dim map = NieuwePad()
+        quitingApplication = False
+        gebruiker.loginNaam = "jan"
+        instellingen.KnoppenHoofdmenu = "/KNO4194304/"
+        File.WriteAllLines(map & "dexwg.kop", {"001 Bouwbedrijf", "002 Schilder"})
+        Directory.CreateDirectory(map & "001") : Directory.CreateDirectory(map & "002")
+        Schrijf("001/001wg.dat", 950, New Dictionary(Of Integer, String) From {{1, "Bouwbedrijf"}, {10, "wg@example.nl"},
+                {11, Slot("NL91ABNA0417164300", "ABNANL2A").Substring(0, 45)}, {13, "CORD123456789"}, {16, "0"}, {27, "1"},
+                {28, "31/01/2026"}, {36, map}, {39, wachtwoord}, {40, New String("0"c, 39) & If(wachtwoord = "", "0", "1")}, {47, "Salaris"}, {78, "SRCODE=00301"}})
+        File.WriteAllLines(map & "001/001emdex.dat", {"0001 Jansen", "0002 Pietersen"})
+        Werknemer("001/001EM0001.dat", "Jansen", "Utrecht", Slot("NL20INGB0001234567"),
+                  Slot("NL44RABO0123456789", "RABONL2U", "Spaarrekening", "Vakantiespaarfonds N", "Amersfoort Vathorst Z", "150"))
+        Werknemer("001/001EM0002.dat", "Pietersen", "Zeist", Slot("NL02ABNA0123456789", "", "Netto salaris januari 2026 wk5X"))
+        File.WriteAllLines(map & "001/001SL0001.dat", Boeking("1", "31/01/2026", "31/01/26 10:15", "0", "2500.00", "101;160;3200.00;;Uurloon",
+                           "150;;-150.00;;NETTO2    Spaarloon", "160;;80.00;6.0000;TSFRESERV0951", "170;;45.00;;BOR"))
+        File.WriteAllLines(map & "001/001SL0002.dat", Boeking("1", "31/01/2026", "31/01/26 10:20", "2", "1800.00").Concat(
+                           Boeking("2", "28/02/2026", "28/02/26 09:00", "0", "1900.00")))
+        File.WriteAllLines(map & "001/001lk.dat", Enumerable.Range(0, 100).Select(Function(i) i & ";" & If(i = 60, "Uitbetaling TSF", If(i = 70, "Bouw BOR", "")) &
+                           ";01;0000000000NNNNNNNNNNNNNNNRR" & If(i = 70, "S", "N") & "NR0;1;50;1.0000;"))
+        Schrijf("001/001reser.dat", 270, New Dictionary(Of Integer, String) From {{1, "J"}, {2, "Tijdspaarfonds"}, {24, "NL10ABNA0437614328"}, {26, "ABNANL2A"}})
+        Schrijf("002/002wg.dat", 950, New Dictionary(Of Integer, String) From {{1, "Schilder"}, {11, "0417164300"}, {40, New String("0"c, 40)}})
+        File.WriteAllLines(map & "002/002emdex.dat", {"0001 De Vries"})
+        Werknemer("002/002EM0001.dat", "De Vries", "Gouda", Slot("123456789", "", "Netto loon"), Slot("987654321", "", "Sparen", "", "", "150"))
+        Schrijf("002/002reser.dat", 270, New Dictionary(Of Integer, String) From {{24, "0555666777"}})
+        Beantwoord.Clear()
+        Return map
+    End Function
+
+    ''' <summary>Start zoals het programma, kiest werkgever 001 en geeft het scherm van de betaalstaat.</summary>
+    Private Shared Function Betaalstaat() As Form
+        Dim frm As New frm_06WerkgeverKies
+        frm.Show()
+        Veld(Of Button)(frm, "cmd_Betaalstaat").PerformClick()
+        Return Application.OpenForms("frm_06BetaalSlipPeriode")
+    End Function
+
+    ''' <summary>Maakt de betaalstaat met de gegeven opties; daarna krijgt het printscherm. Geeft de gegevens van de staat.</summary>
+    Private Shared Function Staat(opties As Action(Of Form), Optional daarna As Action(Of Form) = Nothing, Optional antwoord As DialogResult = DialogResult.OK) As objBetalenPrintGegevens
+        Dim gegevens As objBetalenPrintGegevens = Nothing
+        MetAntwoord(Sub()
+                        Dim frm = Betaalstaat()
+                        opties(frm)
+                        Veld(Of Button)(frm, "cmd_Ok").PerformClick()
+                        Dim print = Application.OpenForms("frm_06PrintKasStaat")
+                        If print Is Nothing Then Exit Sub
+                        gegevens = CType(print.GetType.GetField("kasStaatGegevens", Vlag).GetValue(print), objBetalenPrintGegevens)
+                        daarna?.Invoke(print)
+                    End Sub, antwoord)
+        Return gegevens
+    End Function
+
+    ''' <summary>Drukt in elk bestandsvenster dat opengaat op Save of Open (vaker dan MetAntwoord, dat zou annuleren).</summary>
+    Private Shared Sub BestandKiezen()
+        Dim timer As New Timer With {.Interval = 10}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) v.Modal).ToList
+                                       Knoppen(f).FirstOrDefault(Function(b) b.Text = "Save" OrElse b.Text = "Open")?.PerformClick()
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
+    Private Shared Function Knoppen(c As Control) As IEnumerable(Of Button)
+        Return c.Controls.OfType(Of Button).Concat(c.Controls.Cast(Of Control).SelectMany(Function(k) Knoppen(k)))
+    End Function
+
+    Private Shared Function Regels(g As objBetalenPrintGegevens) As String()
+        Return g.listKasstaatGegevens.Select(Function(r) r.nummer & " " & r.naam & " " & r.iban & " " & r.bedrag).ToArray
+    End Function
+
+    ''' <summary>De tekst van de pdf die na start in ~/PDF kwam en tekst bevat, of "".</summary>
+    Private Shared Function Geprint(start As Date, tekst As String) As String
+        Dim pdfMap = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        For i = 1 To 60
+            Threading.Thread.Sleep(500)
+            For Each pdf In If(Directory.Exists(pdfMap), Directory.GetFiles(pdfMap, "*.pdf"), {}).Where(Function(f) File.GetLastWriteTime(f) > start)
+                Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Dim t = p.StandardOutput.ReadToEnd
+                p.WaitForExit()
+                If t.Contains(tekst) Then Return t
+            Next
+        Next
+        Return ""
+    End Function
+
+    <Fact>
+    Public Sub WerkgeverKiezenOpentDeBetaalstaat()
+        Opzet()
+        Dim titel = "", kiesZichtbaar = True
+        MetAntwoord(Sub()
+                        titel = Betaalstaat().Text
+                        kiesZichtbaar = Application.OpenForms("frm_06WerkgeverKies").Visible
+                    End Sub)
+        Assert.Equal("Betaalstaat 001 Bouwbedrijf", titel)
+        Assert.False(kiesZichtbaar)
+        Assert.Equal("003", SectorID)
+        Assert.Equal("Uitbetaling TSF", LK(2, 60))
+        Assert.Equal(2, WGDexlaatste)
+    End Sub
+
+    <Fact>
+    Public Sub BetaalstaatMetFondsenOpSchermEnGeprint()
+        Opzet()
+        Dim start = Date.Now.AddSeconds(-1)
+        Dim g = Staat(Sub(frm) Veld(Of CheckBox)(frm, "chk_TsfEnVakgFonds").Checked = True,
+                      Sub(print) Veld(Of Button)(print, "cmd_Print").PerformClick())
+        Assert.Equal({"0001 Jansen P. NL20INGB0001234567 2500.00", "0001 Vakantiespaarfonds N NL44RABO0123456789 150.00",
+                      "0001 St.Tijdspaarfonds NL10ABNA0437614328 80.00", "0001 St.Tijdspaarfonds NL10ABNA0437614328 45.00",
+                      "0002 Pietersen P. NL02ABNA0123456789 1800.00"}, Regels(g))
+        Assert.Equal("Amersfoort Vathorst Z", g.listKasstaatGegevens(1).woonPlaats)
+        Assert.Equal("Netto salaris januari 2026 wk5X", g.listKasstaatGegevens(4).omschrijving)
+        Assert.Equal(4575.0, g.nettoTotaal)
+        Assert.Equal(4575.0, g.totaalPerBank)
+        Assert.Contains("Vakantiespaarfonds N", Geprint(start, "Bouwbedrijf"))
+    End Sub
+
+    <Fact>
+    Public Sub BetaalstaatAlsPdfMetWachtwoordGemaild()
+        Dim map = Opzet("geheim")
+        File.WriteAllText(map & "LogiMail.exe", "#!/bin/sh" & vbLf & "echo ""$@"" > ""$(dirname ""$0"")/gestart""" & vbLf)
+        Process.Start("chmod", "+x " & map & "LogiMail.exe").WaitForExit()
+        Staat(Sub(frm)
+              End Sub, Sub(print) Veld(Of Button)(print, "cmd_Email").PerformClick())
+        Assert.Contains("/Encrypt", File.ReadAllText(map & "001/LMail001Betalen.pdf"))
+        Assert.Equal({"wg@example.nl", "Betaalstaat/bestand", "Bijgaand uw Betaalstaat/bestand", Pad & "001\LMail001Betalen.pdf"}, File.ReadAllLines(map & "emeeljan.txt"))
+        For i = 1 To 20
+            If Not File.Exists(map & "gestart") Then Threading.Thread.Sleep(200)
+        Next
+        Assert.Equal("jan", File.ReadAllText(map & "gestart").Trim)
+    End Sub
+
+    <Fact>
+    Public Sub SepaBestandKloptMetDeRegelsEnWordtGezipt()
+        Dim map = Opzet("geheim")
+        Dim g = Staat(Sub(frm)
+                          BestandKiezen()
+                          Veld(Of CheckBox)(frm, "chk_TsfEnVakgFonds").Checked = True
+                          Veld(Of CheckBox)(frm, "chk_SepaBestand").Checked = True
+                          Veld(Of LogiSalDateBox)(frm, "lgs_BetaalDatum").AddValue(Date.Today.AddDays(1))
+                      End Sub)
+        File.WriteAllText("/tmp/w010/debug.txt", String.Join("|", Beantwoord) & vbLf & String.Join(vbLf, Directory.GetFiles(map)))
+        Dim xml = File.ReadAllText(Directory.GetFiles(map, "SEPA*.XML").Single)
+        Dim bedragen = Text.RegularExpressions.Regex.Matches(xml, "<InstdAmt Ccy=""EUR"">([0-9.]+)<").Cast(Of Text.RegularExpressions.Match).Select(Function(m) Val(m.Groups(1).Value))
+        Assert.Equal(5, bedragen.Count)
+        Assert.Contains("<CtrlSum>" & bedragen.Sum.ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "</CtrlSum>", xml)
+        Assert.Contains("<NbOfTxs>5</NbOfTxs>", xml)
+        Assert.Contains("<ReqdExctnDt>" & Date.Today.AddDays(1).ToString("yyyy-MM-dd") & "</ReqdExctnDt>", xml)
+        Assert.Equal({"ABNANL2A", "INGBNL2A", "RABONL2U", "ABNANL2A", "ABNANL2A", "ABNANL2A"},
+                     Text.RegularExpressions.Regex.Matches(xml, "<BIC>(.*?)</BIC>").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value))
+        Assert.Equal(5, g.aantalPostenSepa)
+        Dim zip = File.ReadAllBytes(Directory.GetFiles(map, "Sepa*.zip").Single)
+        Assert.Equal(1, zip(6) And 1)
+    End Sub
+End Class
