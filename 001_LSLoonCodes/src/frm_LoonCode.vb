@@ -1067,11 +1067,11 @@ Public Class frm_LoonCode
             If File.Exists(ErBnaam) Then
                 Using reader As StreamReader = New StreamReader(ErBnaam)
                     ' Only the first line is checked. After the quotes are removed, a comma at
-                    ' index 2 marks the old format; for example "05","Salaris" becomes 05,Salaris.
+                    ' index 1 or 2 marks the old format; for example "05","Salaris" becomes 05,Salaris.
                     ' An empty file gives no line, and the resulting error goes to the Catch
                     ' block.
                     Dim line As String = reader.ReadLine.Replace("""", "")
-                    If line.Substring(2, 1) = "," Then comma = True
+                    If line.Substring(1, 1) = "," Or line.Substring(2, 1) = "," Then comma = True
                 End Using
             End If
             ' maslk.fix is converted only when the employer's file is in the old format. In both

@@ -52,7 +52,7 @@ Public Class frm_04ControleWerkGevers
                 'dan even alle gebruikers selecteren.
                 'dit is het geval van een boekhouder die met sommige programma's een AdmUsr per administratie heeft
                 SelecteerAlleGebruikers(listAdministraties)
-            Else
+            End If
                 'afvangen gelijke namen
                 For Each adm In listAdministraties
                     ' Only administrations the user ticked in the previous step are sorted, so
@@ -64,6 +64,7 @@ Public Class frm_04ControleWerkGevers
                             ' most once.
                             If adm.nummer = folders(i) Then
                                 adm.geweigerd = True
+                                adm.userSelected = False
                                 lst_AdministratiesGeweigerd.Items.Add(adm.nummer & " " & adm.naam)
                                 ' werkzaam records that a match was found, so the accepted branch
                                 ' below is skipped for this administration.
@@ -84,7 +85,6 @@ Public Class frm_04ControleWerkGevers
                         werkzaam = False
                     End If
                 Next
-            End If
             ' In the one-folder branch neither list is filled, so that case always shows the "all
             ' can be imported" text.
             If lst_AdministratiesGeweigerd.Items.Count > 0 Then

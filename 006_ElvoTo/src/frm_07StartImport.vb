@@ -186,7 +186,6 @@ Public Class frm_07StartImport
                     ' in Oude, before the employee step that runs for both kinds.
                     If administratie.nieuw Or administratie.nieuwNummer <> Nothing Then
                         WerkGeverImportActions(administratie)
-                        WkrImportActions(administratie)
 
 
                     Else
@@ -201,6 +200,7 @@ Public Class frm_07StartImport
                     ErBnaam = "werknemerimportactions"
                     WerkNemerImportActions(administratie)
                     ErBnaam = "uit werknemerimportactions"
+                    If administratie.nieuw Or administratie.nieuwNummer <> Nothing Then WkrImportActions(administratie)
 
                 End If
             Next
@@ -667,14 +667,14 @@ Public Class frm_07StartImport
                     If Val(lvp6(LvpNummer, 5)) <= 0 Then
                         ZvwWg = "00000000000000000000"
                     Else
-                        ZvwWg = ZvwWg & AddCharToString(lvp6(LvpNummer, 5), "0", 10, GeneralFunctions.StartPosition.Right, 0)
+                        ZvwWg = ZvwWg & AddCharToString(lvp6(LvpNummer, 5), "0", 10, GeneralFunctions.StartPosition.Behind, 0)
                         Dim hoeveel As String
                         If lvp6(LvpNummer, 21) = "*" Then
                             hoeveel = "0"
                         Else
                             hoeveel = (Val(lvp6(LvpNummer, 21)) * 100).ToString
                         End If
-                        hoeveel = AddCharToString(hoeveel, "0", 10, GeneralFunctions.StartPosition.Right, 0)
+                        hoeveel = AddCharToString(hoeveel, "0", 10, GeneralFunctions.StartPosition.Behind, 0)
                         ZvwWg = ZvwWg & hoeveel
                     End If
                     importGegevens(Yplek * 30 + 23) = ZvwWg
@@ -697,14 +697,14 @@ Public Class frm_07StartImport
                             ZvwBv = "DD"
                         End If
                         If ZvwBv = "MM" Then ZvwBv = "TT"
-                        ZvwBv = ZvwBv & AddCharToString(lvp6(LvpNummer, 6), "0", 10, GeneralFunctions.StartPosition.Right, 0)
+                        ZvwBv = ZvwBv & AddCharToString(lvp6(LvpNummer, 6), "0", 10, GeneralFunctions.StartPosition.Behind, 0)
                         Dim hoeveel As String
                         If lvp6(LvpNummer, 22) = "*" Then
                             hoeveel = "0"
                         Else
                             hoeveel = (Val(lvp6(LvpNummer, 22)) * 100).ToString
                         End If
-                        hoeveel = AddCharToString(hoeveel, "0", 10, GeneralFunctions.StartPosition.Right, 0)
+                        hoeveel = AddCharToString(hoeveel, "0", 10, GeneralFunctions.StartPosition.Behind, 0)
                         ZvwBv = ZvwBv & hoeveel
                     End If
                     importGegevens(Yplek * 30 + 24) = ZvwBv
@@ -725,7 +725,7 @@ Public Class frm_07StartImport
                             Pv = "NN"
                         End If
                         Dim hoeveel As String
-                        hoeveel = AddCharToString(lvp6(LvpNummer, 23), "0", 10, GeneralFunctions.StartPosition.Right, 0)
+                        hoeveel = AddCharToString(lvp6(LvpNummer, 23), "0", 10, GeneralFunctions.StartPosition.Behind, 0)
                         Pv = Pv & hoeveel
                     End If
                     importGegevens(Yplek * 30 + 36) = Pv
@@ -933,7 +933,7 @@ Public Class frm_07StartImport
                     If WerkNemerChecks(werkNemer) = True Then
                         Fase = 105
                         SchrijfWerknemerBestand(administratie, werkNemer, "LK")
-                        SchrijfWerknemerBestand(administratie, werkNemer, "te")
+                        SchrijfWerknemerBestand(administratie, werkNemer, "TE")
 
                         Fase = 115
                         ErBnaam = "emp93 " & Emp(93)

@@ -403,7 +403,7 @@ Public Class frm_CheckBoekingen
             report.Export(naam, True)
             ' A one-item list is built because WriteFile takes a list of mail records. The PDF
             ' path is added as the attachment.
-            gegevens.Email = GeneralFunctions.WG(10)
+            gegevens.Email = If(boekingen.listBoekingenPerWerkgever.Count = 1, GeneralFunctions.WG(10), "")
             gegevens.Onderwerp = "Checklist boekingen" : gegevens.BodyTekst = "Bijgaand uw " & gegevens.Onderwerp.ToLower()
             gegevens.listAttachments.Add(naam) : mailGegevens.Add(gegevens)
             ' The mail data is written under the user's login name. The same name is passed to the

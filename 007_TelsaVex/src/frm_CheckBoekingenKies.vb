@@ -416,6 +416,8 @@ Public Class frm_CheckBoekingenKies
                     ' shows it again when something fails.
                     Me.Hide()
                     printWerkGever.ShowDialog()
+                    ' Einde op de checklist sluit ook dit (verborgen) venster; Mono sluit het niet zolang de dialoog openstaat.
+                    If GeneralFunctions.quitingApplication Then Me.Close()
                 End If
             End If
 

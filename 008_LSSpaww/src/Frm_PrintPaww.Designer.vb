@@ -10,19 +10,24 @@ Partial Class Frm_PrintPaww
         Me.cpp_PrintPreview = New C1.Win.C1Preview.C1PrintPreviewControl()
         Me.sfd_Opslaan = New System.Windows.Forms.SaveFileDialog()
         Me.SuspendLayout()
+        Me.cmd_Print.Name = "cmd_Print"
         Me.cmd_Print.Location = New System.Drawing.Point(10, 10)
         Me.cmd_Print.Size = New System.Drawing.Size(90, 30)
         Me.cmd_Print.Text = "Printen"
+        Me.cmd_PDF.Name = "cmd_PDF"
         Me.cmd_PDF.Location = New System.Drawing.Point(110, 10)
         Me.cmd_PDF.Size = New System.Drawing.Size(90, 30)
         Me.cmd_PDF.Text = "Pdf"
         Me.cmd_Sepa.Enabled = False
+        Me.cmd_Sepa.Name = "cmd_Sepa"
         Me.cmd_Sepa.Location = New System.Drawing.Point(210, 10)
         Me.cmd_Sepa.Size = New System.Drawing.Size(90, 30)
         Me.cmd_Sepa.Text = "Sepa"
+        Me.cmd_Terug.Name = "cmd_Terug"
         Me.cmd_Terug.Location = New System.Drawing.Point(310, 10)
         Me.cmd_Terug.Size = New System.Drawing.Size(90, 30)
         Me.cmd_Terug.Text = "Terug"
+        Me.cpp_PrintPreview.Name = "cpp_PrintPreview"
         Me.cpp_PrintPreview.Location = New System.Drawing.Point(10, 50)
         Me.ClientSize = New System.Drawing.Size(900, 700)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.cmd_Print, Me.cmd_PDF, Me.cmd_Sepa, Me.cmd_Terug, Me.cpp_PrintPreview})

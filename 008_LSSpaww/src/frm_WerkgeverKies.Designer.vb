@@ -7,13 +7,16 @@ Partial Class frm_WerkgeverKies
         Me.cmd_Open = New System.Windows.Forms.Button()
         Me.cmd_Einde = New System.Windows.Forms.Button()
         Me.SuspendLayout()
+        Me.lst_WerkGevers.Name = "lst_WerkGevers"
         Me.lst_WerkGevers.Location = New System.Drawing.Point(20, 20)
         Me.lst_WerkGevers.Size = New System.Drawing.Size(300, 250)
         Me.lst_WerkGevers.TabIndex = 0
+        Me.cmd_Open.Name = "cmd_Open"
         Me.cmd_Open.Location = New System.Drawing.Point(20, 285)
         Me.cmd_Open.Size = New System.Drawing.Size(140, 30)
         Me.cmd_Open.TabIndex = 1
         Me.cmd_Open.Text = "PAWW"
+        Me.cmd_Einde.Name = "cmd_Einde"
         Me.cmd_Einde.Location = New System.Drawing.Point(180, 285)
         Me.cmd_Einde.Size = New System.Drawing.Size(140, 30)
         Me.cmd_Einde.TabIndex = 2

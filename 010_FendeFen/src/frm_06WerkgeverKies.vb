@@ -18,7 +18,6 @@ Public Class frm_06WerkgeverKies
             End If
 
             Fase = 10
-            LeesWgDex()
             Dim objWg As New objListWerkGever
             Dim lijst As List(Of objListWerkGever) = objWg.ReadFile(instellingen, gebruiker, "")
             objWg.Sorteer(lijst, instellingen.werkGeverVolgorde = "0")

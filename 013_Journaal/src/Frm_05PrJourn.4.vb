@@ -185,15 +185,14 @@ Partial Public Class Frm_05PrJourn
                         F(Convert.ToInt32(Mid(DirNaam, 7, 2))) = True
                         Fase = 10
                         If F(Convert.ToInt32(Mid(DirNaam, 7, 2))) Then
-                            ' A journal is read only when PerList has no entry for its period yet.
-                            ' Afterwards, Aa(1, 2, Per) is stored there as text.
+                            ' A journal is read only when PerList has no entry for its period yet;
+                            ' LeesJournaalBoeking puts its date there.
                             If PerList(Convert.ToInt32(Mid(DirNaam, 7, 2))) = "" Then
                                 Fase = 12
                                 Bnaam = Pad & WgNr & "\" & DirNaam
 
                                 LeesJournaalBoeking(Bnaam, 0)
                                 Fase = 1619
-                                PerList(Convert.ToInt32(Mid(DirNaam, 7, 2))) = Aa(1, 2, Per).ToString
                             End If
                         End If
                     End If

@@ -310,7 +310,7 @@ Lp1:
                 ' every posting, here and in ErIn and Subsidies.
                 If Convert.ToInt32(GeneralFunctions.SL(1, 5)) = 0 Then GeneralFunctions.SL(1, 5) = "1"
                 GT = Grt2(15)
-                Aa(Convert.ToInt32(GeneralFunctions.SL(1, 5)), GT, Per) = Aa(Convert.ToInt32(GeneralFunctions.SL(1, 5)), GT, Per) + Convert.ToInt32(GeneralFunctions.SL(4, 4))
+                Aa(Convert.ToInt32(GeneralFunctions.SL(1, 5)), GT, Per) = Aa(Convert.ToInt32(GeneralFunctions.SL(1, 5)), GT, Per) + Val(GeneralFunctions.SL(4, 4))
                 GT = Grt2(16)
                 Aa(Convert.ToInt32(GeneralFunctions.SL(1, 5)), GT, Per) = Aa(Convert.ToInt32(GeneralFunctions.SL(1, 5)), GT, Per) + Val(GeneralFunctions.SL(4, 4)) * -1
             End If
@@ -448,9 +448,8 @@ Lp1:
                     Analy(3, AnalyLaatste) = GeneralFunctions.SL(1, 2)
                     Analy(4, AnalyLaatste) = GeneralFunctions.SL(1, 5)
                     Analy(5, AnalyLaatste) = GeneralFunctions.EmpDex(Tel)
-                    ' Both analysis rows carry SubBedrag times whatever Tek was last set to by the
-                    ' posting pass, whereas the Aa branch signs the amounts explicitly as + and -.
-                    AnalG(0, AnalyLaatste) = SubBedrag * Tek
+                    ' The two analysis rows carry + and - SubBedrag, as the Aa branch does.
+                    AnalG(0, AnalyLaatste) = SubBedrag
                 Else
                     GeneralFunctions.Fase = 13
                     Aa(Convert.ToInt32(GeneralFunctions.SL(1, 5)), GT, Per) = Aa(Convert.ToInt32(GeneralFunctions.SL(1, 5)), GT, Per) + SubBedrag
@@ -465,7 +464,7 @@ Lp1:
                     Analy(3, AnalyLaatste) = GeneralFunctions.SL(1, 2)
                     Analy(4, AnalyLaatste) = GeneralFunctions.SL(1, 5)
                     Analy(5, AnalyLaatste) = GeneralFunctions.EmpDex(Tel)
-                    AnalG(0, AnalyLaatste) = SubBedrag * Tek
+                    AnalG(0, AnalyLaatste) = SubBedrag * -1
                 Else
                     GeneralFunctions.Fase = 417
                     GeneralFunctions.ErBnaam = GeneralFunctions.SL(1, 5)

@@ -202,7 +202,7 @@ Partial Public Class frm_WerkNemer
     ''' Selection is deferred with BeginInvoke so it runs after the focus change has finished. This
     ''' sub has no Handles clause, so it runs only when attached with AddHandler.
     ''' </summary>
-    Private Sub txtWwPdfSpec_Enter(sender As Object, e As EventArgs)
+    Private Sub txtWwPdfSpec_Enter(sender As Object, e As EventArgs) Handles txtWwPdfSpec.Enter
         Try
             Fase = 0
             ErBnaam = ""
@@ -222,7 +222,7 @@ Partial Public Class frm_WerkNemer
     ''' failing Focus call, so the outer catch is not reached for it. Like the Enter handler, it has
     ''' no Handles clause.
     ''' </summary>
-    Private Sub txtWwPdfSpec_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txtWwPdfSpec_LostFocus(sender As Object, e As EventArgs) Handles txtWwPdfSpec.LostFocus
 
         Try
             ' InStr returns the 1-based position, or 0 when there is no space.

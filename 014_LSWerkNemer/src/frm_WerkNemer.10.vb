@@ -3,7 +3,7 @@ Imports System.IO
 Partial Public Class frm_WerkNemer
     Inherits System.Windows.Forms.Form
 
-    Private Sub cmd_WebImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_WebImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_WebImport.Click
         ' Bsn is reused as the scratch value for every imported field, not only the BSN; ErrMsg
         ' collects the problems that the final message shows.
         Dim Bsn As String = ""
@@ -399,7 +399,7 @@ Partial Public Class frm_WerkNemer
         End Try
 
     End Function
-    Private Sub cmd_Cumulatieven_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Cumulatieven_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Cumulatieven.Click
         Dim Fcumul As New frm_Cumulatieven
         Try
             ErBnaam = ""
@@ -416,7 +416,7 @@ Partial Public Class frm_WerkNemer
             ErPres()
         End Try
     End Sub
-    Private Sub cmd_TweedeContract_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_TweedeContract_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_TweedeContract.Click
 
         Try
             ErBnaam = ""
@@ -445,7 +445,7 @@ Partial Public Class frm_WerkNemer
             ErPres()
         End Try
     End Sub
-    Private Sub cmd_VpmMsvExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_VpmMsvExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_VpmMsvExport.Click
         Dim Q As Integer
         Dim Aandnot As Boolean = False
         Try
@@ -485,7 +485,7 @@ Partial Public Class frm_WerkNemer
             ErPres()
         End Try
     End Sub
-    Private Sub cmd_VpmExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_VpmExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_VpmExport.Click
         Try
             ErBnaam = ""
             Fase = 0

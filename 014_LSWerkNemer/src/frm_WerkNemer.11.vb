@@ -69,7 +69,7 @@ Partial Public Class frm_WerkNemer
     ''' Validates the employee, saves it, then fills a StamKaartGegevens object from the form and
     ''' hands it to frm_PrintWerknemer for printing.
     ''' </summary>
-    Private Sub cmd_StamKaart_Click(sender As Object, e As System.EventArgs)
+    Private Sub cmd_StamKaart_Click(sender As Object, e As System.EventArgs) Handles cmd_StamKaart.Click
         Dim thisKaartgegevens As StamKaartGegevens = New StamKaartGegevens
         Try
             ErBnaam = ""
@@ -351,7 +351,7 @@ Partial Public Class frm_WerkNemer
     ''' Derives the fixed agreed annual wage from weekly hours and the full-time scale salary.
     ''' Whether the employee is ZW-insured is read from WG rather than from the form checkbox.
     ''' </summary>
-    Private Sub cmd_VastLoon_Click(sender As Object, e As System.EventArgs)
+    Private Sub cmd_VastLoon_Click(sender As Object, e As System.EventArgs) Handles cmd_VastLoon.Click
         Try
             ErBnaam = ""
             Fase = 0
@@ -393,7 +393,7 @@ Partial Public Class frm_WerkNemer
     ''' Opens the work schedule dialog modally. The schedule's days and hours come back through the
     ''' shared roosterDagen and roosterUren fields.
     ''' </summary>
-    Private Sub cmd_Rooster_Click(sender As Object, e As System.EventArgs)
+    Private Sub cmd_Rooster_Click(sender As Object, e As System.EventArgs) Handles cmd_Rooster.Click
         Dim newForm As New frm_Rooster
         Try
             ErBnaam = ""
@@ -448,7 +448,7 @@ Partial Public Class frm_WerkNemer
     ''' Applies the pending add or edit to the Wlk table and grid. It warns when a deduction code
     ''' got a non-negative amount, then hides the panel and recalculates the hourly wage.
     ''' </summary>
-    Private Sub cmd_LoonCodeUitvoeren_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_LoonCodeUitvoeren_Click(sender As Object, e As EventArgs) Handles cmd_LoonCodeUitvoeren.Click
         Dim gekozenLoonCode As String = ""
         Dim teChecken As Boolean = False
         Try
@@ -514,7 +514,7 @@ Partial Public Class frm_WerkNemer
     ''' Starts the edit flow for the selected grid row: only the amount can change, and it is
     ''' applied in cmd_LoonCodeUitvoeren_Click.
     ''' </summary>
-    Private Sub cmd_LoonCodeWijzigen_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_LoonCodeWijzigen_Click(sender As Object, e As EventArgs) Handles cmd_LoonCodeWijzigen.Click
         Try
             ErBnaam = ""
             Fase = 0

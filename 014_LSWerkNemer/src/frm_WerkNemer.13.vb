@@ -164,7 +164,7 @@ Partial Public Class frm_WerkNemer
     ''' checked, the athlete fee is zeroed and locked and the artist fee is unlocked. When
     ''' unchecked, only the artist fee is locked.
     ''' </summary>
-    Private Sub chk_ArtiestBuitenland_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chk_ArtiestBuitenland_CheckedChanged(sender As Object, e As EventArgs) Handles chk_ArtiestBuitenland.CheckedChanged
         Try
             ErBnaam = ""
             Fase = 0
@@ -190,7 +190,7 @@ Partial Public Class frm_WerkNemer
     ''' Runs when focus leaves the checkbox. It compares the box with the stored value in Emp(76),
     ''' treating True as 1 and False as 0.
     ''' </summary>
-    Private Sub chk_ArtiestBuitenland_Leave(sender As Object, e As EventArgs)
+    Private Sub chk_ArtiestBuitenland_Leave(sender As Object, e As EventArgs) Handles chk_ArtiestBuitenland.Leave
         Try
             ErBnaam = ""
             Fase = 0
@@ -225,7 +225,7 @@ Partial Public Class frm_WerkNemer
     ''' Uses the same change-and-payslip check as the artist box, against Emp(56). Answering No
     ''' restores the stored value; answering Yes keeps the new state and does nothing else here.
     ''' </summary>
-    Private Sub chk_GeenLoonheffing_Leave(sender As Object, e As EventArgs)
+    Private Sub chk_GeenLoonheffing_Leave(sender As Object, e As EventArgs) Handles chk_GeenLoonheffing.Leave
         Try
             ErBnaam = ""
             Fase = 0
@@ -241,7 +241,7 @@ Partial Public Class frm_WerkNemer
         End Try
     End Sub
 
-    Private Sub chk_Nedeco_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chk_Nedeco_CheckedChanged(sender As Object, e As EventArgs) Handles chk_Nedeco.CheckedChanged
         Try
             ErBnaam = ""
             Fase = 0
@@ -258,7 +258,7 @@ Partial Public Class frm_WerkNemer
         End Try
     End Sub
 
-    Private Sub chk_Nedeco_Leave(sender As Object, e As EventArgs)
+    Private Sub chk_Nedeco_Leave(sender As Object, e As EventArgs) Handles chk_Nedeco.Leave
         Try
             ErBnaam = ""
             Fase = 0
@@ -277,7 +277,7 @@ Partial Public Class frm_WerkNemer
     ''' The reverse of the artist handler: checking the athlete box zeroes and locks the artist fee
     ''' and clears both artist boxes. Unchecking it changes nothing.
     ''' </summary>
-    Private Sub chk_SporterBuitenland_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chk_SporterBuitenland_CheckedChanged(sender As Object, e As EventArgs) Handles chk_SporterBuitenland.CheckedChanged
         Try
             ErBnaam = ""
             Fase = 0
@@ -296,7 +296,7 @@ Partial Public Class frm_WerkNemer
         End Try
     End Sub
 
-    Private Sub chk_SporterBuitenland_Leave(sender As Object, e As EventArgs)
+    Private Sub chk_SporterBuitenland_Leave(sender As Object, e As EventArgs) Handles chk_SporterBuitenland.Leave
         Try
             ErBnaam = ""
             Fase = 0
@@ -356,7 +356,7 @@ Partial Public Class frm_WerkNemer
     ''' Stores the raw selected index as text in Emp(90). With no selection, SelectedIndex is -1 and
     ''' "-1" is stored.
     ''' </summary>
-    Private Sub lst_TabelPeriode_Leave(sender As Object, e As EventArgs)
+    Private Sub lst_TabelPeriode_Leave(sender As Object, e As EventArgs) Handles lst_TabelPeriode.Leave
         Try
             ErBnaam = ""
             Fase = 0
@@ -371,7 +371,7 @@ Partial Public Class frm_WerkNemer
     ''' Only updates the scale-salary label to match the chosen period. For example, index 2 gives
     ''' "Schaalsalaris voltijd per 4wk".
     ''' </summary>
-    Private Sub lst_TabelPeriode_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub lst_TabelPeriode_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lst_TabelPeriode.SelectedIndexChanged
         Dim Periode As String = ""
         Try
             ErBnaam = ""

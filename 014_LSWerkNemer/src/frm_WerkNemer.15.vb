@@ -85,8 +85,7 @@ Partial Public Class frm_WerkNemer
             If Emp(21).Length < 119 Then Emp(21) = (Emp(21) & Space(119)).Substring(0, 119)
             If Emp(21).Length = 119 Then Emp(21) += "000"
             If Emp(27).Length < 119 Then Emp(27) = (Emp(27) & Space(119)).Substring(0, 119)
-            ' Emp(27) gets "199" as its suffix instead of "000".
-            If Emp(27).Length = 119 Then Emp(27) += "199"
+            If Emp(27).Length = 119 Then Emp(27) += "000"
             If Emp(29).Length < 119 Then Emp(29) = (Emp(29) & Space(119)).Substring(0, 119)
             If Emp(29).Length = 119 Then Emp(29) += "000"
             If Emp(50).Length < 119 Then Emp(50) = (Emp(50) & Space(119)).Substring(0, 119)
@@ -475,22 +474,22 @@ Partial Public Class frm_WerkNemer
             edmVoorvoegsel = str
             'Geboortenaam
             edmAchterNaam = DeleteChar(Emp(1), " ", True)
-            ' Takes the last 10 characters of Emp(2), or all of it when it is 10 or shorter. The
-            ' spaces are removed, and the result replaces the edmVoorvoegsel taken from Emp(39)
-            ' above.
+            ' Takes the prefix after the 10 characters of initials in Emp(2) ("" when there is
+            ' none). The spaces are removed, and the result replaces the edmVoorvoegsel taken from
+            ' Emp(39) above.
             str = Emp(2)
-            If str.Length > 10 Then str = str.Substring(str.Length - 10)
+            If str.Length > 10 Then str = str.Substring(10) Else str = ""
             str = DeleteChar(str, " ", True)
             edmVoorvoegsel = str
             'voorvoegsel
             str = Emp(39).Trim
             ' When the trimmed Emp(39) is not empty, it is brought to at least 26 characters. Its
-            ' first 25 characters without spaces then replace edmAchterNaam, and its last 25
-            ' characters without spaces replace edmVoorvoegsel.
+            ' first 25 characters without spaces then replace edmAchterNaam, and the characters
+            ' after them without spaces replace edmVoorvoegsel.
             If str.Length <> 0 Then
                 If str.Length < 26 Then str = AddCharToString(str, " ", 26, LogiSal.GeneralFunctions.StartPosition.Start, 0)
                 edmAchterNaam = DeleteChar(str.Substring(0, 25), " ", True)
-                edmVoorvoegsel = DeleteChar(str.Substring(str.Length - 25), " ", True)
+                edmVoorvoegsel = DeleteChar(str.Substring(25), " ", True)
             End If
             ' The surname is limited to 200 characters.
             If edmAchterNaam.Length > 200 Then edmAchterNaam = edmAchterNaam.Substring(0, 200)

@@ -520,7 +520,7 @@ Partial Public Class frm_WerkNemer
         End Try
     End Sub
 
-    Private Sub txt_CodeBeroepZorg_Enter(sender As Object, e As EventArgs)
+    Private Sub txt_CodeBeroepZorg_Enter(sender As Object, e As EventArgs) Handles txt_CodeBeroepZorg.Enter
         Try
             Fase = 0
             ErBnaam = ""

@@ -160,7 +160,7 @@ Partial Public Class frm_WerkNemer
 	''' Follows the same reset-then-BeginInvoke pattern as the other Enter handlers, with
 	''' SelectPolicyNumber as the queued routine.
 	''' </summary>
-	Private Sub txt_PolisNummer_Enter(sender As Object, e As EventArgs)
+	Private Sub txt_PolisNummer_Enter(sender As Object, e As EventArgs) Handles txt_PolisNummer.Enter
 		Try
 			Fase = 0
 			ErBnaam = ""
@@ -219,7 +219,7 @@ Partial Public Class frm_WerkNemer
 	''' Follows the same reset-then-BeginInvoke pattern, with SelectInsurerZfw as the queued
 	''' routine.
 	''' </summary>
-	Private Sub txt_VerzekeraarZfw_Enter(sender As Object, e As EventArgs)
+	Private Sub txt_VerzekeraarZfw_Enter(sender As Object, e As EventArgs) Handles txt_VerzekeraarZfw.Enter
 		Try
 			Fase = 0
 			ErBnaam = ""

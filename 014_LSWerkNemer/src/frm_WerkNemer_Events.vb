@@ -137,7 +137,7 @@ Partial Public Class frm_WerkNemer
     ''' Same three-way rule as the first period list, applied to the second list and its date box
     ''' lgs_LoonHeffingTijdvak2.
     ''' </summary>
-    Private Sub lst_LoonHeffingTijdvak2_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub lst_LoonHeffingTijdvak2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lst_LoonHeffingTijdvak2.SelectedIndexChanged
         Try
             ErBnaam = ""
             Fase = 0
@@ -160,7 +160,7 @@ Partial Public Class frm_WerkNemer
     ''' Same three-way rule as the first period list, applied to the third list and its date box
     ''' lgs_LoonHeffingTijdvak3.
     ''' </summary>
-    Private Sub lst_LoonHeffingTijdvak3_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub lst_LoonHeffingTijdvak3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lst_LoonHeffingTijdvak3.SelectedIndexChanged
         Try
             ErBnaam = ""
             Fase = 0
@@ -240,7 +240,7 @@ Partial Public Class frm_WerkNemer
     ''' and the box is reselected. With a booking year Y, year Y+1 passes and Y+2 is refused. A
     ''' non-numeric boekJaar makes Int32.Parse throw, which ends in the Catch.
     ''' </summary>
-    Private Sub lgs_HistorischInDienst_Leave(sender As System.Object, e As System.EventArgs)
+    Private Sub lgs_HistorischInDienst_Leave(sender As System.Object, e As System.EventArgs) Handles lgs_HistorischInDienst.Leave
         Try
             ErBnaam = ""
             Fase = 0
@@ -565,7 +565,7 @@ Partial Public Class frm_WerkNemer
     ''' SaveOmschrijvingToFile. The print form is then shown modally, and KnoppenAan runs only after
     ''' that dialog closes.
     ''' </summary>
-    Private Sub cmd_MsvPrint_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmd_MsvPrint_Click(sender As System.Object, e As System.EventArgs) Handles cmd_MsvPrint.Click
         Dim stamGegevens As StamKaartGegevens = CType(Nothing, StamKaartGegevens)
         Dim samengeVoegdeNaam As String
 

@@ -12,7 +12,7 @@ Partial Public Class frm_WerkNemer
     ''' example, with WlkLaatste = 3 and grid row 1 selected, RwIndex is 2, entries 2 to 4 take the
     ''' values of entries 3 to 5, and WlkLaatste becomes 2.
     ''' </summary>
-    Private Sub cmd_LoonCodeVerwijderen_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_LoonCodeVerwijderen_Click(sender As Object, e As EventArgs) Handles cmd_LoonCodeVerwijderen.Click
         Try
             ' ErBnaam and Fase are cleared on entry, as in every handler here, so values left by
             ' an earlier handler do not go along to ErPres if this one fails. The catch block
@@ -43,7 +43,7 @@ Partial Public Class frm_WerkNemer
     ''' Cancels wage-code editing: the buttons are reset through KnoppenAanExtra before the panel is
     ''' hidden, and no Wlk data is touched.
     ''' </summary>
-    Private Sub cmd_LoonCodeCancel_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_LoonCodeCancel_Click(sender As Object, e As EventArgs) Handles cmd_LoonCodeCancel.Click
         Try
             ErBnaam = ""
             Fase = 0
@@ -73,7 +73,7 @@ Partial Public Class frm_WerkNemer
     ''' Checks the start date when focus leaves the box, stores it in Emp(14) and sets the start of
     ''' the first wage-tax period. An empty box leaves Emp(14) and the period field unchanged.
     ''' </summary>
-    Private Sub lgs_DatumInDienst_Leave(sender As Object, e As EventArgs)
+    Private Sub lgs_DatumInDienst_Leave(sender As Object, e As EventArgs) Handles lgs_DatumInDienst.Leave
         Try
             ErBnaam = ""
             Fase = 0
@@ -124,7 +124,7 @@ Partial Public Class frm_WerkNemer
     ''' updated, and the matching employer ZVW setting is switched on. Unchecking the box does
     ''' nothing here.
     ''' </summary>
-    Private Sub chk_ProstitutieRegeling_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chk_ProstitutieRegeling_CheckedChanged(sender As Object, e As EventArgs) Handles chk_ProstitutieRegeling.CheckedChanged
         Dim PensioenWgString As String = ""
         Dim PensioenWnString As String = ""
         Dim CaoVolgorde As Integer = 0
@@ -269,7 +269,7 @@ Partial Public Class frm_WerkNemer
     ''' checked, and shows a reminder about the message field on the EXTRA tab. Unchecking has no
     ''' effect.
     ''' </summary>
-    Private Sub chk_AnoniemTarief_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chk_AnoniemTarief_CheckedChanged(sender As Object, e As EventArgs) Handles chk_AnoniemTarief.CheckedChanged
         Try
             ErBnaam = ""
             Fase = 0
@@ -288,7 +288,7 @@ Partial Public Class frm_WerkNemer
     ''' <summary>
     ''' Unlike the other checkbox handlers, this one has no FormLoad guard.
     ''' </summary>
-    Private Sub chk_ArtiestBinnenland_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chk_ArtiestBinnenland_CheckedChanged(sender As Object, e As EventArgs) Handles chk_ArtiestBinnenland.CheckedChanged
         Try
             ErBnaam = ""
             Fase = 0
@@ -309,9 +309,9 @@ Partial Public Class frm_WerkNemer
             End If
             Fase = 10
             If chk_ArtiestBinnenland.Checked Then
-                ' A fee that is empty or reads "0.00" is filled with the default from AP(25). A
+                ' A fee that is empty or zero is filled with the default from AP(25). A
                 ' fee the user already entered is kept.
-                If lgs_ArtiestGage.IsEmpty Or lgs_ArtiestGage.Text = "0.00" Then
+                If lgs_ArtiestGage.IsEmpty Or lgs_ArtiestGage.GetalAsDouble = 0 Then
                     lgs_ArtiestGage.AddValue(AP(25))
                 End If
             Else
@@ -331,7 +331,7 @@ Partial Public Class frm_WerkNemer
     ''' status changed while the employee already has a payslip file, the user is asked to confirm
     ''' first.
     ''' </summary>
-    Private Sub chk_ArtiestBinnenland_Leave(sender As Object, e As EventArgs)
+    Private Sub chk_ArtiestBinnenland_Leave(sender As Object, e As EventArgs) Handles chk_ArtiestBinnenland.Leave
         Try
             ErBnaam = ""
             Fase = 0
@@ -354,9 +354,8 @@ Partial Public Class frm_WerkNemer
             Emp(72) = Convert.ToInt32(chk_ArtiestBinnenland.Checked).ToString
             Fase = 10
             If chk_ArtiestBinnenland.Checked Then
-                ' Here the fee text is compared with "0", while the CheckedChanged handler
-                ' compares it with "0.00".
-                If lgs_ArtiestGage.IsEmpty Or lgs_ArtiestGage.Text = "0" Then
+                ' As in the CheckedChanged handler, an empty or zero fee gets the default.
+                If lgs_ArtiestGage.IsEmpty Or lgs_ArtiestGage.GetalAsDouble = 0 Then
                     lgs_ArtiestGage.AddValue(AP(25))
                 End If
             End If

@@ -3,7 +3,7 @@ Imports LogiSal.GeneralFunctions
 ''' <summary>
 ''' De gegevens die frmKies, FrmLK, FrmOpslag en FrmPrOpslag aan elkaar doorgeven.
 ''' </summary>
-Module ModOpslag
+Public Module ModOpslag
     Public WgNaam As String = ""
     ''' <summary>0 = alle werknemers, 1 = één werknemer (EmpNr, EmpNaam), 2 = alle werknemers gedaan.</summary>
     Public Keuze As Integer

@@ -91,6 +91,7 @@ Public Class FrmEH
             Try
                 ErBnaam = Pad & "eindhefap.fix"
                 Fase = 403
+                Teller = 0
                 Using rdr As New System.IO.StreamReader(ErBnaam)
                     While Not rdr.EndOfStream
 
@@ -127,6 +128,7 @@ Public Class FrmEH
             Try
                 ErBnaam = Pad & "eindhefju.fix"
                 Fase = 503
+                Teller = 0
                 Using rdr As New System.IO.StreamReader(ErBnaam)
                     While Not rdr.EndOfStream
 
@@ -602,6 +604,7 @@ Public Class FrmEH
             ' LL is a hidden list that collects the intermediate values (employee, age, tax-credit
             ' value, annual wage, rate kind, percentage, amount) as each employee is processed.
             LL.Items.Clear()
+            LumpSum = False
 
 
             Fase = 1

@@ -136,7 +136,7 @@ Public Class FrmEHhist
             End If
             Fase = 20
             Dim sw As System.IO.StreamWriter
-            ErBnaam = Pad & WgNr & "\" & WgNr & "eindh.dat"
+            ErBnaam = Pad & WgNr & "\" & WgNr & "EINDH.DAT"
             ' CreateText overwrites the file, so afterwards it holds only the kept rows.
             sw = System.IO.File.CreateText(ErBnaam)
             Dim regelH As String = ""

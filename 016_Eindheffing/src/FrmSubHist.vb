@@ -84,7 +84,7 @@ Public Class FrmSubHist
                 Exit Sub
             End If
             Fase = 20
-            ErBnaam = Pad & WgNr & "\" & WgNr & "subs.dat"
+            ErBnaam = Pad & WgNr & "\" & WgNr & "SUBS.DAT"
             ' CreateText overwrites the existing file, so after this method it holds only the rows
             ' that were not selected.
             Dim EHSubs As StreamWriter = File.CreateText(ErBnaam)
@@ -107,7 +107,7 @@ Public Class FrmSubHist
             EHSubs.Close()
             ' The count of rows written is stored here. For example, 5 rows with 2 selected gives
             ' 3.
-            EHBLaatste = sc
+            SBlaatste = sc
             LH.Items.Clear()
             ' Rows 1 to 1000 are blanked so that values from the old table cannot survive the
             ' reload from the rewritten file.

@@ -363,7 +363,7 @@ Public Class FrmLaSerie
             If IsDatum(uitersteBetaaldatum) Then
                 Fase = 812
                 If Opaat = 1 Then
-                    datum = DateAdd("m", 1, uitersteBetaaldatum)
+                    datum = DateAdd("m", 1, CDatum(uitersteBetaaldatum, "00/00/0000"))
                 Else
                     datum = CDatum(uitersteBetaaldatum, "00/00/0000")
                     datum = datum.AddMonths(2)
@@ -844,7 +844,7 @@ Klaar:
                 Next
             ElseIf index = 1 Then
                 Fase = 9
-                Oude = Vw(0)
+                Oude = vla(0)
                 For ix = 0 To 12
                     Fase = 100 + ix
                     lstTV.Items.Add(vla(ix))

@@ -89,15 +89,15 @@ Public Class FendeFenTests
         Return gegevens
     End Function
 
-    ''' <summary>Drukt in elk bestandsvenster dat opengaat op Save of Open (vaker dan MetAntwoord, dat zou annuleren).</summary>
-    Private Shared Sub BestandKiezen()
-        Dim timer As New Timer With {.Interval = 10}
-        AddHandler timer.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(v) v.Modal).ToList
-                                       Knoppen(f).FirstOrDefault(Function(b) b.Text = "Save" OrElse b.Text = "Open")?.PerformClick()
-                                   Next
-                               End Sub
-        timer.Start()
+    ''' <summary>
+    ''' Laat bestandsvenster dlg van frm bij het tonen zelf op Save/Open drukken, met bestand als naam als die gegeven is
+    ''' (MetAntwoord zou het annuleren; Mono houdt het venster in CommonDialog.form).
+    ''' </summary>
+    Private Shared Sub BestandKiezen(frm As Form, dlg As String, Optional bestand As String = Nothing)
+        Dim d = CType(frm.GetType.GetProperty(dlg, Vlag).GetValue(frm), FileDialog)
+        If bestand IsNot Nothing Then d.FileName = bestand
+        Dim venster = CType(GetType(CommonDialog).GetField("form", Vlag).GetValue(d), Form)
+        AddHandler venster.Shown, Sub() Knoppen(venster).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
     End Sub
 
     Private Shared Function Knoppen(c As Control) As IEnumerable(Of Button)
@@ -135,7 +135,6 @@ Public Class FendeFenTests
         Assert.False(kiesZichtbaar)
         Assert.Equal("003", SectorID)
         Assert.Equal("Uitbetaling TSF", LK(2, 60))
-        Assert.Equal(2, WGDexlaatste)
     End Sub
 
     <Fact>
@@ -173,12 +172,11 @@ Public Class FendeFenTests
     Public Sub SepaBestandKloptMetDeRegelsEnWordtGezipt()
         Dim map = Opzet("geheim")
         Dim g = Staat(Sub(frm)
-                          BestandKiezen()
+                          BestandKiezen(frm, "sfd_SaveBestandAs")
                           Veld(Of CheckBox)(frm, "chk_TsfEnVakgFonds").Checked = True
                           Veld(Of CheckBox)(frm, "chk_SepaBestand").Checked = True
                           Veld(Of LogiSalDateBox)(frm, "lgs_BetaalDatum").AddValue(Date.Today.AddDays(1))
                       End Sub)
-        File.WriteAllText("/tmp/w010/debug.txt", String.Join("|", Beantwoord) & vbLf & String.Join(vbLf, Directory.GetFiles(map)))
         Dim xml = File.ReadAllText(Directory.GetFiles(map, "SEPA*.XML").Single)
         Dim bedragen = Text.RegularExpressions.Regex.Matches(xml, "<InstdAmt Ccy=""EUR"">([0-9.]+)<").Cast(Of Text.RegularExpressions.Match).Select(Function(m) Val(m.Groups(1).Value))
         Assert.Equal(5, bedragen.Count)
@@ -190,5 +188,104 @@ Public Class FendeFenTests
         Assert.Equal(5, g.aantalPostenSepa)
         Dim zip = File.ReadAllBytes(Directory.GetFiles(map, "Sepa*.zip").Single)
         Assert.Equal(1, zip(6) And 1)
+    End Sub
+
+    <Fact>
+    Public Sub IbanExportEnImportVanAlleWerkgevers()
+        Dim map = Opzet()
+        File.WriteAllLines(map & "iban.csv", {"417164300;NL91ABNA0417164300;ABNANL2A;x", "123456789;NL20INGB0001234567;INGBNL2A;x",
+                                              "987654321;NL44RABO0123456789;RABONL2U;x", "555666777;NL02ABNA0123456789;ABNANL2A;x"})
+        LeesWgDex()
+        MetAntwoord(Sub()
+                        Dim kies As New frm_06WerkgeverKies
+                        kies.Show()
+                        Veld(Of Button)(kies, "cmd_Sepa").PerformClick()
+                        Dim frm = Application.OpenForms("frm_06Sepa")
+                        BestandKiezen(frm, "sfd_OpslaanAls", map & "rek.csv")
+                        Veld(Of Button)(frm, "cmd_ExportCsv").PerformClick()
+                        BestandKiezen(frm, "ofd_OpenFile", map & "iban.csv")
+                        Veld(Of Button)(frm, "cmd_Import").PerformClick()
+                    End Sub)
+        Assert.Equal({"417164300;002WG-veld11", "555666777;002RE-res1", "123456789;002EM0001-veld16", "987654321;002EM0001-veld27"}, File.ReadAllLines(map & "rek.csv"))
+        WgNr = "002" : EmpNr = "0001"
+        LeesWgStam() : LeesEmpStam() : LeesReserveringen(WgNr)
+        Assert.Equal(Slot("NL91ABNA0417164300", "ABNANL2A").Substring(0, 45), WG(11))
+        Assert.Equal(Slot("NL20INGB0001234567", "INGBNL2A", "Netto loon"), Emp(16))
+        Assert.Equal(Slot("NL44RABO0123456789", "RABONL2U", "Sparen", "", "", "150"), Emp(27))
+        Assert.Equal({"NL02ABNA0123456789", "ABNANL2A"}, {ResStam(1, 24), ResStam(1, 26)})
+    End Sub
+
+    <Fact>
+    Public Sub KasOfBankPerRegel()
+        NieuwePad()
+        Dim clie = GetType(frm_06Sepa).Assembly.GetType("FendeFen.BetalenGeneral").GetMethod("ClieOfSepa")
+        Dim staat As New objBetalenPrintGegevens
+        Dim regel = Function(bedrag As String, bank As String, sepa As Boolean) As objWerknemerGegevens
+                        Dim args() As Object = {staat, New objWerknemerGegevens With {.bedrag = bedrag}, bank, sepa}
+                        clie.Invoke(Nothing, args)
+                        Return CType(args(1), objWerknemerGegevens)
+                    End Function
+        Dim goed = regel("100", Slot("NL20INGB0001234567", "", "Loon januari"), True)
+        Assert.Equal({"NL20INGB0001234567", "INGBNL2A"}, {goed.iban, goed.bic})
+        Dim fout = regel("40", Slot("NL02ABNA0123456780"), True)
+        Assert.Equal("NL02ABNA0123456780***", fout.iban)
+        Assert.True(fout.sepaOverslaan)
+        Dim nul = regel("0", Slot("NL20INGB0001234567"), True)
+        Assert.Equal("Nul/negatief ***", nul.iban)
+        Assert.True(nul.sepaOverslaan)
+        Assert.False(regel("25", Slot("12345"), False).sepaOverslaan)
+        Assert.Equal(100.0, staat.totaalPerBank)
+        Assert.Equal(65.0, staat.totaalPerKas)
+    End Sub
+
+    <Fact>
+    Public Sub AfdelingBeperktTotDeBoekingenVanDieAfdeling()
+        Opzet()
+        Dim g = Staat(Sub(frm) Veld(Of LogiSalNumberBox)(frm, "lgs_AfdelingNummer").AddValue("2"))
+        Assert.Equal({"0002 Pietersen P. NL02ABNA0123456789 1800.00"}, Regels(g))
+        Assert.Contains(Beantwoord, Function(b) b.Contains("de afdeling in de boeking"))
+    End Sub
+
+    <Fact>
+    Public Sub ProductietijdvakNaarDeMaakdatumVanDeBoeking()
+        Opzet()
+        Dim g = Staat(Sub(frm)
+                          Veld(Of RadioButton)(frm, "rdb_ProductieTijdvak").Checked = True
+                          Veld(Of LogiSalDateBox)(frm, "lgs_ProductieTijdvakVan").AddValue("01/02/2026")
+                          Veld(Of LogiSalDateBox)(frm, "lgs_ProductieTijdvakTM").AddValue("28/02/2026")
+                      End Sub)
+        Assert.Equal({"0002 Pietersen P. NL02ABNA0123456789 1900.00"}, Regels(g))
+    End Sub
+
+    <Fact>
+    Public Sub BetaaldatumVoorVandaagGeweigerd()
+        Opzet()
+        Assert.Null(Staat(Sub(frm)
+                              Veld(Of CheckBox)(frm, "chk_SepaBestand").Checked = True
+                              Veld(Of LogiSalDateBox)(frm, "lgs_BetaalDatum").AddValue(Date.Today.AddDays(-1))
+                          End Sub))
+        Assert.Contains(Beantwoord, Function(b) b.Contains("Betaaldatum mag niet voor vandaag zijn"))
+    End Sub
+
+    <Fact>
+    Public Sub DubbelIbanVraagtOfDoorgaan()
+        Opzet()
+        Werknemer("001/001EM0002.dat", "Pietersen", "Zeist", Slot("NL20INGB0001234567"))
+        Assert.Null(Staat(Sub(frm)
+                          End Sub, antwoord:=DialogResult.No))
+        Assert.Contains(Beantwoord, Function(b) b.Contains("Wn: 0001 IBAN: NL20INGB0001234567"))
+    End Sub
+
+    <Fact>
+    Public Sub EindeSluitAllesZonderFout()
+        Opzet()
+        Dim open = -1
+        MetAntwoord(Sub()
+                        Veld(Of Button)(Betaalstaat(), "cmd_Einde").PerformClick()
+                        open = Application.OpenForms.Count
+                    End Sub)
+        quitingApplication = False
+        Assert.Equal(0, open)
+        Assert.Empty(Beantwoord)
     End Sub
 End Class

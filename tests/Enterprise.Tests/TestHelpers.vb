@@ -23,15 +23,16 @@ Public Module TestHelpers
 
     ''' <summary>
     ''' Voert actie uit op een eigen STA-draad; elk modaal venster dat opengaat, wordt met antwoord gesloten en
-    ''' zijn tekst bewaard in Beantwoord.
+    ''' zijn tekst bewaard in Beantwoord. Krijgt invullen het venster eerst en geeft het True, dan heeft invullen het
+    ''' zelf ingevuld en afgehandeld.
     ''' </summary>
-    Public Sub MetAntwoord(ByVal actie As Action, Optional ByVal antwoord As DialogResult = DialogResult.OK)
+    Public Sub MetAntwoord(ByVal actie As Action, Optional ByVal antwoord As DialogResult = DialogResult.OK, Optional ByVal invullen As Func(Of Form, Boolean) = Nothing)
         Dim fout As Exception = Nothing
         Dim t As New Thread(Sub()
                                 Dim timer As New System.Windows.Forms.Timer With {.Interval = 150}
                                 AddHandler timer.Tick, Sub()
                                                            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                                               If f.Modal Then
+                                                               If f.Modal AndAlso (invullen Is Nothing OrElse Not invullen(f)) Then
                                                                    Dim tekst = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                                                    Beantwoord.Add(f.Text & ": " & If(tekst IsNot Nothing, tekst.GetValue(f), "") & " " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
                                                                    f.DialogResult = antwoord
