@@ -363,11 +363,10 @@ Partial Public Class frm_WerkNemer
                     .InitialDirectory = Application.StartupPath
                     .FileName = ""
                 Else
-                    ' The stored path is split at its last backslash into folder and file name, so
-                    ' "folder\file.pdf" gives "folder" and "file.pdf". A value with no backslash
-                    ' makes Substring(0, -1) throw, which ends in the catch.
-                    .InitialDirectory = s.Substring(0, s.LastIndexOf("\"))
-                    .FileName = s.Substring(s.LastIndexOf("\") + 1)
+                    ' The stored path is split into folder and file name, so "folder\file.pdf"
+                    ' gives "folder" and "file.pdf".
+                    .InitialDirectory = IO.Path.GetDirectoryName(s)
+                    .FileName = IO.Path.GetFileName(s)
                 End If
                 If ofd_Import.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                     ' Emp(51) is updated before Process.Start, so the choice is kept even if

@@ -268,11 +268,11 @@ Partial Public Class Frm2Log1
                 ' compared with 31/12 of year AP(33) − 1. Example: birth 15/06/1955 with 66 years
                 ' and 4 months gives 15/10/2021. Against 31/12/2022, PTi = 442 ≥ 0, so AowJr is
                 ' True.
-                PTd = DateAdd("yyyy", AP(34), CDatum(Emp(10), "00/00/0000"))
+                PTd = DateAdd("yyyy", AP(34), CDate(Emp(10)))
                 PTd = DateAdd("m", AP(35), PTd)
                 Fase = 11
                 p = ConvertToInt32(AP(33)) - 1
-                PTi = DateDiff("d", PTd, CDatum("31/12/" & p, "00/00/0000"))
+                PTi = DateDiff("d", PTd, CDate("31/12/" & p))
                 Fase = 15
                 If PTi >= 0 Then
                     AowJr = True
@@ -285,10 +285,10 @@ Partial Public Class Frm2Log1
                 ' Vanaf de peildatum (31/12) - De AOW leeftijd niet is bereikt - wordt de MM Awf berekend.
                 If Not AowJr Then
                     Fase = 26
-                    PTd = DateAdd("yyyy", AP(3), CDatum(Emp(10), "00/00/0000"))
+                    PTd = DateAdd("yyyy", AP(3), CDate(Emp(10)))
                     PTd = DateAdd("m", AP(4), PTd)
                     Fase = 29
-                    PTi = DateDiff("d", PTd, CDatum(LaTV(AangifteTijdvak, 1), "00/00/0000"))
+                    PTi = DateDiff("d", PTd, CDate(LaTV(AangifteTijdvak, 1)))
                     If PTi >= 0 Then AowJr = True
                 End If
                 Fase = 170
@@ -881,7 +881,7 @@ Partial Public Class Frm2Log1
                 Fase = 302
                 LeesEmpStam()
                 Fase = 3021
-                If IsDatum(Emp(14)) Then
+                If IsDate(Emp(14)) Then
                 Else
                     MessageBox.Show("Datum in dienst fout werknemer " & EmpNr & ". Loonaangifte wordt beeindigd. ", "Loonaangifte", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     SchrijfOpenModuleFix(False, "LoonAangifte" & gebruiker.loginNaam)
@@ -889,7 +889,7 @@ Partial Public Class Frm2Log1
                     End
                 End If
                 Fase = 3022
-                If IsDatum(Emp(10)) Then
+                If IsDate(Emp(10)) Then
                 Else
                     MessageBox.Show("Geboortedatum fout werknemer " & EmpNr & ". Loonaangifte wordt beeindigd. ", "Loonaangifte", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     SchrijfOpenModuleFix(False, "LoonAangifte" & gebruiker.loginNaam)

@@ -697,13 +697,13 @@ Public Class Frm3Log2
                                                                         ' when no row matches.
                                                                         For C1 = 0 To 12
                                                                             Fase = 901
-                                                                            If IsDatum(LaTV(C1, 0)) = True And IsDatum(LaTV(C1, 1)) = True Then
+                                                                            If IsDate(LaTV(C1, 0)) = True And IsDate(LaTV(C1, 1)) = True Then
                                                                                 Fase = 902
 
-                                                                                If DateDiff("d", CDatum(LaTV(C1, 0), "00/00/0000"), CDatum(Mid(Ber(TA3), P1, P2 - P1), "00/00/0000")) >= 0 Then
+                                                                                If DateDiff("d", LaTV(C1, 0), Mid(Ber(TA3), P1, P2 - P1)) >= 0 Then
                                                                                     Fase = 903
                                                                                     Fase = 904
-                                                                                    If DateDiff("d", CDatum(Mid(Ber(Z5), P1, P2 - P1), "00/00/0000"), CDatum(LaTV(C1, 1), "00/00/0000")) >= 0 Then
+                                                                                    If DateDiff("d", Mid(Ber(Z5), P1, P2 - P1), LaTV(C1, 1)) >= 0 Then
                                                                                         Fase = 905
                                                                                         COTX = C1
                                                                                         Exit For

@@ -116,7 +116,7 @@ Partial Public Class Frm6PrLA
                 If InpBoxAntw = "" Then
                     Exit Sub
                 Else
-                    If IsDatum(InpBoxAntw) Then
+                    If IsDate(InpBoxAntw) Then
                         FoutieveInvoer = True
                         If InpBoxAntw.Length <> 10 Then    '30-11-2021
                             FoutieveInvoer = False

@@ -363,7 +363,7 @@ Public Class FrmLaSerie
             If IsDatum(uitersteBetaaldatum) Then
                 Fase = 812
                 If Opaat = 1 Then
-                    datum = DateAdd("m", 1, CDatum(uitersteBetaaldatum, "00/00/0000"))
+                    datum = DateAdd("m", 1, uitersteBetaaldatum)
                 Else
                     datum = CDatum(uitersteBetaaldatum, "00/00/0000")
                     datum = datum.AddMonths(2)
