@@ -60,13 +60,14 @@ Partial Public Module GeneralFunctions
 
     Public Function ConvertToInt32(ByVal waarde As Object) As Int32
         Dim getal As Double
-        If waarde Is Nothing OrElse Not Double.TryParse(waarde.ToString.Trim, getal) Then Return 0
+        If waarde Is Nothing OrElse Not Double.TryParse(Convert.ToString(waarde, Globalization.CultureInfo.InvariantCulture).Trim, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, getal) Then Return 0
         Return Convert.ToInt32(getal)
     End Function
 
+    ''' <summary>Een getal zoals het in de bestanden staat (met een punt); een fout getal geeft 0.</summary>
     Public Function ConvertToDouble(ByVal waarde As Object) As Double
         Dim getal As Double
-        If waarde Is Nothing OrElse Not Double.TryParse(waarde.ToString.Trim, getal) Then Return 0
+        If waarde Is Nothing OrElse Not Double.TryParse(Convert.ToString(waarde, Globalization.CultureInfo.InvariantCulture).Trim, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, getal) Then Return 0
         Return getal
     End Function
 

@@ -277,11 +277,11 @@ Partial Public Class Frm2Log1
                 If ConvertToDouble(SL(I, 1)) >= 100 And ConvertToDouble(SL(I, 1)) < 200 Then
                     If LK(4, ConvertToInt32(SL(I, 1)) - 100).Substring(4, 1) = "1" And _
                         LK(4, ConvertToInt32(SL(I, 1)) - 100).Substring(9, 1) = "1" And LK(4, ConvertToInt32(SL(I, 1)) - 100).Substring(27, 1) <> "E" And Not ConvertToDouble(LK(3, ConvertToInt32(SL(I, 1)) - 100)) = 15 Then
-                        LnInGld(1, EN, TN) = LnInGld(1, EN, TN) + Val(SL(I, 3))
+                        LnInGld(1, EN, TN) = LnInGld(1, EN, TN) + ConvertToDouble(SL(I, 3))
 
                         'Alle looncomponenten met code "F" naar LnInGld
                     ElseIf LK(4, ConvertToInt32(SL(I, 1)) - 100).Substring(27, 1) = "F" Then
-                        LnInGld(1, EN, TN) = LnInGld(1, EN, TN) + Val(SL(I, 3))
+                        LnInGld(1, EN, TN) = LnInGld(1, EN, TN) + ConvertToDouble(SL(I, 3))
 
                     End If
                 End If

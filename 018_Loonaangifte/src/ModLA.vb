@@ -153,7 +153,7 @@ Public Module ModLA
             Fase = 0
             ErBnaam = bestand
             BerLaatste = 0
-            Using sr As New StreamReader(bestand, System.Text.Encoding.GetEncoding("ISO-8859-1"))
+            Using sr As New StreamReader(bestand)
                 Do While Not sr.EndOfStream And BerLaatste < UBound(Ber)
                     BerLaatste += 1
                     Ber(BerLaatste) = sr.ReadLine.TrimStart(Chr(9), " "c)
