@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frm_FondsenLijst
+Partial Class frm_LijstPrint
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -84,7 +84,7 @@ Partial Class frm_FondsenLijst
         Me.cmd_Einde.Size = New System.Drawing.Size(55, 47)
         Me.cmd_Einde.TabIndex = 146
         '
-        'frm_FondsenLijst
+        'frm_LijstPrint
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -96,8 +96,6 @@ Partial Class frm_FondsenLijst
         Me.Controls.Add(Me.cmd_Email)
         Me.Controls.Add(Me.cmd_Terug)
         Me.Controls.Add(Me.cmd_Einde)
-        Me.Name = "frm_FondsenLijst"
-        Me.Text = "Fondsenlijst"
         Me.ResumeLayout(False)
 
     End Sub
