@@ -64,10 +64,12 @@ Partial Public Module GeneralFunctions
         Return Convert.ToInt32(getal)
     End Function
 
-    ''' <summary>Een getal zoals het in de bestanden staat (met een punt); een fout getal geeft 0.</summary>
+    ''' <summary>Een getal zoals het in de bestanden staat (met een punt) of, zonder punt, met een decimale komma ("2310,45"); een fout getal geeft 0.</summary>
     Public Function ConvertToDouble(ByVal waarde As Object) As Double
         Dim getal As Double
-        If waarde Is Nothing OrElse Not Double.TryParse(Convert.ToString(waarde, Globalization.CultureInfo.InvariantCulture).Trim, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, getal) Then Return 0
+        Dim tekst As String = Convert.ToString(waarde, Globalization.CultureInfo.InvariantCulture).Trim
+        If Not tekst.Contains(".") Then tekst = tekst.Replace(",", ".")
+        If waarde Is Nothing OrElse Not Double.TryParse(tekst, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, getal) Then Return 0
         Return getal
     End Function
 

@@ -110,16 +110,16 @@ Public Class FrmLK
             afrondenBeneden = rdb_AfrondingBeneden.Checked
             afrondenBoven = rdb_AfrondingBoven.Checked
             Fase = 19
-            ' Val returns 0 for empty or non-numeric text, so such input is rejected the same way
-            ' as 0.
-            If Val(GP.Text) = 0 Then
+            ' GetalAsDouble returns 0 for empty or non-numeric text, so such input is rejected the
+            ' same way as 0.
+            If GP.GetalAsDouble = 0 Then
                 Resp = MsgBox("U dient eerst een percentage in te geven.", , "Invoercontrole")
                 GP.Focus()
                 Exit Sub
             End If
             Fase = 23
             ' A percentage of 3 gives Perc = 1 + 3 / 100 = 1.03.
-            Perc = 1 + Val(GP.Text) / 100
+            Perc = 1 + GP.GetalAsDouble / 100
             ' Index 5 gives code 105. With nothing selected, SelectedIndex is -1, which gives 99
             ' and fails the check below unless scale salary is ticked.
             LoonK = 100 + LstLK.SelectedIndex

@@ -191,6 +191,22 @@ Public Class FendeFenTests
     End Sub
 
     <Fact>
+    Public Sub BedragenMetCentenInKasBankEnSepa()
+        Dim map = Opzet()
+        File.WriteAllLines(map & "001/001SL0002.dat", Boeking("1", "31/01/2026", "31/01/26 10:20", "2", "1800.45"))
+        Dim g = Staat(Sub(frm)
+                          Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
+                          BestandKiezen(frm, "sfd_SaveBestandAs")
+                          Veld(Of CheckBox)(frm, "chk_SepaBestand").Checked = True
+                          Veld(Of LogiSalDateBox)(frm, "lgs_BetaalDatum").AddValue(Date.Today.AddDays(1))
+                      End Sub)
+        Assert.Equal(g.nettoTotaal, g.totaalPerBank + g.totaalPerKas, 2)
+        Dim xml = File.ReadAllText(Directory.GetFiles(map, "SEPA*.XML").Single)
+        Assert.Contains("<InstdAmt Ccy=""EUR"">1800.45</InstdAmt>", xml)
+        Assert.Contains("<CtrlSum>" & (g.totaalPerBank).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "</CtrlSum>", xml)
+    End Sub
+
+    <Fact>
     Public Sub IbanExportEnImportVanAlleWerkgevers()
         Dim map = Opzet()
         File.WriteAllLines(map & "iban.csv", {"417164300;NL91ABNA0417164300;ABNANL2A;x", "123456789;NL20INGB0001234567;INGBNL2A;x",

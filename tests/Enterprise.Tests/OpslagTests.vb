@@ -110,6 +110,18 @@ Public Class OpslagTests
     End Sub
 
     <Fact>
+    Public Sub PercentageMetKomma_RondtNaarBoven()
+        Dim map = Opzet()
+        File.WriteAllLines(map & "001/001LK0001.dat", {"100", "3000", "105", "2345.67"})
+        MetAntwoord(Sub()
+                        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
+                        Lid(Of Button)(Kies("2,50", False, True), "CmdDoe").PerformClick()
+                    End Sub)
+        ' 2345,67 x 1,025 = 2404,31, naar boven afgerond 2405.
+        Assert.Equal("2405", Bedrag(map, "0001", "105").Trim)
+    End Sub
+
+    <Fact>
     Public Sub GeenPercentage_Geweigerd()
         Opzet()
         Dim geopend As Boolean
