@@ -273,8 +273,8 @@ Public Class frm_LoonCode
                                     "Wij adviseren u slechts bij het begin van een nieuw boekjaar looncodes te verwijderen." + Environment.NewLine +
                                     "Weet u zeker dat u deze looncode wilt verwijderen?"
 
-            ' On Yes the slot is reset to type 0 with no ledger accounts. LK1 and LK8 are left
-            ' unchanged, and the list row keeps only its code number.
+            ' On Yes the slot is reset to type 0 with no ledger accounts and no default amount. LK1
+            ' is left unchanged, and the list row keeps only its code number.
             If MessageBox.Show(tekst, "LogiSal", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.Yes Then
                 'De looncode is geselecteerd én moet worden verwijderd:
                 LK2(currentLoonCode - 100) = "" 'looncodenaam
@@ -285,6 +285,7 @@ Public Class frm_LoonCode
                 LK5(currentLoonCode - 100) = "0" 'debet grootboek
                 LK6(currentLoonCode - 100) = "0" 'credit grootboek
                 LK7(currentLoonCode - 100) = "0" 'overuren factor
+                LK8(currentLoonCode - 100) = "" 'standaard bedrag
                 lbl_Naam.Text = "Naam"
                 txt_Naam.Text = ""
                 lst_LoonCodes.Items(lst_LoonCodes.SelectedIndex) = CStr(currentLoonCode) + " "
@@ -1096,13 +1097,13 @@ Public Class frm_LoonCode
 
         Try
             ' A zero amount is stored as an empty string, which FillListBoxen trims and loads
-            ' back. Any other amount is stored as the number's text in the current culture. Only
+            ' back. Any other amount is stored as the files keep it, with a point ("12.50"). Only
             ' an exit that changes the amount marks the data as changed.
             Dim oud As String = LK8(currentLoonCode - 100)
             If lgs_LoonCodeBedrag.GetalAsDouble = 0 Then
                 LK8(currentLoonCode - 100) = ""
             Else
-                LK8(currentLoonCode - 100) = lgs_LoonCodeBedrag.GetalAsDouble.ToString
+                LK8(currentLoonCode - 100) = lgs_LoonCodeBedrag.GetalAsFormatted
             End If
             If LK8(currentLoonCode - 100) <> oud Then gegevensGewijzigd = True
 

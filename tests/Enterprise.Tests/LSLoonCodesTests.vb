@@ -147,7 +147,7 @@ Public Class LSLoonCodesTests
     <Fact>
     Public Sub VerwijderenZetCodeTerugEnMasterSchrijftMaslkFix()
         Dim map = MaakWerkgever()
-        File.Copy(map & "001/001lk.dat", map & "maslk.fix")
+        File.WriteAllLines(map & "maslk.fix", File.ReadAllLines(map & "001/001lk.dat").Select(Function(r, i) If(i = 0, r.Replace(";""""", ";""15.00"""), r)))
         File.Copy(map & "001/001grt.dat", map & "masgrt.fix")
         MetAntwoord(Sub()
                         Dim kies As New LS_LoonCodes.frm_KiesWerkgever
@@ -162,6 +162,22 @@ Public Class LSLoonCodesTests
                         lc.Close()
                     End Sub, DialogResult.Yes)
         Assert.StartsWith("""0"";"""";""00""", File.ReadAllLines(map & "maslk.fix")(0))
+        Assert.EndsWith(";""0"";""""", File.ReadAllLines(map & "maslk.fix")(0))
         Assert.StartsWith("""0"";""Salaris""", File.ReadAllLines(map & "001/001lk.dat")(0))
+    End Sub
+
+    <Fact>
+    Public Sub BedragMetCentenWordtMetPuntOpgeslagen()
+        Dim map = MaakWerkgever()
+        MetAntwoord(Sub()
+                        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
+                        Dim lc = OpenLoonCodes(New LS_LoonCodes.frm_KiesWerkgever)
+                        KiesCode(lc, 5)
+                        lc.Controls.Find("lgs_LoonCodeBedrag", True)(0).Text = "12,50"
+                        Roep(lc, "lgs_LoonCodeBedrag_Leave")
+                        lc.Close()
+                    End Sub, DialogResult.Yes)
+        LeesLoonKode("001")
+        Assert.Equal(12.5, ConvertToDouble(LK(8, 5)))
     End Sub
 End Class
