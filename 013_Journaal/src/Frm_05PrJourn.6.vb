@@ -134,6 +134,7 @@ Partial Public Class Frm_05PrJourn
             ' to decide which rows are kept.
             Dim grtot(100, 100) As Double
             GTH = 1
+            EerstePeriode = True
             Do
                 Fase = 3
                 ' Gives the period as a four-digit label for error context; for example, GTH = 3

@@ -82,11 +82,10 @@ Public Class Frm_05WgKies
                 ' period.
                 Pvan = ConvertToInt32(VBLperiode)
                 Ptm = ConvertToInt32(VBLperiode)
-                ' Employer master data, ledger and wage codes are read before the print form is
-                ' created.
-                Call LeesWgStam()
-                Call LeesGrootboek(WgNr)
-                Call LeesLoonKode(WgNr)
+                ' Employer master data, departments, wage codes and both ledgers (the second holds the
+                ' levy and subsidy accounts) are read as the chooser reads them, before the print form
+                ' is created.
+                Call HaalWgStamAfd()
                 Dim tJournP As Frm_05PrJourn = New Frm_05PrJourn()
                 tJournP.Show()
                 ' The selection screen is closed right away, so in command-line mode it is never

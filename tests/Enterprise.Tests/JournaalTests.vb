@@ -149,6 +149,20 @@ Public Class JournaalTests
     End Sub
 
     <Fact>
+    Public Sub PaginaPerPeriodeBegintZonderLegePagina()
+        Opzet()
+        Dim t As String = ""
+        MetAntwoord(Sub()
+                        Kies("CmdOpen_Click")
+                        CType(Knop(Venster("frm_05KeuzePer"), "ChkPagina"), CheckBox).Checked = True
+                        t = Tekst(Journaal("01", "02"))
+                    End Sub)
+        Dim paginas = t.Split({New String("-"c, 60)}, StringSplitOptions.None)
+        Assert.Equal(2, paginas.Length)
+        Assert.Contains("Periode: 1.", paginas(0))
+    End Sub
+
+    <Fact>
     Public Sub JournaalOverTijdvakKomtOnderDeGekozenPeriode()
         Opzet()
         Dim t As String = ""
@@ -404,12 +418,14 @@ Public Class JournaalTests
         For Each f In Directory.GetFiles(bin).Where(Function(b) {".dll", ".fix", ".kop"}.Contains(Path.GetExtension(b).ToLower) OrElse b.EndsWith("Journaal.exe"))
             If Not File.Exists(map & Path.GetFileName(f)) Then File.Copy(f, map & Path.GetFileName(f))
         Next
+        File.WriteAllText(map & "001/001EINDH.DAT", "2,28/02/2026" & String.Concat(Enumerable.Repeat(",", 10)) & ",120.00")
         Dim start As New ProcessStartInfo("mono", "Journaal.exe VBLDOEN 02 001") With {.WorkingDirectory = map, .UseShellExecute = False}
         start.EnvironmentVariables("MONO_IOMAP") = "all"
         Using p = Process.Start(start)
             If Not p.WaitForExit(60000) Then p.Kill()
         End Using
-        Assert.True(File.Exists(map & "pdf/JournaalPeriode02.PDF"))
+        Dim pdf = Process.Start(New ProcessStartInfo("pdftotext", "-layout " & map & "pdf/JournaalPeriode02.PDF -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.Matches("0091 Rekening 91 .* 120[.,]00", pdf.StandardOutput.ReadToEnd)
     End Sub
 
     <Fact>
