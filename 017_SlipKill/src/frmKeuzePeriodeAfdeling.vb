@@ -216,10 +216,10 @@ Public Class frmKeuzePeriodeAfdeling
                         Dim tempSlip As New objSlipsTeVerwijderen
                         tempSlip.werkGeverNummer = WgNr
                         tempSlip.werkNemerNummer = empNr
-                        ' The period is padded with "0" to three characters by AddCharToString.
+                        ' The period is padded in front with "0" to three characters, "2" gives "002".
                         ' The net pay comes from SL(3, 5), and the first wage code and its amount
                         ' come from SL(20, 1) and SL(20, 3), both amounts shown with two decimals.
-                        tempSlip.periode = AddCharToString(SL(1, 2), "0", 3)
+                        tempSlip.periode = AddCharToString(SL(1, 2), "0", 3, LogiSal.GeneralFunctions.StartPosition.LeftPlaceValue)
                         tempSlip.periodeDatum = SL(1, 3)
                         tempSlip.nettoBedrag = FormatNumber(SL(3, 5), 2)
                         tempSlip.eersteLoonCode = SL(20, 1)

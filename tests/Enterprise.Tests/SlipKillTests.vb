@@ -137,8 +137,9 @@ Public Class SlipKillTests
         Assert.True(InPortal(portal, "0003", 2))
     End Sub
 
-    ''' <summary>Zoekt in periode 2 (afdeling leeg of gegeven), selecteert de regels en verwijdert ze.</summary>
-    Private Shared Sub PeriodeVerwijderen(afdeling As Integer, ParamArray regels() As Integer)
+    ''' <summary>Zoekt in periode 2 (afdeling leeg of gegeven), selecteert de regels en verwijdert ze; geeft de getoonde perioden.</summary>
+    Private Shared Function PeriodeVerwijderen(afdeling As Integer, ParamArray regels() As Integer) As String()
+        Dim getoond As String() = Nothing
         MetAntwoord(Sub()
                         Dim frm As New frmKeuzePeriodeAfdeling
                         frm.Show()
@@ -146,12 +147,14 @@ Public Class SlipKillTests
                         If afdeling > 0 Then Veld(Of ComboBox)(frm, "cbo_Afdeling").SelectedIndex = afdeling - 1
                         Veld(Of Button)(frm, "cmd_Zoek").PerformClick()
                         Dim lijst = Veld(Of ListView)(frm, "lvw_Slips")
+                        getoond = lijst.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text).ToArray
                         For Each r In regels
                             lijst.Items(r).Selected = True
                         Next
                         Veld(Of Button)(frm, "cmd_Verwijderen").PerformClick()
                     End Sub, DialogResult.Yes)
-    End Sub
+        Return getoond
+    End Function
 
     <Fact>
     Public Sub PeriodeVerwijderenAlleenGeselecteerdeBoeking()
@@ -165,7 +168,7 @@ Public Class SlipKillTests
     <Fact>
     Public Sub PeriodeVerwijderenPortalVoorDeGoedeWerknemer()
         Dim portal = Opzet()
-        PeriodeVerwijderen(0, 0)
+        Assert.Equal({"002", "002", "002"}, PeriodeVerwijderen(0, 0))
         Assert.Equal(2, Perioden("0001").Length)
         Assert.False(InPortal(portal, "0001", 2))
         Assert.True(InPortal(portal, "0002", 2))
