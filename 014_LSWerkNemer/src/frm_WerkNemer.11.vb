@@ -478,8 +478,8 @@ Partial Public Class frm_WerkNemer
                     VulGridLoonCodes()
                 Case frm_WerkNemer.loonCodeActies.bewerken
                     dgv_LoonCodes.CurrentRow.Cells(2).Value = lgs_LoonCodeBedrag.GetalAsFormatted
-                    ' Grid row i is matched to Wlk slot i + 1. This holds only while the grid
-                    ' shows Wlk in the same order.
+                    ' Grid row i is matched to Wlk slot i + 1: both are in code order, because
+                    ' LoadActions sorts Wlk as it reads it and each add sorts it again.
                     Wlk(2, dgv_LoonCodes.CurrentRow.Index + 1) = lgs_LoonCodeBedrag.GetalAsFormatted
 
                     gekozenLoonCode = (Convert.ToInt32(dgv_LoonCodes.CurrentRow.Cells(0).Value) - 100).ToString

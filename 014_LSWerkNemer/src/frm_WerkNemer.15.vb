@@ -93,6 +93,8 @@ Partial Public Class frm_WerkNemer
 
             Fase = 14
             LeesEmployeeLoonCodes()
+            ' Sorted by code as the grid is, so grid row i is Wlk slot i + 1 for edit and delete.
+            SorteerLoonCodes()
             ' Keeps a copy of the wage-code table as loaded (rows 1 to 2, entries 1 to 30) in
             ' OriWlk, taken before the screen is filled from it.
             For oo = 1 To 2

@@ -221,6 +221,26 @@ Public Class LSWerkNemerTests
     End Sub
 
     <Fact>
+    Public Sub LooncodesUitOngesorteerdBestandWijzigenEnVerwijderen()
+        Opzet()
+        Werknemer("0001", "Jansen")
+        File.WriteAllLines(Pad.TrimEnd("\"c) & "/001/001LK0001.dat", {"180", "50.00", "100", "3000.00", "110", "10.00"})
+        MetAntwoord(Sub()
+                        Dim frm = Open("0001")
+                        Dim grid = Veld(Of DataGridView)(frm, "dgv_LoonCodes")
+                        Veld(Of TabControl)(frm, "tbc_WerkNemer").SelectedTab = Veld(Of TabPage)(frm, "tpg_LoonED")
+                        grid.CurrentCell = grid.Rows(1).Cells(1)
+                        Klik(frm, "cmd_LoonCodeVerwijderen")
+                        grid.CurrentCell = grid.Rows(0).Cells(1)
+                        Klik(frm, "cmd_LoonCodeWijzigen")
+                        Veld(Of LogiSalNumberBox)(frm, "lgs_LoonCodeBedrag").Text = "3100"
+                        Klik(frm, "cmd_LoonCodeUitvoeren")
+                        Klik(frm, "cmd_Terug")
+                    End Sub, DialogResult.Yes)
+        Assert.Equal({"""100""", """3100.00""", """180""", """50.00""", """"""}, File.ReadAllLines(Pad.TrimEnd("\"c) & "/001/001LK0001.dat").Take(5))
+    End Sub
+
+    <Fact>
     Public Sub VastLoonEnUurloon()
         Opzet()
         Werknemer("0001", "Jansen")
