@@ -1210,8 +1210,8 @@ Partial Public Class Frm5Log3
             Fase = 76
             '1.1.23
             ModLA.X = vbTab + vbTab + vbTab + vbTab + vbTab + vbTab
-            ' IndLhKort is J when the first character of DivCod is 1, and N for anything else.
-            If Strings.Left(ModLA.DivCod(1, ModLA.EN, Gtv), 1) = "1" Then
+            ' IndLhKort is J when the first character of DivCod is J, and N for anything else.
+            If Strings.Left(ModLA.DivCod(1, ModLA.EN, Gtv), 1) = "J" Then
                 Oude = "J"
             Else
                 Oude = "N"

@@ -268,6 +268,15 @@ Public Class LoonaangifteTests
     End Sub
 
     <Fact>
+    Public Sub LoonheffingskortingInDeXml()
+        Dim map = Opzet()
+        File.WriteAllText(map & "001/001SL0002.dat", File.ReadAllText(map & "001/001SL0002.dat").Replace("""J-311JJ""", """N-311JJ"""))
+        MetAntwoord(Sub() NaarPrint())
+        Dim xml = File.ReadAllText(map & "001/tempxml.tmp")
+        Assert.Equal({"J", "N"}, Regex.Matches(xml, "<IndLhKort>(.)</IndLhKort>").Cast(Of Match).Select(Function(m) m.Groups(1).Value))
+    End Sub
+
+    <Fact>
     Public Sub PrintenZonderFout()
         Opzet()
         MetAntwoord(Sub() CType(Knop(NaarPrint(), "cmdPrint"), Button).PerformClick())
