@@ -323,8 +323,8 @@ Partial Public Class Frm6PrLA
             FileIO.FileSystem.CopyFile(Pad & WgNr & "\tempxml.tmp", Pad & WgNr & "\" & XJaarCorrKenmerk & ".XLH", True)
             ' The pause separates the two copies of a correction.
             Call Pause(2)
-            ErBnaam = "Kopieer " & Pad & WgNr & "\tempcorr" & XmlAangTijdvakCorr & ".tmp naar " & Pad & WgNr & "\LACorr" + XmlAangTijdvakCorr + ".DAT"
-            FileIO.FileSystem.CopyFile(Pad & WgNr & "\tempcorr" & XmlAangTijdvakCorr & ".tmp", Pad & WgNr & "\LACorr" + XmlAangTijdvakCorr + ".DAT", True)
+            ErBnaam = "Kopieer " & Pad & WgNr & "\TEMPCORR" & XmlAangTijdvakCorr & ".TMP naar " & Pad & WgNr & "\LACorr" + XmlAangTijdvakCorr + ".DAT"
+            FileIO.FileSystem.CopyFile(Pad & WgNr & "\TEMPCORR" & XmlAangTijdvakCorr & ".TMP", Pad & WgNr & "\LACorr" + XmlAangTijdvakCorr + ".DAT", True)
          End If
          ' Reached only when every copy succeeded, because an exception jumps to the handler and
          ' leaves LaXmlGemaakt unchanged.

@@ -290,10 +290,10 @@ Public Class FrmHist
                 Oude = Strings.Right(Oude, 2)
                 ' And binds tighter than Or, so this matches code 40 or codes 81 to 89.
                 If Val(Oude) = 40 Or Val(Oude) > 80 And Val(Oude) < 90 Then
-                    ' Each line of LAcorr plus the code (for example LAcorr85.dat for code 85) is
+                    ' Each line of LACorr plus the code (for example LACorr85.DAT for code 85) is
                     ' shown in one message before printing, because these amounts are not on the
                     ' print.
-                    Bnaam = Pad & WgNr & "\LAcorr" & Oude & ".dat"
+                    Bnaam = Pad & WgNr & "\LACorr" & Oude & ".DAT"
                     tekst = ""
                     Oude = ""
                     tekst = "Wij laten eerst even de bedragen zien (die staan niet op de print):"
@@ -328,10 +328,10 @@ Public Class FrmHist
                 Microsoft.VisualBasic.FileIO.FileSystem.CopyFile(Pad & WgNr & "\tempxml.tmp", Pad & WgNr & "\" & XJaarCorrKenmerk & ".XLH", True)
 
 
-                ErBnaam = "Kopieer " & Pad & WgNr & "\tempcorr" & XmlAangTijdvakCorr & ".tmp naar " & Pad & WgNr & "\LACorr" & XmlAangTijdvakCorr & ".DAT"
+                ErBnaam = "Kopieer " & Pad & WgNr & "\TEMPCORR" & XmlAangTijdvakCorr & ".TMP naar " & Pad & WgNr & "\LACorr" & XmlAangTijdvakCorr & ".DAT"
                 ' aangifte kijken
 
-                Microsoft.VisualBasic.FileIO.FileSystem.CopyFile(Pad & WgNr & "\tempcorr" & XmlAangTijdvakCorr & ".tmp", Pad & WgNr & "\LACorr" & XmlAangTijdvakCorr & ".DAT", True)
+                Microsoft.VisualBasic.FileIO.FileSystem.CopyFile(Pad & WgNr & "\TEMPCORR" & XmlAangTijdvakCorr & ".TMP", Pad & WgNr & "\LACorr" & XmlAangTijdvakCorr & ".DAT", True)
 
             End If
             ' Frm6PrLA is opened modeless and this form stays open, which is why Activated later

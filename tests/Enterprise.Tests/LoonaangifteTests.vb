@@ -277,6 +277,32 @@ Public Class LoonaangifteTests
     End Sub
 
     <Fact>
+    Public Sub CorrectieAchterafTotInDeHistorie()
+        Opzet()
+        MetAntwoord(Sub()
+                        Serie(1, 2)
+                        CType(Knop(Venster("FrmLaSerie"), "cmdTerug"), Button).PerformClick()
+                        Kies("cmdAangifte")
+                        Dim f1 = CType(Venster("Frm1Tijdvak"), Frm1Tijdvak)
+                        CType(Knop(f1, "lstTV"), ListBox).SelectedIndex = 13
+                        ' achter de licentiecontrole van cmdOK: wat cmdOK daarna doet
+                        XmlAangTijdvak = "13" : AllTheWay = True
+                        f1.KnopOkClick()
+                        Call New Frm2Log1().Show()
+                        f1.Close()
+                        Dim pr = Wacht("Frm6PrLA")
+                        pr.GetType.GetMethod("XLHmaken").Invoke(pr, Nothing) ' achter de democontrole van de indienknoppen
+                        CType(Knop(pr, "cmdTerug"), Button).PerformClick()
+                        Kies("cmdHist")
+                        Dim hi = Wacht("FrmHist")
+                        Dim lijst = CType(Knop(hi, "lstHist"), ListBox)
+                        lijst.SelectedIndex = lijst.Items.Cast(Of String).ToList.FindIndex(Function(r) r.Contains("Jaarcorrectie nr.1"))
+                        CType(Knop(hi, "cmdZien"), Button).PerformClick()
+                    End Sub, DialogResult.Yes)
+        Assert.Contains("Tijdvak 2 = 1748", String.Join("|", Beantwoord))
+    End Sub
+
+    <Fact>
     Public Sub PrintenZonderFout()
         Opzet()
         MetAntwoord(Sub() CType(Knop(NaarPrint(), "cmdPrint"), Button).PerformClick())
