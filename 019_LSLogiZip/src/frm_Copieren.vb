@@ -210,10 +210,9 @@ Public Class frm_Copieren
                 If Controles(True) = False Then Exit Sub
                 Fase = 375
                 DirName = fbd_DirBestemming.SelectedPath
-                ' A trailing backslash is added so the path can be compared with Pad, which all
-                ' path building in this form assumes ends in one.
-                If DirName.Substring(DirName.Length - 1) <> "\" Then
-                    DirName = DirName & "\"
+                ' The separator that Pad ends in is added so the path can be compared with Pad.
+                If DirName.Substring(DirName.Length - 1) <> Pad.Substring(Pad.Length - 1) Then
+                    DirName = DirName & Pad.Substring(Pad.Length - 1)
                 End If
                 ' Choosing the program folder itself is refused, since the output would land among
                 ' the source folders under Pad.
@@ -1055,8 +1054,8 @@ Public Class frm_Copieren
                 If Controles(True) = False Then Exit Sub
                 Fase = 375
                 DirName = fbd_DirBestemming.SelectedPath
-                If DirName.Substring(DirName.Length - 1) <> "\" Then
-                    DirName = DirName & "\"
+                If DirName.Substring(DirName.Length - 1) <> Pad.Substring(Pad.Length - 1) Then
+                    DirName = DirName & Pad.Substring(Pad.Length - 1)
                 End If
                 If Pad = DirName Then
                     MessageBox.Show("U mag de map van LogiSal zelf niet selecteren. Kies een andere bestemming.", "Niet gelukt", _

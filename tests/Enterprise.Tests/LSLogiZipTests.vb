@@ -114,6 +114,15 @@ Public Class LSLogiZipTests
         Assert.Empty(Directory.GetFiles(Pad.TrimEnd("\"c), "*.zip"))
     End Sub
 
+    <Fact>
+    Public Sub ProgrammamapGeweigerdAlsPadOpSchuineStreepEindigt()
+        Opzet()
+        Pad = Pad.TrimEnd("\"c) & "/"
+        instellingen.copieerAdres = Pad.TrimEnd("/"c)
+        MetAntwoord(Sub() Veld(Of Button)(Copieren(0), "cmd_ZipSelectie").PerformClick())
+        Assert.Contains("U mag de map van LogiSal zelf niet selecteren", String.Join("|", Beantwoord))
+    End Sub
+
     ''' <summary>Zipt 001 en 002 zonder wachtwoord en wijzigt daarna 001; geeft de zip.</summary>
     Private Shared Function ZipEnWijzig(doel As String, Optional ww As String = "") As String
         MetAntwoord(Sub()
