@@ -146,7 +146,7 @@ Partial Class frm_About
         Me.lbl_Dll2.Name = "lbl_Dll2"
         Me.lbl_Dll2.Size = New System.Drawing.Size(83, 13)
         Me.lbl_Dll2.TabIndex = 37
-        Me.lbl_Dll2.Text = "LogiSal Controls"
+        Me.lbl_Dll2.Text = ""
         '
         'lbl_Dll3
         '
@@ -156,7 +156,7 @@ Partial Class frm_About
         Me.lbl_Dll3.Name = "lbl_Dll3"
         Me.lbl_Dll3.Size = New System.Drawing.Size(83, 13)
         Me.lbl_Dll3.TabIndex = 38
-        Me.lbl_Dll3.Text = "LogiSal Controls"
+        Me.lbl_Dll3.Text = ""
         '
         'lbl_Url
         '
@@ -236,7 +236,7 @@ Partial Class frm_About
         Me.lbl_Dll2Versie.Name = "lbl_Dll2Versie"
         Me.lbl_Dll2Versie.Size = New System.Drawing.Size(83, 13)
         Me.lbl_Dll2Versie.TabIndex = 46
-        Me.lbl_Dll2Versie.Text = "LogiSal Controls"
+        Me.lbl_Dll2Versie.Text = ""
         '
         'lbl_Dll3Versie
         '
@@ -246,7 +246,7 @@ Partial Class frm_About
         Me.lbl_Dll3Versie.Name = "lbl_Dll3Versie"
         Me.lbl_Dll3Versie.Size = New System.Drawing.Size(83, 13)
         Me.lbl_Dll3Versie.TabIndex = 47
-        Me.lbl_Dll3Versie.Text = "LogiSal Controls"
+        Me.lbl_Dll3Versie.Text = ""
         '
         'lbl_Systeem
         '

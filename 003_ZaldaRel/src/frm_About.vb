@@ -65,10 +65,10 @@ Public Class frm_About
 			lbl_Omschrijving.Text = "LogiSal is een programma van Renvofen b.v. 012-3456789"
 			lbl_Url.Text = "www.salarissoftware.example"
 
-			' When a library is missing, its two labels keep the designer placeholder text.
-			If IO.File.Exists(Pad & "LogiSalClasses.dll") Then
-				Dim versieInfoDll1 As FileVersionInfo = FileVersionInfo.GetVersionInfo(Pad & "logiSalClasses.dll")
-				lbl_Dll1.Text = "LogiSalClasses.dll"
+			' When a library is missing, its two labels keep the designer text, empty in rows 2 and 3.
+			If IO.File.Exists(Pad & "LogiSal.dll") Then
+				Dim versieInfoDll1 As FileVersionInfo = FileVersionInfo.GetVersionInfo(Pad & "LogiSal.dll")
+				lbl_Dll1.Text = "LogiSal.dll"
 				lbl_Dll1Versie.Text = "Versie " & versieInfoDll1.FileVersion
 			End If
 

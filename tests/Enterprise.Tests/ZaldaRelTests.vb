@@ -59,4 +59,18 @@ Public Class ZaldaRelTests
                         Assert.NotEqual("", Veld(Of Label)(frm, "lbl_OsVersie").Text)
                     End Sub)
     End Sub
+
+    <Fact>
+    Public Sub OverLogiSalNoemtLogiSalDll()
+        Dim map = NieuwePad()
+        File.Copy(GetType(objUser).Assembly.Location, map & "LogiSal.dll")
+        instellingen.versieNummer = "2026.100"
+        MetAntwoord(Sub()
+                        Dim frm As New frm_About
+                        frm.Show()
+                        Assert.Equal("LogiSal.dll", Veld(Of Label)(frm, "lbl_Dll1").Text)
+                        Assert.Equal("Versie " & Diagnostics.FileVersionInfo.GetVersionInfo(map & "LogiSal.dll").FileVersion, Veld(Of Label)(frm, "lbl_Dll1Versie").Text)
+                        Assert.Equal("", Veld(Of Label)(frm, "lbl_Dll2").Text & Veld(Of Label)(frm, "lbl_Dll3Versie").Text)
+                    End Sub)
+    End Sub
 End Class
