@@ -1510,10 +1510,9 @@ Public Class frm_07StartImport
                 Emp(108) = (Vakantiegeld.ToString).Replace(",", ".")
 
                 Fase = 261
-                ' Salary is added only when Emp(108) equals the unmodified ToString text, which
-                ' holds when that text has no comma. Example: "1234.5" matches, but "1234,5" was
-                ' stored as "1234.5" and does not, leaving Emp(161) unchanged.
-                If importSettings.importJaarloon And Emp(108) = Vakantiegeld.ToString Then
+                ' Emp(108) is compared in the form it was stored in, with a point, so salary is added
+                ' whether or not the holiday base has cents.
+                If importSettings.importJaarloon And Emp(108) = (Vakantiegeld.ToString).Replace(",", ".") Then
                     Emp(161) = (ConvertToInt32(Emp(161)) + cumulatieveSalaris).ToString
                 End If
                 Fase = 262
