@@ -319,7 +319,7 @@ Public Class frm_SectorCodesLijst
                     reportFunctions.FillTableCell(report, "Sectorcodes", FormatNumber(lvp6(j, 7), 4, False, False, False, 0), j, 2, False)
 
                     'Vullen jaar
-                    reportFunctions.FillTableCell(report, "Sectorcodes", "201" & lvp6(j, 3), j, 6, False)
+                    reportFunctions.FillTableCell(report, "Sectorcodes", ditJaar.ToString.Substring(0, 3) & lvp6(j, 3), j, 6, False)
 
                     'Zoeken whk-codes bij sectorcode 
                     Fase = 27

@@ -63,7 +63,7 @@ Public Class TelsaVexTests
     ''' <summary>
     ''' Pad met de vaste tabellen (fondsen.fix met een vierde fonds WNSWE*), werkgever 001 (werknemers 0001 en 0002,
     ''' fondsen 1 en 4) en 002 (werknemer 0007, fonds 3), hun indexen, boekingen en aangiften; WGdex en AP
-    ''' ingelezen zoals StartAltijd doet.
+    ''' ingelezen en ditJaar gezet zoals StartAltijd doet.
     ''' </summary>
     Private Shared Function Opzet() As String
         Dim map = NieuwePad()
@@ -90,6 +90,7 @@ Public Class TelsaVexTests
         File.WriteAllLines(map & "002/002SL0007.dat", Slips(5))
         LeesWgDex()
         LeesAlgpercFix()
+        ditJaar = 2026
         Beantwoord.Clear()
         Return map
     End Function
@@ -286,11 +287,22 @@ Public Class TelsaVexTests
         MetAntwoord(Sub()
                         Dim frm As New frm_SectorCodesLijst
                         frm.Show()
-                        Assert.Equal("Sectorfonds premie|035-01|1.2300||0.5000|0.2500|2016", Rij(frm, "Sectorcodes", 4))
+                        Assert.Equal("Sectorfonds premie|035-01|1.2300||0.5000|0.2500|2026", Rij(frm, "Sectorcodes", 4))
                         Veld(Of Button)(frm, "cmd_Email").PerformClick()
                     End Sub)
         GeneralFunctions.quitingApplication = False
         Assert.StartsWith("%PDF", File.ReadAllText(map & "LMailSectorlijstSelnoDor.pdf"))
+    End Sub
+
+    <Fact>
+    Public Sub SectorLijstJaarMetHetDecenniumVanDitJaar()
+        Dim map = Opzet()
+        File.WriteAllText(map & "fondsen.fix", File.ReadAllText(map & "fondsen.fix").Replace(";6;", ";5;"))
+        MetAntwoord(Sub()
+                        Dim frm As New frm_SectorCodesLijst
+                        frm.Show()
+                        Assert.EndsWith("|2025", Rij(frm, "Sectorcodes", 4))
+                    End Sub)
     End Sub
 
     <Fact>
