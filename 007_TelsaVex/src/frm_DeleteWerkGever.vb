@@ -69,9 +69,9 @@ Public Class frm_DeleteWerkgever
             ' The deleted employer must not remain the one opened next. The list still holds its
             ' entry, so the loop takes the first item whose three-character number differs: for
             ' items "001", "002" with "001" deleted, it picks "002".
-            If werkGeverVerwijderd = gebruiker.werkGeverLaatstGeopend Then
+            If werkGeverVerwijderd = instellingen.werkGeverLaatstGeopend Then
                 Dim loper As Integer
-                For loper = 0 To lst_WerkGevers.Items.Count
+                For loper = 0 To lst_WerkGevers.Items.Count - 1
                     If lst_WerkGevers.Items(loper).ToString.Substring(0, 3) <> werkGeverVerwijderd Then
                         instellingen.werkGeverLaatstGeopend = lst_WerkGevers.Items(loper).ToString.Substring(0, 3)
                         gebruiker.werkGeverLaatstGeopend = instellingen.werkGeverLaatstGeopend

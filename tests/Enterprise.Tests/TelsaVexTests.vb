@@ -173,6 +173,21 @@ Public Class TelsaVexTests
     End Sub
 
     <Fact>
+    Public Sub VerwijderdeWerkgeverNietMeerLaatstGeopend()
+        Dim map = Opzet()
+        MetAntwoord(Sub()
+                        Dim frm As New frm_DeleteWerkgever
+                        frm.Show()
+                        Veld(Of ListBox)(frm, "lst_WerkGevers").SelectedIndex = 0
+                        Invoer("001")
+                        Roep(frm, "lst_WerkGevers_DoubleClick", frm, EventArgs.Empty)
+                    End Sub)
+        GeneralFunctions.quitingApplication = False
+        Assert.False(Directory.Exists(map & "001"))
+        Assert.Equal("""002""", File.ReadAllLines(map & "instel.kop")(6))
+    End Sub
+
+    <Fact>
     Public Sub WerknemerVerwijderenAchterDeLijst()
         Dim map = Opzet()
         MetAntwoord(Sub()
