@@ -157,23 +157,7 @@ Public Class TelsaVexTests
     End Sub
 
     <Fact>
-    Public Sub WerkgeverVerwijderen()
-        Dim map = Opzet()
-        MetAntwoord(Sub()
-                        Dim frm As New frm_DeleteWerkgever
-                        frm.Show()
-                        Veld(Of ListBox)(frm, "lst_WerkGevers").SelectedIndex = 1
-                        Invoer("002")
-                        Roep(frm, "lst_WerkGevers_DoubleClick", frm, EventArgs.Empty)
-                    End Sub)
-        GeneralFunctions.quitingApplication = False
-        Assert.False(Directory.Exists(map & "002"))
-        Assert.True(File.Exists(map & "001/001wg.dat"))
-        Assert.Equal("""""", File.ReadAllLines(map & "instel.kop")(13))
-    End Sub
-
-    <Fact>
-    Public Sub VerwijderdeWerkgeverNietMeerLaatstGeopend()
+    Public Sub WerkgeverVerwijderenNietMeerLaatstGeopend()
         Dim map = Opzet()
         MetAntwoord(Sub()
                         Dim frm As New frm_DeleteWerkgever
@@ -184,6 +168,8 @@ Public Class TelsaVexTests
                     End Sub)
         GeneralFunctions.quitingApplication = False
         Assert.False(Directory.Exists(map & "001"))
+        Assert.True(File.Exists(map & "002/002wg.dat"))
+        Assert.Equal("""""", File.ReadAllLines(map & "instel.kop")(13))
         Assert.Equal("""002""", File.ReadAllLines(map & "instel.kop")(6))
     End Sub
 
