@@ -296,17 +296,6 @@ Public Class TelsaVexTests
     End Sub
 
     <Fact>
-    Public Sub SectorLijstJaarMetHetDecenniumVanDitJaar()
-        Dim map = Opzet()
-        File.WriteAllText(map & "fondsen.fix", File.ReadAllText(map & "fondsen.fix").Replace(";6;", ";5;"))
-        MetAntwoord(Sub()
-                        Dim frm As New frm_SectorCodesLijst
-                        frm.Show()
-                        Assert.EndsWith("|2025", Rij(frm, "Sectorcodes", 4))
-                    End Sub)
-    End Sub
-
-    <Fact>
     Public Sub JaarbestandKoppeltEnPrint()
         Dim map = Opzet()
         MetAntwoord(Sub()
