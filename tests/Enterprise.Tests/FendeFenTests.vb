@@ -171,7 +171,9 @@ Public Class FendeFenTests
     <Fact>
     Public Sub SepaBestandKloptMetDeRegelsEnWordtGezipt()
         Dim map = Opzet("geheim")
+        File.WriteAllLines(map & "001/001SL0002.dat", Boeking("1", "31/01/2026", "31/01/26 10:20", "2", "1800.45"))
         Dim g = Staat(Sub(frm)
+                          Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
                           BestandKiezen(frm, "sfd_SaveBestandAs")
                           Veld(Of CheckBox)(frm, "chk_TsfEnVakgFonds").Checked = True
                           Veld(Of CheckBox)(frm, "chk_SepaBestand").Checked = True
@@ -180,6 +182,8 @@ Public Class FendeFenTests
         Dim xml = File.ReadAllText(Directory.GetFiles(map, "SEPA*.XML").Single)
         Dim bedragen = Text.RegularExpressions.Regex.Matches(xml, "<InstdAmt Ccy=""EUR"">([0-9.]+)<").Cast(Of Text.RegularExpressions.Match).Select(Function(m) Val(m.Groups(1).Value))
         Assert.Equal(5, bedragen.Count)
+        Assert.Contains(1800.45, bedragen)
+        Assert.Equal(g.nettoTotaal, g.totaalPerBank + g.totaalPerKas, 2)
         Assert.Contains("<CtrlSum>" & bedragen.Sum.ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "</CtrlSum>", xml)
         Assert.Contains("<NbOfTxs>5</NbOfTxs>", xml)
         Assert.Contains("<ReqdExctnDt>" & Date.Today.AddDays(1).ToString("yyyy-MM-dd") & "</ReqdExctnDt>", xml)
@@ -188,22 +192,6 @@ Public Class FendeFenTests
         Assert.Equal(5, g.aantalPostenSepa)
         Dim zip = File.ReadAllBytes(Directory.GetFiles(map, "Sepa*.zip").Single)
         Assert.Equal(1, zip(6) And 1)
-    End Sub
-
-    <Fact>
-    Public Sub BedragenMetCentenInKasBankEnSepa()
-        Dim map = Opzet()
-        File.WriteAllLines(map & "001/001SL0002.dat", Boeking("1", "31/01/2026", "31/01/26 10:20", "2", "1800.45"))
-        Dim g = Staat(Sub(frm)
-                          Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
-                          BestandKiezen(frm, "sfd_SaveBestandAs")
-                          Veld(Of CheckBox)(frm, "chk_SepaBestand").Checked = True
-                          Veld(Of LogiSalDateBox)(frm, "lgs_BetaalDatum").AddValue(Date.Today.AddDays(1))
-                      End Sub)
-        Assert.Equal(g.nettoTotaal, g.totaalPerBank + g.totaalPerKas, 2)
-        Dim xml = File.ReadAllText(Directory.GetFiles(map, "SEPA*.XML").Single)
-        Assert.Contains("<InstdAmt Ccy=""EUR"">1800.45</InstdAmt>", xml)
-        Assert.Contains("<CtrlSum>" & (g.totaalPerBank).ToString("0.00", Globalization.CultureInfo.InvariantCulture) & "</CtrlSum>", xml)
     End Sub
 
     <Fact>

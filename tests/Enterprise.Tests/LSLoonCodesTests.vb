@@ -58,15 +58,18 @@ Public Class LSLoonCodesTests
     Public Sub SoortEnNaamWijzigenWordtBijSluitenOpgeslagen()
         Dim map = MaakWerkgever()
         MetAntwoord(Sub()
+                        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
                         Dim lc = OpenLoonCodes(New LS_LoonCodes.frm_KiesWerkgever)
                         KiesCode(lc, 5)
+                        lc.Controls.Find("lgs_LoonCodeBedrag", True)(0).Text = "12,50"
+                        Roep(lc, "lgs_LoonCodeBedrag_Leave")
                         lc.Controls.Find("txt_Naam", True)(0).Text = "Bonus"
                         Roep(lc, "txt_Naam_LostFocus")
                         CType(lc.Controls.Find("lst_Soort", True)(0), ListBox).SelectedIndex = 2
                         Roep(lc, "lst_Soort_Click")
                         lc.Close()
                     End Sub, DialogResult.Yes)
-        Assert.Equal("""5"";""Bonus                         "";""02"";""" & Srt(2) & """;""1"";""50"";""0.0000"";""""", File.ReadAllLines(map & "001/001lk.dat")(5))
+        Assert.Equal("""5"";""Bonus                         "";""02"";""" & Srt(2) & """;""1"";""50"";""0.0000"";""12.50""", File.ReadAllLines(map & "001/001lk.dat")(5))
     End Sub
 
     <Fact>
@@ -164,20 +167,5 @@ Public Class LSLoonCodesTests
         Assert.StartsWith("""0"";"""";""00""", File.ReadAllLines(map & "maslk.fix")(0))
         Assert.EndsWith(";""0"";""""", File.ReadAllLines(map & "maslk.fix")(0))
         Assert.StartsWith("""0"";""Salaris""", File.ReadAllLines(map & "001/001lk.dat")(0))
-    End Sub
-
-    <Fact>
-    Public Sub BedragMetCentenWordtMetPuntOpgeslagen()
-        Dim map = MaakWerkgever()
-        MetAntwoord(Sub()
-                        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
-                        Dim lc = OpenLoonCodes(New LS_LoonCodes.frm_KiesWerkgever)
-                        KiesCode(lc, 5)
-                        lc.Controls.Find("lgs_LoonCodeBedrag", True)(0).Text = "12,50"
-                        Roep(lc, "lgs_LoonCodeBedrag_Leave")
-                        lc.Close()
-                    End Sub, DialogResult.Yes)
-        LeesLoonKode("001")
-        Assert.Equal(12.5, ConvertToDouble(LK(8, 5)))
     End Sub
 End Class

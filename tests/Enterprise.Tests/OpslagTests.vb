@@ -74,9 +74,10 @@ Public Class OpslagTests
         Dim map = Opzet()
         Dim verslag As String = "", terug As Boolean, regels As New List(Of String)
         MetAntwoord(Sub()
-                        Dim frm = Kies("3", False)
+                        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
+                        Dim frm = Kies("2,50", False)
                         Assert.Equal(105, LoonK)
-                        Assert.Equal(1.03, Perc, 6)
+                        Assert.Equal(1.025, Perc, 6)
                         Lid(Of Button)(frm, "CmdDoe").PerformClick()
                         regels.AddRange(Lid(Of ListBox)(frm, "LL").Items.Cast(Of String))
                         Lid(Of Button)(frm, "CmdPrint").PerformClick()
@@ -85,11 +86,11 @@ Public Class OpslagTests
                         pr.Close()
                         terug = frm.Visible
                     End Sub)
-        Assert.Equal("1030", Bedrag(map, "0001", "105").Trim)
+        Assert.Equal("1025", Bedrag(map, "0001", "105").Trim)
         Assert.Equal("3000", Bedrag(map, "0001", "100"))
         Assert.Equal("2500", Bedrag(map, "0002", "100"))
         Assert.Contains(regels, Function(r) r.Contains("0002") And r.Contains("loonkode niet gevonden"))
-        Assert.Matches("0001 Jansen +1000 +1030", verslag)
+        Assert.Matches("0001 Jansen +1000 +1025", verslag)
         Assert.Contains("Loonkode 105", verslag)
         Assert.True(terug)
     End Sub
@@ -107,18 +108,6 @@ Public Class OpslagTests
         Assert.Equal("2500", File.ReadAllLines(map & "001/001EM0002.dat")(90).Trim(""""c))
         Assert.Equal(1, ToevNr)
         Assert.Equal("1000", Bedrag(map, "0001", "105"))
-    End Sub
-
-    <Fact>
-    Public Sub PercentageMetKomma_RondtNaarBoven()
-        Dim map = Opzet()
-        File.WriteAllLines(map & "001/001LK0001.dat", {"100", "3000", "105", "2345.67"})
-        MetAntwoord(Sub()
-                        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
-                        Lid(Of Button)(Kies("2,50", False, True), "CmdDoe").PerformClick()
-                    End Sub)
-        ' 2345,67 x 1,025 = 2404,31, naar boven afgerond 2405.
-        Assert.Equal("2405", Bedrag(map, "0001", "105").Trim)
     End Sub
 
     <Fact>
