@@ -8,10 +8,6 @@ Imports FendeFen
 Public Class FendeFenTests
     Private Const Vlag As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
 
-    Private Shared Function Veld(Of T As Control)(frm As Form, naam As String) As T
-        Return CType(frm.Controls.Find(naam, True)(0), T)
-    End Function
-
     ''' <summary>Een bankregel zoals 014 hem schrijft: IBAN 34, BIC 11, omschrijving 31, vlag, naam 20, plaats 22, looncode.</summary>
     Private Shared Function Slot(iban As String, Optional bic As String = "", Optional oms As String = "", Optional naam As String = "", Optional plaats As String = "", Optional code As String = "000") As String
         Return iban.PadRight(34) & bic.PadRight(11) & oms.PadRight(31) & "0" & naam.PadRight(20) & plaats.PadRight(22) & code

@@ -121,10 +121,6 @@ Public Class JournaalTests
                End Function
     End Function
 
-    Private Shared Function Alle(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Alle(k)))
-    End Function
-
     Private Shared Function Jrn(map As String, naam As String) As String()
         Return File.ReadAllLines(map & "001/" & naam)
     End Function

@@ -9,10 +9,6 @@ Imports LS_LogiZip
 Public Class LSLogiZipTests
     Private Const Vlag As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
-    Private Shared Function Veld(Of T As Control)(frm As Form, naam As String) As T
-        Return CType(frm.Controls.Find(naam, True)(0), T)
-    End Function
-
     ''' <summary>Pad met werkgevers 001 en 002 (elk twee bestanden) en een lege bestemmingsmap, die teruggegeven wordt.</summary>
     Private Shared Function Opzet() As String
         Dim map = NieuwePad()

@@ -8,10 +8,6 @@ Imports LS_Notities
 Public Class LSNotitiesTests
     Private Const Vlag As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
-    Private Shared Function Veld(Of T As Control)(frm As Form, naam As String) As T
-        Return CType(frm.Controls.Find(naam, True)(0), T)
-    End Function
-
     ''' <summary>Werkgever 001 met meldingen en notities en drie werknemers (0003 ontslagen); werkgever 002.</summary>
     Private Shared Function Opzet() As String
         Dim map = NieuwePad()

@@ -11,10 +11,6 @@ Public Class LSWerkNemerTests
     Private Const Vlag As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
     Private Shared ReadOnly Algemeen As Type = GetType(frm_WerkNemer).Assembly.GetType("LS_WerkNemer.WerknemerGeneral")
 
-    Private Shared Function Veld(Of T As Control)(frm As Form, naam As String) As T
-        Return CType(frm.Controls.Find(naam, True)(0), T)
-    End Function
-
     Private Shared Function Globaal(naam As String) As FieldInfo
         Return Algemeen.GetField(naam)
     End Function

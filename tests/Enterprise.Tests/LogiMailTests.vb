@@ -8,10 +8,6 @@ Imports LS_LogiMail
 Public Class LogiMailTests
     Private Const Vlag As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
 
-    Private Shared Function Veld(Of T As Control)(frm As Form, naam As String) As T
-        Return CType(frm.Controls.Find(naam, True)(0), T)
-    End Function
-
     Private Shared Function Roep(obj As Object, naam As String, ParamArray args() As Object) As Object
         Return obj.GetType.GetMethod(naam, Vlag).Invoke(obj, args)
     End Function

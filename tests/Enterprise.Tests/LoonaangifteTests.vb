@@ -164,10 +164,6 @@ Public Class LoonaangifteTests
                End Function
     End Function
 
-    Private Shared Function Alle(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Alle(k)))
-    End Function
-
     Private Shared Function Xlh(map As String, nr As String) As String()
         Return Directory.GetFiles(map & nr, "*.XLH").OrderBy(Function(f) f).ToArray
     End Function

@@ -10,10 +10,6 @@ Imports SlipKill
 Public Class SlipKillTests
     Private Const Vlag As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
-    Private Shared Function Veld(Of T As Control)(frm As Form, naam As String) As T
-        Return CType(frm.Controls.Find(naam, True)(0), T)
-    End Function
-
     Private Shared Function Bsn(emp As String) As String
         Return "12345" & emp
     End Function

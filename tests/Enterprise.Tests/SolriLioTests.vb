@@ -8,10 +8,6 @@ Imports SolriLio
 Public Class SolriLioTests
     Private Const Vlag As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
-    Private Shared Function Veld(Of T As Control)(frm As Form, naam As String) As T
-        Return CType(frm.Controls.Find(naam, True)(0), T)
-    End Function
-
     ''' <summary>Werkgever 001 (sector 017) met drie werknemers: 0003 is ontslagen, alleen 0002 heeft een einde contract.</summary>
     Private Shared Function Opzet() As String
         Dim map = NieuwePad()

@@ -9,6 +9,16 @@ Imports System.Threading
 Public Module TestHelpers
     Public Beantwoord As New List(Of String)
 
+    ''' <summary>Het control naam van frm, op welke diepte ook.</summary>
+    Public Function Veld(Of T As Control)(frm As Form, naam As String) As T
+        Return CType(frm.Controls.Find(naam, True)(0), T)
+    End Function
+
+    ''' <summary>Alle controls binnen c, op elke diepte.</summary>
+    Public Function Alle(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Alle(k)))
+    End Function
+
     ''' <summary>Maakt een lege programmamap, zet Pad en de instellingen (één gebruiker, geen sleutel).</summary>
     Public Function NieuwePad() As String
         Dim map As String = Path.Combine(Path.GetTempPath(), "ls" & Guid.NewGuid.ToString("N").Substring(0, 8)) & "/"

@@ -2,10 +2,6 @@ Imports ZaldaRel
 
 ''' <summary>De twee dialogen van het hoofdmenu in ZaldaRel (003), zoals het hoofdmenu ze opent.</summary>
 Public Class ZaldaRelTests
-    Private Shared Function Veld(Of T As Control)(frm As Form, naam As String) As T
-        Return CType(frm.Controls.Find(naam, True)(0), T)
-    End Function
-
     <Fact>
     Public Sub PrinterEnMailInstellingenLezenRegelsEnBewaren()
         Dim map = NieuwePad()
