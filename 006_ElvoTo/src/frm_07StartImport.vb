@@ -1510,9 +1510,8 @@ Public Class frm_07StartImport
                 Emp(108) = (Vakantiegeld.ToString).Replace(",", ".")
 
                 Fase = 261
-                ' Emp(108) is compared in the form it was stored in, with a point, so salary is added
-                ' whether or not the holiday base has cents.
-                If importSettings.importJaarloon And Emp(108) = (Vakantiegeld.ToString).Replace(",", ".") Then
+                ' The salary is added whether or not the holiday base has cents.
+                If importSettings.importJaarloon Then
                     Emp(161) = (ConvertToInt32(Emp(161)) + cumulatieveSalaris).ToString
                 End If
                 Fase = 262
