@@ -41,12 +41,17 @@ Partial Public Module GeneralFunctions
 
     Private afsluitenBezig As Boolean
 
-    ''' <summary>Sluit alle vensters; een aanroep uit FormClosing tijdens het afsluiten doet niets meer (Mono roept dan opnieuw FormClosing aan).</summary>
+    ''' <summary>Sluit de vensters, het laatst geopende eerst, zodat hun FormClosing (de vraag om op te slaan) nog met een lopende berichtenlus werkt; blijft er een open (Annuleren), dan stopt het afsluiten en is quitingApplication weer False. Daarna (of bij een modaal venster) Application.Exit. Een aanroep uit FormClosing tijdens het afsluiten doet niets meer (Mono roept dan opnieuw FormClosing aan).</summary>
     Public Sub QuitApplication()
         quitingApplication = True
         If afsluitenBezig Then Exit Sub
         afsluitenBezig = True
         Try
+            For Each frm As Form In Application.OpenForms.Cast(Of Form).Reverse.ToArray
+                If frm.Modal Then Exit For
+                frm.Close()
+                If Not frm.IsDisposed AndAlso frm.Visible Then quitingApplication = False : Exit Sub
+            Next
             Application.Exit()
         Finally
             afsluitenBezig = False

@@ -88,6 +88,31 @@ Public Class LSLoonCodesTests
     End Sub
 
     <Fact>
+    Public Sub EindeNaWijzigingVraagtAnnulerenHoudtHetVensterJaSlaatOpEnSluit()
+        Dim map = MaakWerkgever()
+        Dim antwoord = DialogResult.Cancel
+        MetAntwoord(Sub()
+                        Dim kies As New LS_LoonCodes.frm_KiesWerkgever
+                        Dim lc = OpenLoonCodes(kies)
+                        KiesCode(lc, 10)
+                        lc.Controls.Find("txt_Naam", True)(0).Text = "Reiskosten woon-werk"
+                        Roep(lc, "txt_Naam_LostFocus")
+                        C(Of Button)(lc, "cmd_Einde").PerformClick()
+                        Assert.True(lc.Visible)
+                        Assert.False(quitingApplication)
+                        Assert.DoesNotContain("Reiskosten", File.ReadAllText(map & "001/001lk.dat"))
+                        antwoord = DialogResult.Yes
+                        C(Of Button)(lc, "cmd_Einde").PerformClick()
+                        Assert.True(lc.IsDisposed)
+                        Assert.True(kies.IsDisposed)
+                    End Sub, invullen:=Function(f)
+                                           f.DialogResult = antwoord : f.Close()
+                                           Return True
+                                       End Function)
+        Assert.StartsWith("""10"";""Reiskosten woon-werk", File.ReadAllLines(map & "001/001lk.dat")(10))
+    End Sub
+
+    <Fact>
     Public Sub KoppelingWeigertWerknemersverzekeringEnZetAndereOp9NN()
         MaakWerkgever()
         MetAntwoord(Sub()
