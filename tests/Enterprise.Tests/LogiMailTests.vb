@@ -45,8 +45,9 @@ Public Class LogiMailTests
         Return ""
     End Function
 
+    ''' <summary>Zonder de letter f: pdftotext geeft "ff" in een afdruk als ligatuur terug.</summary>
     Private Shared Function Kenmerk() As String
-        Return "T" & Guid.NewGuid.ToString("N").Substring(0, 10)
+        Return "T" & Guid.NewGuid.ToString("N").Substring(0, 10).Replace("f", "g")
     End Function
 
     <Fact>
