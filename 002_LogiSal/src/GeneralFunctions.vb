@@ -74,7 +74,7 @@ Partial Public Module GeneralFunctions
         Dim getal As Double
         Dim tekst As String = Convert.ToString(waarde, Globalization.CultureInfo.InvariantCulture).Trim
         If Not tekst.Contains(".") Then tekst = tekst.Replace(",", ".")
-        If waarde Is Nothing OrElse Not Double.TryParse(tekst, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, getal) Then Return 0
+        If Not Double.TryParse(tekst, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, getal) Then Return 0
         Return getal
     End Function
 
