@@ -620,12 +620,13 @@ Public Class frm_Geavanceerd
 
             '       11 t/m 20                   = Toevoegen/wegstrepen looncode
             LK4(currentLoonCode - 100) = LK4(currentLoonCode - 100).Substring(0, 27) & "N" & LK4(currentLoonCode - 100).Substring(28)  ' Strepen
-            ' Clears indices 10 to 16. The next two steps clear 18 to 21 and 23 to 24. Index 17
-            ' (kostprijs) and index 22 (ORT) are skipped because they are written separately
-            ' below.
+            ' Clears indices 10 to 16. The next steps clear 18 to 21 and 23 to 24, and put a "2" or
+            ' "3" at 25 back to the templates' "R". Index 17 (kostprijs) and index 22 (ORT) are
+            ' skipped because they are written separately below.
             LK4(currentLoonCode - 100) = LK4(currentLoonCode - 100).Substring(0, 10) & "NNNNNNN" & LK4(currentLoonCode - 100).Substring(17) ' Soortloon tm Sv-code
             LK4(currentLoonCode - 100) = LK4(currentLoonCode - 100).Substring(0, 18) & "NNNN" & LK4(currentLoonCode - 100).Substring(22)      ' Netto Bankrek verplicht t/m Nihil
             LK4(currentLoonCode - 100) = LK4(currentLoonCode - 100).Substring(0, 23) & "NN" & LK4(currentLoonCode - 100).Substring(25)
+            If LK4(currentLoonCode - 100).Substring(25, 1) = "2" Or LK4(currentLoonCode - 100).Substring(25, 1) = "3" Then LK4(currentLoonCode - 100) = LK4(currentLoonCode - 100).Substring(0, 25) & "R" & LK4(currentLoonCode - 100).Substring(26)
 
             ' Sets exactly one type marker. Entries 1 to 7 write J at indices 10 to 16, entries 8
             ' to 11 at 18 to 21, entry 12 at 24 and entry 13 at 23. Entry 14 writes "2" and entry
