@@ -12,8 +12,8 @@ Public Class objMailInstellingen
     Public extraBeveiliging As String
     ''' <summary>
     ''' Leaves all fields unchanged when the file is absent. If the file has fewer lines, ReadLine
-    ''' returns Nothing and the Replace call throws. The fields read so far stay set, and the rest
-    ''' keep their old values.
+    ''' returns Nothing and the Replace call throws, except for a missing last line, which reads as
+    ''' an empty extra security value. The fields read so far stay set, and the rest keep their old values.
     ''' </summary>
     Public Sub ReadFile()
         Try
@@ -53,7 +53,7 @@ Public Class objMailInstellingen
                     authenticatie = True
                 End If
 
-                extraBeveiliging = sr.ReadLine.Replace(Chr(34), "") '<<< FIXED SMTP
+                extraBeveiliging = If(sr.ReadLine, "").Replace(Chr(34), "") '<<< FIXED SMTP
             End Using                                               ' PM21A
         Catch ex As Exception
             ErModule = "DataClasses - Mail - ReadFile"
