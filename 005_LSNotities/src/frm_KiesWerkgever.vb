@@ -206,7 +206,7 @@ Public Class frm_KiesWerkgever
 
 
             WerkGeverSorteer(rdb_WerkGeverNummer.Checked)
-            FillListWerkgevers()
+            txt_ZoekWg_TextChanged(txt_ZoekWg, EventArgs.Empty)
             If rdb_WerkGeverNummer.Checked Then
                 GeneralFunctions.instellingen.werkGeverVolgorde = "0"
             Else
