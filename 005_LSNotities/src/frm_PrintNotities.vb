@@ -60,7 +60,8 @@ Public Class frm_PrintNotities
             End If
 
         Catch ex As Exception
-
+            ErModule = "Notities - frm_PrintNotities - frm_PrintNotities_KeyDown"
+            ErPres()
         End Try
     End Sub
 
@@ -196,7 +197,7 @@ Public Class frm_PrintNotities
             ErBnaam = ""
             Me.Cursor = Cursors.WaitCursor
             ' The button is disabled while Print runs so a second click cannot start another print
-            ' job; it is enabled again only after Print returns normally.
+            ' job; it is enabled again after Print returns or fails.
             cmd_Print.Enabled = False
             report.Print()
             Me.Cursor = Cursors.Default
@@ -205,6 +206,7 @@ Public Class frm_PrintNotities
             ErModule = "Notities - frm_PrintNotities - cmd_Print_Click"
             ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Print.Enabled = True
         End Try
     End Sub
 
@@ -224,6 +226,7 @@ Public Class frm_PrintNotities
             ErModule = "Notities - frm_PrintNotities - cmd_Setup_Click"
             ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
         End Try
     End Sub
 
