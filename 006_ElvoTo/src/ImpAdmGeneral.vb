@@ -685,9 +685,11 @@ Module ImpAdmGeneral
                 Using inLezen
                     Do While Not (inLezen.EndOfStream)
                         regel += 1
-                        wkr(regel, 1) = CStr(inLezen.ReadLine)
-                        wkr(regel, 2) = CStr(inLezen.ReadLine)
-                        wkr(regel, 3) = CStr(inLezen.ReadLine)
+                        Dim lijn As String = CStr(inLezen.ReadLine)
+                        Dim velden() As String = lijn.Substring(1, lijn.Length - 2).Split(New String() {Chr(34) & "," & Chr(34)}, StringSplitOptions.None)
+                        wkr(regel, 1) = velden(0)
+                        wkr(regel, 2) = velden(1)
+                        wkr(regel, 3) = velden(2)
                     Loop
                 End Using
                 IO.File.Delete(ErBnaam)
