@@ -150,7 +150,7 @@ Public Class frm_01Start
                 Exit Sub
             End If
             LogiSal.GeneralFunctions.Fase = 843
-            ImpAdmGeneral.importSettings.bron = txt_Bron.Text
+            If txt_Bron.Text <> "Geen SelnoDor vorig jaar gevonden. Klik op knop >>" Then ImpAdmGeneral.importSettings.bron = txt_Bron.Text
             LogiSal.GeneralFunctions.Fase = 845
             ' This relies on bron ending in a separator. For example, C:\Prog\ becomes
             ' C:\Prog\algperc.fix.
