@@ -284,12 +284,14 @@ Public Class frm_02WerkGevers
                 Dim lezenregel As String
                 While sr.EndOfStream = False
                     lezenregel = sr.ReadLine().Replace(Chr(34), "")
+                    ' An empty line is skipped, as LeesEmpDex does.
+                    If lezenregel.Trim = "" Then Continue While
                     ' ErBnaam now holds the line being parsed rather than the file name.
                     ErBnaam = lezenregel
                     Dim nieuweWg As New objWerknemer
-                    ' Each line is a four-character employee number, then a space and the name. A
-                    ' line that cannot be cut this way throws into the Catch below, leaving the
-                    ' employees read so far in the list.
+                    ' Each line is a four-character employee number, then a space and the name. Any
+                    ' other line that cannot be cut this way throws into the Catch below, which
+                    ' rejects the administration with code 1.
                     nieuweWg.nummer = lezenregel.Substring(0, 4)
                     If Len(lezenregel) > 4 Then nieuweWg.naam = lezenregel.Substring(lezenregel.IndexOf(" ")).Trim()
                     administratie.listWerknemers.Add(nieuweWg)
@@ -299,6 +301,8 @@ Public Class frm_02WerkGevers
         Catch ex As Exception
             ErModule = "ElvoTo - frm_02WerkGevers - LeesWgDexForImport"
             ErPres()
+            administratie.geweigerd = True
+            administratie.foutMelding = "1 - " & administratie.nummer
         End Try
     End Sub
 
