@@ -255,10 +255,11 @@ Public Class frm_041EenWerkGever
                 End If
 
             Else
-                ' When the import year differs from the current year, new administrations and ones
-                ' with a new number go to the options form. Others go to the employee check if the
-                ' employee file exists, otherwise to confirmation.
-                If importSettings.importJaar <> importSettings.huidigJaar Then
+                ' When the import year differs from the current year, or the administration is a
+                ' newer version, new administrations and ones with a new number go to the options
+                ' form. Others go to the employee check if the employee file exists, otherwise to
+                ' confirmation.
+                If importSettings.importJaar <> importSettings.huidigJaar Or listAdministraties(0).dotNetVersie Then
                     If listAdministraties(indexAdministrie).nieuw Then
                         frm_05ImportOptions.SetData = listAdministraties
                         frm_05ImportOptions.Show()
