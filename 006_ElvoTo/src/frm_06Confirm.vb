@@ -11,8 +11,8 @@ Imports LogiSal.GeneralFunctions
 Public Class frm_06Confirm
 
     ''' <summary>
-    ''' Position in listAdministraties of the employer whose employees are listed; Load sets it only
-    ''' when importEenWerkgever is on, otherwise it keeps its default of 0.
+    ''' Position in listAdministraties of the employer whose employees are listed; Load sets it
+    ''' when importEenWerkgever is on and again when exactly one employer is listed.
     ''' </summary>
     Private indexAdministrie As Integer
     Private listAdministraties As List(Of objAdministratie)
@@ -67,6 +67,7 @@ Public Class frm_06Confirm
             If lst_WerkgeversSelected.Items.Count = 1 Then ' het is 1 werkgevers, welke werknemers?
                 lbl_WerknemersSelected.Visible = True
                 lst_WerknemersSelected.Visible = True
+                indexAdministrie = listAdministraties.FindIndex(Function(a) a.userSelected)
                 For Each werknemer As objWerknemer In listAdministraties(indexAdministrie).listWerknemers
                     If werknemer.userSelected Then
                         lst_WerknemersSelected.Items.Add(werknemer.nummer & " " & werknemer.naam)
