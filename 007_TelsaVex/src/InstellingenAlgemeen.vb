@@ -562,7 +562,7 @@ Module InstellingenAlgemeen
                         jaarBestandFonds.gekoppeldAan = lvp6(BkeyJB, 2)
                         ' Funds with SR anywhere in column 15 show that column after the name;
                         ' other funds show their trimmed column 4 instead.
-                        If lvp6(BkeyJB, 15).ToString.IndexOf("SR") <> -1 Then
+                        If Not IsNothing(lvp6(BkeyJB, 15)) AndAlso lvp6(BkeyJB, 15).ToString.IndexOf("SR") <> -1 Then
                             jaarBestandFonds.gekoppeldAan &= "  " & lvp6(BkeyJB, 15)
                         Else
                             jaarBestandFonds.gekoppeldAan &= "  " & lvp6(BkeyJB, 4).Trim
@@ -690,7 +690,7 @@ Module InstellingenAlgemeen
                     sectorKort = (sectorKort & "  " & lvp6(rij, 2)).Trim
                 End If
             End If
-            If sectorKort.Substring(sectorKort.Length - 1) = "-_" Then
+            If sectorKort.Length > 0 AndAlso sectorKort.Substring(sectorKort.Length - 1) = "-" Then
                 sectorKort = sectorKort.Substring(0, sectorKort.Length - 1)
             End If
             GetSectorNaam = sectorKort
