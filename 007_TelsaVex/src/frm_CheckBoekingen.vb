@@ -265,7 +265,7 @@ Public Class frm_CheckBoekingen
             GeneralFunctions.Fase = 0 : GeneralFunctions.ErBnaam = ""
             Me.Cursor = Cursors.WaitCursor
             ' The button is disabled while Print runs, so a second click cannot start another
-            ' print job. It is enabled again only on the normal path.
+            ' print job. It is enabled again when Print ends, also after an error.
             cmd_Print.Enabled = False
             report.Print()
             Me.Cursor = Cursors.Default
@@ -274,6 +274,7 @@ Public Class frm_CheckBoekingen
         Catch ex As Exception
             GeneralFunctions.ErModule = "Instellingen - frm_CheckBoekingen - cmd_Print_Click" : GeneralFunctions.ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Print.Enabled = True
         End Try
     End Sub
 
@@ -289,6 +290,7 @@ Public Class frm_CheckBoekingen
         Catch ex As Exception
             GeneralFunctions.ErModule = "Instellingen - frm_CheckBoekingen - cmd_Setup_Click" : GeneralFunctions.ErPres()
             Me.Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
         End Try
     End Sub
 
@@ -460,7 +462,7 @@ Public Class frm_CheckBoekingen
     ''' </summary>
     Private Sub ExportCSV(eerstePeriode As Integer, laatsteperiode As Integer, boekingen As objListBoekingen, Bnaam As String)
         Dim Werkgever As objBoekingenPerWerkgever : Dim totalen As String : Dim teSchrijven As String = ""
-        Dim werknemer As objBoekingenPerWerknemer : Dim tf As StreamWriter : Dim kopregel As String : Dim i As Integer
+        Dim werknemer As objBoekingenPerWerknemer : Dim tf As StreamWriter = Nothing : Dim kopregel As String : Dim i As Integer
         Try
             '*****************************************************************************************
             GeneralFunctions.Fase = 3 : GeneralFunctions.ErBnaam = Bnaam
@@ -552,14 +554,15 @@ Public Class frm_CheckBoekingen
                 End Select
             Next
             totalen &= ";" & boekingen.totaalAllePeriodes.ToString
-            ' The writer is closed only after the grand total line, which flushes the file before
-            ' the confirmation message appears.
+            ' On the normal path the writer is closed after the grand total line, which flushes the
+            ' file before the confirmation message appears.
             tf.WriteLine(totalen) : tf.Close()
             '*****************************************************************************************
             MessageBox.Show("Export is gedaan naar " & Bnaam)
         Catch ex As Exception
             ' Errors in the export are shown as their message here, so they never reach
             ' CmdExport_Click's catch.
+            If tf IsNot Nothing Then tf.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
