@@ -236,6 +236,7 @@ Public Class frm_CheckList
             ErModule = "Instellingen - frm_Checklist - cmd_Print_Click"
             ErPres()
             Cursor = Cursors.Default
+            cmd_Print.Enabled = True
         End Try
     End Sub
 
@@ -258,6 +259,7 @@ Public Class frm_CheckList
             ErModule = "Instellingen - frm_Checklist - cmd_Setup_Click"
             ErPres()
             Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
         End Try
     End Sub
 
