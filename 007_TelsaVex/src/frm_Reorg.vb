@@ -430,7 +430,7 @@ Public Class frm_Reorg
             InstellingenAlgemeen.WgDirectorylaatste = index
             Fase = 107
 
-            If InstellingenAlgemeen.WgDirectorylaatste = 0 Then
+            If InstellingenAlgemeen.WgDirectorylaatste = 1 Then
                 MessageBox.Show("Er zijn geen directories met werkgevers aangetroffen.", "LogiSal Reorganiseren", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return False
             End If
@@ -877,7 +877,7 @@ Public Class frm_Reorg
                     lst_Logboek.Items.Add("UW OPDRACHT: Maak nieuwe looncodes voor deze werknemer aan.")
                     lst_Logboek.SelectedIndex = lst_Logboek.Items.Count - 1
                     Me.Refresh()
-                    File.Create(Pad & WGdirs(index) & "\" & WGdirs(index) & "LK" & werkNemers(i) & ".dat")
+                    File.Create(Pad & WGdirs(index) & "\" & WGdirs(index) & "LK" & werkNemers(i) & ".dat").Close()
 
                 End If
 
@@ -1012,10 +1012,9 @@ Public Class frm_Reorg
                 Return False
             End If
             empArray = File.ReadAllLines(ErBnaam)
-            ' The date is read from index 9, the tenth line. A file of exactly nine lines passes
-            ' this test but has no index 9, so the next line throws and the Catch returns False
-            ' after reporting.
-            If empArray.Count < 9 Then
+            ' The date is read from index 9, the tenth line, so a file with fewer than ten lines
+            ' is rejected here.
+            If empArray.Count < 10 Then
                 'corrupted EM file
                 Return False
             End If
@@ -1323,6 +1322,9 @@ Public Class frm_Reorg
             foutenGevonden = False
             werknemerLaatste = 0
             werknemerTotaal = 0
+            EmpiesTeller = 0
+            wgsTeller = 0
+            werkgeverGrootste = 0
             Me.Refresh()
 
             If instellingen.multiUser = "199959" And SnelSluit = False Then
