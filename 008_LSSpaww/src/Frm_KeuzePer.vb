@@ -408,6 +408,7 @@ Public Class Frm_KeuzePer
         Try
             ' The handler is called directly here, because DropDown detached ValueChanged while
             ' the calendar was open, so the box gets the value picked when the calendar closes.
+            AddHandler Me.DtpDdVan.ValueChanged, AddressOf Me.DtpDdVan_ValueChanged
             DtpDdVan_ValueChanged(sender, EventArgs.Empty)
         Catch ex As Exception
             Exit Sub
@@ -455,6 +456,7 @@ Public Class Frm_KeuzePer
 
     Private Sub DtpDdTm_CloseUp(sender As Object, e As EventArgs) Handles DtpDdTm.CloseUp
         Try
+            AddHandler Me.DtpDdTm.ValueChanged, AddressOf DtpDdTm_ValueChanged
             DtpDdTm_ValueChanged(sender, EventArgs.Empty)
         Catch ex As Exception
             ErModule = "Journaal(DN) - FrmKeuzePer - DtpDdTm_CloseUp"
