@@ -90,7 +90,7 @@ Public Class frm_Export
             lbl_FormTitle.Text = "Exporteren van de gegevens"
             ' Semicolon is the default separator every time the window loads.
             rdb_ScheidPuntkomma.Checked = True
-            ' Oude starts as the sector id; the 2018 export later sets Oude to "fout" to tell
+            ' Oude starts as the sector id; a failing export later sets Oude to "fout" to tell
             ' cmd_Export_Click to stop.
             Oude = SectorID
         Catch ex As Exception
@@ -166,10 +166,13 @@ Public Class frm_Export
                     If Oude = "fout" Then Oude = "" : KnoppenZien() : Exit Sub
                 ElseIf rdb_ExpExc2017.Checked Then
                     ExportToExcelOud(FileNaam)
+                    If Oude = "fout" Then Oude = "" : KnoppenZien() : Exit Sub
                 ElseIf rdb_ExportToWord.Checked Then
                     ExportToWord(FileNaam)
+                    If Oude = "fout" Then Oude = "" : KnoppenZien() : Exit Sub
                 ElseIf rdb_ExportToVerloning.Checked Then
                     ExportVerloning(FileNaam)
+                    If Oude = "fout" Then Oude = "" : KnoppenZien() : Exit Sub
                 End If
                 ' Two more steps for every format. For the other formats the bar is not made
                 ' visible here, so these steps only change its value.
@@ -415,8 +418,8 @@ Public Class frm_Export
                                     Fase = 250
                                     Dim TxtArray() As String = Emp(ConvertToInt32(EmpGegevens(Regel, 9))).Split(";"c) ' Het te bewerken Empstring
                                     Dim ikl As Integer = ConvertToInt32(EmpGegevens(Regel, 10)) ' Positie in de array
-                                    Oude = TxtArray(0) : Oude = TxtArray(1) ' Het na gesplitste deel
-                                    TxtDeel = TxtArray(ikl - 1) ' loon tegen arrayplaats 1 aan want array begint bij 0
+                                    Oude = TxtArray(0) : If TxtArray.Length > 1 Then Oude = TxtArray(1) ' Het na gesplitste deel
+                                    If ikl <= TxtArray.Length Then TxtDeel = TxtArray(ikl - 1) ' loon tegen arrayplaats 1 aan want array begint bij 0
                                 Else
                                     ' When neither column 11 nor column 10 is set, the whole Emp
                                     ' field is used.
@@ -522,6 +525,7 @@ Public Class frm_Export
             Oude = ErBnaam
             ErModule = "PrintWerkNemerGegevens - frm_Export - ExportToExcel2018"
             ErPres()
+            Oude = "fout"
         End Try
     End Sub
     ''' <summary>
@@ -627,6 +631,7 @@ Public Class frm_Export
         Catch ex As Exception
             ErModule = "PrintWerkNemerGegevens - frm_Export - ExportToExcelOud"
             ErPres()
+            Oude = "fout"
         End Try
     End Sub
     ''' <summary>
@@ -651,6 +656,7 @@ Public Class frm_Export
         Catch ex As Exception
             ErModule = "PrintWerkNemerGegevens - frm_Export - ExportToWord"
             ErPres()
+            Oude = "fout"
         End Try
     End Sub
     ''' <summary>
@@ -681,6 +687,7 @@ Public Class frm_Export
         Catch ex As Exception
             ErModule = "PrintWerkNemerGegevens - frm_Export - ExportVerloning"
             ErPres()
+            Oude = "fout"
         End Try
     End Sub
 
