@@ -394,6 +394,7 @@ Public Class frm_Print
 
             export.ExportGegevens = werknemerList
             export.ShowDialog()
+            export.Dispose()
 
         Catch ex As Exception
             ErModule = "PrintWerkNemerGegevens - frm_Print - cmd_Export_Click"
@@ -432,6 +433,7 @@ Public Class frm_Print
         Catch ex As Exception
             ErModule = "PrintWerkNemerGegevens - frm_Print - cmd_Print_Click"
             ErPres()
+            cmd_Print.Enabled = True
             Cursor = Cursors.Default
         End Try
     End Sub
@@ -452,6 +454,7 @@ Public Class frm_Print
         Catch ex As Exception
             ErModule = "PrintWerkNemerGegevens - frm_Print - cmd_Setup_Click"
             ErPres()
+            cmd_Setup.Enabled = True
             Cursor = Cursors.Default
         End Try
     End Sub
