@@ -547,7 +547,7 @@ Public Class frm_SorteringOpties
                     Dim werkNemer As New objWerkNemerForPrint
                     werkNemer.nummer = EmpNr
                     werkNemer.AddVolledigeNaam(Emp(1), Emp(2), Emp(30))
-                    If Emp(30).Trim.Length >= 35 Then
+                    If Emp(39).Length >= 35 Then
                         werkNemer.geboorteNaam = Emp(39).Substring(0, 25).Trim & " " & Emp(39).Substring(25, 10).Trim
                     Else : werkNemer.geboorteNaam = ""
                     End If
@@ -563,6 +563,7 @@ Public Class frm_SorteringOpties
                     werkNemer.plaats = Emp(6).Trim : werkNemer.nationaliteit = Emp(7).Trim : werkNemer.telefoonNummer = Emp(8).Trim
                     ' The first character of Emp(11) gives the marital status ("1" Ongehuwd, "2"
                     ' Gehuwd), and its second character gave manVrouw above.
+                    bBur = ""
                     If Emp(11).Substring(0, 1) = "1" Then bBur = "Ongehuwd"
                     If Emp(11).Substring(0, 1) = "2" Then bBur = "Gehuwd"
                     werkNemer.burgerlijkeStaat = bBur
