@@ -167,7 +167,7 @@ Module BetalenGeneral
                     ' Example: with bedrag 0 and maakSepaBestand True, the payment goes to cash as
                     ' "Nul/negatief ***". With maakSepaBestand False, the same 0 is added to the
                     ' bank total.
-                    If Double.Parse(werkNemerGegevens.bedrag) <= 0 And maakSepaBestand Then
+                    If ConvertToDouble(werkNemerGegevens.bedrag) <= 0 And maakSepaBestand Then
                         werkNemerGegevens.iban = "Nul/negatief ***"
                         werkNemerGegevens.sepaOverslaan = True
                         kasStaatGegevens.totaalPerKas += ConvertToDouble(werkNemerGegevens.bedrag)
