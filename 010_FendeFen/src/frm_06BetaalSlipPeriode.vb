@@ -504,8 +504,8 @@ Public Class frm_06BetaalSlipPeriode
                     .gekozenPeriode = "ProductieTijdvak"
                     .printPeriodeRegel = "Productietijdvak van " & lgs_ProductieTijdvakVan.DatumAsFormatted & " t/m " & lgs_ProductieTijdvakTM.DatumAsFormatted
                     .prodTijdvakVan = lgs_ProductieTijdvakVan.DatumAsDate
-                    ' The end is moved one day later before SlipFileCheck compares with <=. A
-                    ' chosen end of day D therefore accepts values up to D+1 at midnight.
+                    ' The end is moved one day later and SlipFileCheck compares with <. A
+                    ' chosen end of day D therefore accepts values before D+1 at midnight.
                     .prodTijdvakTM = lgs_ProductieTijdvakTM.DatumAsDate.AddDays(1)
 
                 End If
@@ -623,10 +623,10 @@ Public Class frm_06BetaalSlipPeriode
 
             kasStaatGegevens.titel = "BETAALSTAAT"
             kasStaatGegevens.naamWerkgever = WgNr & " " & WG(1)
-            ' WG(11) must be at least 45 characters here. Characters 0–33 hold the IBAN and 34–44
+            ' WG(11) is padded to 45 characters here. Characters 0–33 hold the IBAN and 34–44
             ' the BIC, and both have their spaces removed for the XML.
-            kasStaatGegevens.ibanWerkgever = WG(11).Substring(0, 34).Trim.Replace(" ", "")
-            kasStaatGegevens.bicWerkgever = WG(11).Substring(34, 11).Trim.Replace(" ", "")
+            kasStaatGegevens.ibanWerkgever = WG(11).PadRight(45).Substring(0, 34).Trim.Replace(" ", "")
+            kasStaatGegevens.bicWerkgever = WG(11).PadRight(45).Substring(34, 11).Trim.Replace(" ", "")
 
             ' When no BIC is stored, objBicNummer derives one from the IBAN.
             If kasStaatGegevens.bicWerkgever.Length = 0 Then
@@ -789,7 +789,7 @@ Public Class frm_06BetaalSlipPeriode
                 End If
 
                 Fase = 16
-                Dim iBan As String = WG(11).Substring(0, 34)
+                Dim iBan As String = AddCharToString(WG(11), " ", 34, GeneralFunctions.StartPosition.Left, 0).Substring(0, 34)
 
                 Fase = 18
                 ' The same IBAN check as chk_SepaBestand_CheckedChanged, here on the first 34
@@ -1622,7 +1622,7 @@ Public Class frm_06BetaalSlipPeriode
     End Sub
 
     ''' <summary>
-    ''' All range tests are inclusive, so periods 3 to 5 accept 3, 4 and 5 from SL(1, 2). Date-range
+    ''' All range tests include the chosen end, so periods 3 to 5 accept 3, 4 and 5 from SL(1, 2). Date-range
     ''' mode parses SL(1, 3) with a dd/mm/yyyy mask, and production mode parses SL(1, 4) with an
     ''' 00/00/00 mask. A booking whose date cannot be converted is left out.
     ''' </summary>
@@ -1660,7 +1660,7 @@ Public Class frm_06BetaalSlipPeriode
                     If ConvertToDate(SL(1, 4), tijdvak, "00/00/00", False, "") Then
                         Fase = 10
                         If tijdvak >= kasStaatGegevens.prodTijdvakVan And
-                           tijdvak <= kasStaatGegevens.prodTijdvakTM Then
+                           tijdvak < kasStaatGegevens.prodTijdvakTM Then
                             resultaat = True
 
                         End If
@@ -1865,7 +1865,7 @@ Public Class frm_06BetaalSlipPeriode
             Do While SL(loonRegel, 1).ToUpper <> "EINDESLIP"
                 loonRegel += 1
 
-                If SL(loonRegel, 5).Length >= 12 AndAlso
+                If SL(loonRegel, 5).Length >= 13 AndAlso
                     SL(loonRegel, 5).Substring(9, 3) = "095" Then
                     resRegel = ConvertToInt32(SL(loonRegel, 5).Substring(12, 1))
 
@@ -1915,10 +1915,10 @@ Public Class frm_06BetaalSlipPeriode
                         ' the last nine characters of WG(13), then " Per " and the period, ending
                         ' for example in "123456789 Per 4".
                         If Emp(49).Trim.Length <> 0 Then
-                            omschrijving = Emp(49).Trim & " " & WG(13).Trim.Substring(WG(13).Length - 9) & " Per " & eenIngehoudenRegel.periode
+                            omschrijving = Emp(49).Trim & " " & WG(13).Trim.Substring(WG(13).Trim.Length - 9) & " Per " & eenIngehoudenRegel.periode
 
                         Else
-                            omschrijving = Emp(9).Replace(".", "") & " " & WG(13).Trim.Substring(WG(13).Length - 9) & " Per " & eenIngehoudenRegel.periode
+                            omschrijving = Emp(9).Replace(".", "") & " " & WG(13).Trim.Substring(WG(13).Trim.Length - 9) & " Per " & eenIngehoudenRegel.periode
                         End If
 
                         eenIngehoudenRegel.omschrijving = omschrijving
@@ -2424,8 +2424,8 @@ Public Class frm_06BetaalSlipPeriode
     ''' Rewrites WG(40): the first 22 characters stay, characters 22–29 get the eight checkbox flags
     ''' in the order Load reads them, and everything from character 30 on is kept. The string is
     ''' then padded with "0" to 40 characters, and position 38 receives the batch flag.
-    ''' Substring(30) needs at least 30 characters; a shorter WG(40) throws and the Catch runs
-    ''' before anything is saved. A 30-character WG(40) becomes its first 22 characters, the eight
+    ''' A WG(40) shorter than 30 characters keeps nothing after character 30 and is padded
+    ''' as described. A 30-character WG(40) becomes its first 22 characters, the eight
     ''' flags and ten zeros, with the batch flag at character 37.
     ''' </summary>
     Private Sub WerkWgBij()
@@ -2436,7 +2436,7 @@ Public Class frm_06BetaalSlipPeriode
 
         Try
             ' In slipdata begin tot en met positie 21 niet wijzigen
-            eenPart3 = WG(40).Substring(30)
+            eenPart3 = WG(40).PadRight(30).Substring(30)
 
             eenPart2 = If(chk_LevensLoop.Checked, "1", "0") & If(chk_TweedeRekening.Checked, "1", "0") & If(chk_BankSparen.Checked, "1", "0") _
                         & If(chk_TsfEnVakgFonds.Checked, "1", "0") & If(chk_GewoonLoon.Checked, "1", "0") & If(chk_KolomMaakDatum.Checked, "1", "0") _
