@@ -359,6 +359,7 @@ Public Class frm_06PrintKasStaat
         Catch ex As Exception
             ErModule = "Kasstaat - frm_PrintKasStaat - cmd_Print_Click"
             ErPres()
+            Cursor = Cursors.Default
             cmd_Print.Enabled = True
         End Try
     End Sub
@@ -568,6 +569,7 @@ Public Class frm_06PrintKasStaat
         Catch ex As Exception
             ErModule = "Kasstaat - frm_PrintKasStaat - cmd_PDF_Click"
             ErPres()
+            Cursor = Cursors.Default
         End Try
 
     End Sub
@@ -589,6 +591,7 @@ Public Class frm_06PrintKasStaat
             ErModule = "Kasstaat - frm_PrintKasStaat - cmd_Setup_Click"
             ErPres()
             Cursor = Cursors.Default
+            cmd_Setup.Enabled = True
         End Try
     End Sub
 
