@@ -193,6 +193,7 @@ Public Class Frm2Inhoud
                 For Cnt = 0 To 29
                     LstInhn.Items.Add(WG(50 + Cnt * 30))    'inhoudingen naar de listbox
                 Next
+                If OptKies3.Checked = True Then LstInhn.SelectedIndex = 0
             End If
             GaatOmSector = False
             If OptKies0.Checked = True Then
