@@ -366,6 +366,7 @@ Public Class Frm5Log
                         SL(Pw + 1, 4) = DoubleToString(ProcNw)
                         LA.Items.Add("Nieuwe premies BIJZ " & ProcNwTx & "%: " & Oude & " en " & TekstBijz)
                     Else
+                        SL(Pw, 4) = DoubleToString(ProcNw)
                         LA.Items.Add("BIJZ overgeslagen want andere inhouding")
                     End If
 
