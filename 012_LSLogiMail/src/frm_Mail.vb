@@ -61,6 +61,10 @@ Public Class frm_Mail
     ''' cmd_SmtpSend_Click itself.
     ''' </summary>
     Dim BovenSend As Boolean = False
+    ''' <summary>
+    ''' True while MailViaProces is called to offer the mail without attachments.
+    ''' </summary>
+    Dim ZonderBijlage As Boolean = False
 
     ''' <summary>
     ''' Text button last used (1–5), or 0 after load and after T0; txt_Body_LostFocus offers to save
@@ -229,13 +233,12 @@ Public Class frm_Mail
             mailInstellingen.smtpServer = txt_MailServer.Text.Trim
             mailInstellingen.smtpGebruikersNaam = txt_UserName.Text.Trim
             mailInstellingen.smtpWachtWoord = txt_Password.Text.Trim
-            ' A valid address is stored as afzender; anything else is stored as
-            ' afzenderDisplayName and afzender keeps its earlier value.
+            ' A valid address is stored as afzender; otherwise afzender keeps its earlier value.
+            ' The sender name field is stored as afzenderDisplayName.
             If CheckEmail(txt_AfzEmail.Text, False) Then
                 mailInstellingen.afzender = txt_AfzEmail.Text
-            Else
-                mailInstellingen.afzenderDisplayName = txt_AfzEmail.Text
             End If
+            mailInstellingen.afzenderDisplayName = txt_AfzNaam.Text
             ' The saved value is the selected index as text, not the port: port 587 is index 1,
             ' saved as "1", and nothing selected gives "-1". SetMailInstellingen parses it back
             ' into SelectedIndex.
@@ -894,7 +897,7 @@ Public Class frm_Mail
             Fase = 429
             '0. opslaan afwijkende mailtekst 
 
-            If TekstGewijzigd = True Then
+            If TekstGewijzigd = True And KnopNr <> 0 Then
                 OpslaanMailTekstGewijzigd()
             End If
 
@@ -926,6 +929,10 @@ Public Class frm_Mail
 
             sendThis = "mailto:" + txt_Aan.Text
 
+            Fase = 30
+            sendThis = sendThis + "?subject="
+            sendThis = sendThis + Uri.EscapeDataString(txt_Onderwerp.Text)
+
             Fase = 11
             ' CC and BCC are added only when longer than four characters after trimming.
             If Len(Trim(txt_CC.Text)) > 4 Then
@@ -939,21 +946,20 @@ Public Class frm_Mail
                 sendThis = sendThis + txt_BCC.Text
             End If
 
-            Fase = 30
-            sendThis = sendThis + "?subject="
-            sendThis = sendThis + txt_Onderwerp.Text
-
             Fase = 40
             sendThis = sendThis + "&body="
-            sendThis = sendThis + txt_Body.Text
+            sendThis = sendThis + Uri.EscapeDataString(txt_Body.Text)
 
-            ' Each of item 0's files is appended as an attachment parameter.
+            ' Each of item 0's files is appended as an attachment parameter, unless the mail is
+            ' offered without attachments.
             Fase = 50
-            For Each attachment In Me.listMailGegevens(0).listAttachments
-                Fase = 51
-                sendThis = sendThis + "&attachment="
-                sendThis = sendThis + attachment
-            Next
+            If Not ZonderBijlage Then
+                For Each attachment In Me.listMailGegevens(0).listAttachments
+                    Fase = 51
+                    sendThis = sendThis + "&attachment="
+                    sendThis = sendThis + attachment
+                Next
+            End If
 
             Fase = 60
             ' The composed string is shown to the user before it is started.
@@ -1058,7 +1064,9 @@ Public Class frm_Mail
                 bericht = bericht & "Wilt u de e-mail aanbieden zonder bijlage?." & System.Environment.NewLine
                 caption = "E-mail mislukt"
                 If MessageBox.Show(bericht, caption, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.Yes Then
+                    ZonderBijlage = True
                     MailViaProces()
+                    ZonderBijlage = False
                     Exit Sub
                 End If
             Else
@@ -1672,7 +1680,7 @@ Public Class frm_Mail
     ''' </summary>
     Private Sub VerzendEenMailVanSerie(ByVal mailItem As objMailGegevens, ByVal frm As frm_MailLog, ByVal optie As String, _
                                        ByRef tellerSuccesvol As Integer, ByRef tellerFailed As Integer)
-        Dim mail As MailBee.SmtpMail.Smtp
+        Dim mail As MailBee.SmtpMail.Smtp = Nothing
         Dim server As MailBee.SmtpMail.SmtpServer
         Dim bericht As String
 
@@ -1757,6 +1765,9 @@ Public Class frm_Mail
             mail.Dispose()
 
         Catch ex As Exception
+            tellerFailed += 1
+            frm.txt_Log.Text += "FOUT Wg: " + mailItem.WerkgeverNummer + If(mailItem.WerkNemerNaam = Nothing, "", " Wn: " + mailItem.WerkNemerNaam) + " " + ex.Message + System.Environment.NewLine
+            If mail IsNot Nothing Then mail.Dispose()
             ErModule = "LogiMail - frm_Mail - VerzendEenMailVanSerie"
             ErPres()
         End Try
@@ -1837,8 +1848,8 @@ Public Class frm_Mail
         TekstGewijzigd = False
     End Sub
     ''' <summary>
-    ''' Offers to save an edited stored text, then sends over SMTP when the mouse was over the send
-    ''' button.
+    ''' Offers to save an edited stored text; as that prompt takes the click, it then sends over
+    ''' SMTP when the mouse was over the send button.
     ''' </summary>
     Private Sub txt_Body_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Body.LostFocus
         Dim MetSend As Boolean
@@ -1849,9 +1860,9 @@ Public Class frm_Mail
             MetSend = BovenSend
             If TekstGewijzigd = True And KnopNr <> 0 Then
                 OpslaanMailTekstGewijzigd()
-            End If
-            If MetSend = True Then
-                cmd_SmtpSend_Click(sender, e)
+                If MetSend = True Then
+                    cmd_SmtpSend_Click(sender, e)
+                End If
             End If
         Catch ex As Exception
             ErModule = "LogiMail - frm_Mail - Body_Lostfocus"
