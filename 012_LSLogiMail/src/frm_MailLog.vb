@@ -28,11 +28,12 @@ Public Class frm_MailLog
             Dim rapstring As String
             rapstring = txt_Log.Text
 
-            Dim form4 As New frm_MailLogPrint
-            form4.SetDataToPrint = rapstring
-            ' ShowDialog blocks until the print window closes, so the wait cursor shows
-            ' throughout.
-            form4.ShowDialog()
+            Using form4 As New frm_MailLogPrint
+                form4.SetDataToPrint = rapstring
+                ' ShowDialog blocks until the print window closes, so the wait cursor shows
+                ' throughout.
+                form4.ShowDialog()
+            End Using
             Cursor = Cursors.Default
         Catch ex As Exception
             ' Also reset here so that a failure does not leave the wait cursor on.
