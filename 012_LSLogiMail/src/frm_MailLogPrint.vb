@@ -243,6 +243,8 @@ Public Class frm_MailLogPrint
             cmd_Print.Enabled = True
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            cmd_Print.Enabled = True
             ErModule = "LogiMail - frm_MailLogPrint - cmd_Print_Click" : ErPres()
         End Try
     End Sub
@@ -259,6 +261,8 @@ Public Class frm_MailLogPrint
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
+            cmd_Setup.Enabled = True
+            Me.Cursor = Cursors.Default
             ErModule = "LogiMail - frm_MailLogPrint - cmd_Setup_Click" : ErPres()
         End Try
     End Sub
