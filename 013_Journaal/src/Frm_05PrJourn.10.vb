@@ -180,7 +180,7 @@ Partial Public Class Frm_05PrJourn
             Fase = 50
             ' When BHP(7) is 1, the xY field is left empty; otherwise xY is written as a quoted
             ' number.
-            If Val(Convert.ToInt32(BHP(7))) = 1 Then
+            If Val(BHP(7)) = 1 Then
                 R &= ""","
             Else
                 Oude = xY.ToString
@@ -248,7 +248,7 @@ Partial Public Class Frm_05PrJourn
                 ' The prompt appears only while EersteKeer is True, so the user is asked once per
                 ' run.
                 InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
-                If InpBoxAntw Is ("") Then
+                If InpBoxAntw = "" Then
                     InpBoxAntw = InpBoxDefault
                 End If
                 ' The answer is stored in ExOnBkstNr because later calls skip the prompt but still

@@ -39,7 +39,7 @@ Partial Public Class Frm_05PrJourn
                 InpBoxDefault = Oude
                 InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
 
-                If InpBoxAntw Is "" Then
+                If InpBoxAntw = "" Then
                     InpBoxAntw = InpBoxDefault
                 End If
 

@@ -90,9 +90,9 @@ Partial Public Class Frm_05PrJourn
             End If
             x3 = x3 & Oude & ","                                                       ' omschrijving
             x3 = x3 & "," '                                                        ' straat
-            ' BHP(7) is converted to an integer. A value of 1 writes "0" as the payment code, and
+            ' BHP(7) is read as a number. A value of 1 writes "0" as the payment code, and
             ' any other value writes xY.
-            If CInt(CInt(BHP(7))) = 1 Then                                             ' betalingscode
+            If Val(BHP(7)) = 1 Then                                                    ' betalingscode
                 Oude = "0"
             Else
                 Oude = xY.ToString

@@ -37,7 +37,7 @@ Partial Public Class Frm_05PrJourn
             ' of grt(xT), a dot, and xY padded to three digits. Example: grt(xT) = "440012",
             ' BHP(3) = "4", xY = 7 gives "0007", then the right three "007", so "4400.007". Values
             ' of xY above 999 lose their leading digits.
-            If Convert.ToInt32(Convert.ToInt32(BHP(7))) = 0 Then
+            If Val(BHP(7)) = 0 Then
                 Oude = "000" & IntegerToString(xY)
                 Oude = Strings.Right(Oude, 3)
                 Oude = Strings.Left(grt(xT), Convert.ToInt32(BHP(3))) & "." & Oude
@@ -301,7 +301,7 @@ Partial Public Class Frm_05PrJourn
                 ' The header gets the kostenplaats column only when BHP(7) is not 1. This matches
                 ' the test at the end of each data row, so the header and rows have the same
                 ' column count.
-                If Val(Convert.ToInt32(BHP(7))) = 1 Then
+                If Val(BHP(7)) = 1 Then
                     ExpTmp = ExpTmp & ""
                 Else
                     ExpTmp = ExpTmp & ";"
@@ -384,7 +384,7 @@ Partial Public Class Frm_05PrJourn
 
             Fase = 58
             ' The cost centre written is the line index xY itself.
-            If Convert.ToInt32(BHP(7)) = 1 Then
+            If Val(BHP(7)) = 1 Then
                 ExpTmp = ExpTmp & ""
             Else
                 'kostenpl
@@ -482,7 +482,7 @@ Partial Public Class Frm_05PrJourn
             Oude = xY.ToString
             ' The cost centre is xY when BHP(7) is 0 and empty otherwise. The column is always
             ' written, so the field count stays at 18.
-            If Convert.ToInt32(Convert.ToInt32(BHP(7))) <> 0 Then
+            If Val(BHP(7)) <> 0 Then
                 Oude = ""
             End If
 
@@ -656,7 +656,7 @@ Partial Public Class Frm_05PrJourn
             ' With BHP(7) = 0, a type-6 record follows after a newline. It holds xY as six digits,
             ' "00", "+" and the same ten-character amount, then 78 spaces to reach 98 characters.
             ' It carries no C/D letter of its own.
-            If Convert.ToInt32(BHP(7)) = 0 Then
+            If Val(BHP(7)) = 0 Then
                 ExpLijn = ExpLijn & Environment.NewLine
                 'POST 6
 

@@ -102,7 +102,7 @@ Partial Public Class Frm_05PrJourn
             Oude = xY.ToString
             ' When BHP(7) is 1 the relation column is left empty. Otherwise the relation number is
             ' used.
-            If CInt(BHP(7)) = 1 Then
+            If Val(BHP(7)) = 1 Then
                 '////////////////////////////////Uniform Rel //////////////////////////////
                 Oude = ""
             Else

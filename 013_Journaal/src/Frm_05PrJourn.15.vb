@@ -513,9 +513,8 @@ Partial Public Class Frm_05PrJourn
             MessKop = "LogiSal Journaal" : MessBody = Oude
             Antw = MessageBox.Show(MessBody, MessKop, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
-            ' BHP(7) equal to 1 closes the form after a successful export. A non-numeric value
-            ' throws into the Catch.
-            If Convert.ToInt32(BHP(7)) = 1 Then
+            ' BHP(7) equal to 1 closes the form after a successful export.
+            If Val(BHP(7)) = 1 Then
                 Me.Close()
             End If
 

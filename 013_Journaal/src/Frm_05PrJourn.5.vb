@@ -357,7 +357,7 @@ Lp1:
                             If Convert.ToInt32(GeneralFunctions.SL(1, 5)) = 0 Then GeneralFunctions.SL(1, 5) = "1"
                             ' When BHP(7) is 1 and Bestand is True, all postings are forced to
                             ' first index 1 regardless of the slip's own column 5.
-                            If Convert.ToInt32(GeneralFunctions.BHP(7)) = 1 And Bestand = True Then GeneralFunctions.SL(1, 5) = "1"
+                            If Val(GeneralFunctions.BHP(7)) = 1 And Bestand = True Then GeneralFunctions.SL(1, 5) = "1"
                             GeneralFunctions.Fase = 94
                             GT = Grt2(11)
                             Aa(Convert.ToInt32(GeneralFunctions.SL(1, 5)), GT, Per) = Aa(Convert.ToInt32(GeneralFunctions.SL(1, 5)), GT, Per) + GeneralFunctions.Getal
@@ -406,7 +406,7 @@ Lp1:
                 If GeneralFunctions.SL(slT, 1) = "eindeslip" Then Analy(2, AnalyLaatste) = "Subs"
             Else
                 GeneralFunctions.Fase = 131
-                If Convert.ToInt32(GeneralFunctions.BHP(7)) = 1 And Bestand = True Then GeneralFunctions.SL(1, 5) = "1"
+                If Val(GeneralFunctions.BHP(7)) = 1 And Bestand = True Then GeneralFunctions.SL(1, 5) = "1"
                 GeneralFunctions.Fase = 137
                 GeneralFunctions.Fase = 139
                 ' Aa is indexed by (row 1 column 5, account, period); the amount is rounded to 2

@@ -283,7 +283,7 @@ Partial Public Class Frm_05PrJourn
                InpBoxDefault = "1"
                InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault, -1, -1) 'Met 2 - na default staat->x- en y-positie in twips, kan ook negatief zijn
                ' An empty answer falls back to the default period "1".
-               If InpBoxAntw Is "" Then InpBoxAntw = InpBoxDefault
+               If InpBoxAntw = "" Then InpBoxAntw = InpBoxDefault
                ' Val of text that is not a number is 0, so an answer such as "abc" or "0" falls
                ' outside 1 to 99 and ends the booking.
                If (Val(InpBoxAntw) < 1) Or (Val(InpBoxAntw) > 99) Then

@@ -330,7 +330,7 @@ Partial Public Class Frm_05PrJourn
                 MessKop = "Exact Online"
                 InpBoxDefault = CashBoekStnr
                 InpBoxAntw = InputBox(MessBody, MessKop, InpBoxDefault)
-                If (InpBoxAntw Is "") Then
+                If (InpBoxAntw = "") Then
                     InpBoxAntw = InpBoxDefault
                 End If
                 If InpBoxAntw = "" Then
@@ -408,7 +408,7 @@ Partial Public Class Frm_05PrJourn
             ReRegel = ReRegel + Oude
 
             ' When BHP.Item(7) is 1 the 911 field is left out; otherwise xY is written there.
-            If Val(Convert.ToInt32(BHP.Item(7))) = 1 Then
+            If Val(BHP.Item(7)) = 1 Then
             Else
                 ReRegel = ReRegel + "|911="
                 Oude = xY.ToString
