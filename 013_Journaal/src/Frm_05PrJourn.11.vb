@@ -300,7 +300,7 @@ Partial Public Class Frm_05PrJourn
 
             h = Chr(9) + Chr(9) + Chr(9) + Chr(9)
             h += "<Description>"
-            h += Oude
+            h += System.Security.SecurityElement.Escape(Oude)
             h += "</Description>"
             hlp += h + Environment.NewLine
 
