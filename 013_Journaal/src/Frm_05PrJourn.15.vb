@@ -113,7 +113,7 @@ Partial Public Class Frm_05PrJourn
             Fase = 0 : ErBnaam = ""
             ' Restores the "ask each time" setting that CmdExport overwrote with the typed
             ' description. Without this, the typed text would remain in BHP(6) as the fixed
-            ' description. Only this handler restores it in this file.
+            ' description. CmdExport also restores it once the export has run.
             If Bhp6Was2 Then
                 BHP(6) = "2"
                 Bhp6Was2 = False
@@ -417,8 +417,8 @@ Partial Public Class Frm_05PrJourn
             ' An invalid folder is cleared so the dialog does not start in it, and the user is
             ' told to pick a location.
             If Not IO.Directory.Exists(PathOnly) Then
+                Oude = "Pad fout: " & PathOnly
                 PathOnly = ""
-                Oude = "Pad fout: " & Oude
                 Oude &= Environment.NewLine & "Pad = " & BHP(2)
                 Oude &= Environment.NewLine & "U kunt zelf een opslaglocatie kiezen."
                 MessageBox.Show(Oude)
@@ -437,7 +437,7 @@ Partial Public Class Frm_05PrJourn
             Else
                 CD1.Filter = "CSV bestanden (*.CSV)|*.csv| TXT bestanden (*.TXT)|*.txt | ASC bestanden (*.ASC)|*.asc"
             End If
-            CD1.ShowDialog()
+            If CD1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
             Fase = 803
             ' The chosen name replaces BHP(2), so the next export starts from this location.
@@ -507,6 +507,7 @@ Partial Public Class Frm_05PrJourn
             Vastleggen()
 
             Fase = 73 : XBoekHoudPakketExport()
+            If Bhp6Was2 Then BHP(6) = "2" : Bhp6Was2 = False
 
             Fase = 77
             Oude = "Export is gemaakt en journaal is geboekt. U kunt het journaal inzien/verwijderen via Historie."
