@@ -255,13 +255,16 @@ Partial Public Class Frm_05PrJourn
                 ElseIf System.IO.Directory.Exists(WG(36).Trim) = True Then
 
 
-                    ' The folder text is joined to the file name with no separator added. The
-                    ' special batch name JOURNAALPVANPTM puts the period range into the name.
+                    ' The folder text is joined to the file name, with a backslash added when it
+                    ' has none. The special batch name JOURNAALPVANPTM puts the period range into
+                    ' the name.
+                    Dim PdfMap As String = WG(36)
+                    If Microsoft.VisualBasic.Right(PdfMap, 1) <> "\" Then PdfMap = PdfMap & "\"
                     If SerieBnaam.ToUpper = "JOURNAALPVANPTM" Then
-                        ErBnaam = WG(36) & WgNr & "journaalPvan" & Pvan.ToString & "Ptm" & Ptm.ToString
+                        ErBnaam = PdfMap & WgNr & "journaalPvan" & Pvan.ToString & "Ptm" & Ptm.ToString
                         bn = WgNr & "journaalPvan" & Pvan.ToString & "Ptm" & Ptm.ToString
                     Else
-                        ErBnaam = WG(36) & WgNr & SerieBnaam
+                        ErBnaam = PdfMap & WgNr & SerieBnaam
                         bn = WgNr & SerieBnaam
                     End If
                     Verder = False
