@@ -232,13 +232,13 @@ Partial Public Class Frm_05PrJourn
             Loop Until P > 100
             Fase = 5
             ErBnaam = jBnaam
-            ' The period is taken from characters 7 and 8 of the index entry. It becomes both Pvan
+            ' The period is taken from characters 7 and 8 of the journal's file name. It becomes both Pvan
             ' and Ptm and is the third index for every loaded value. Characters 4 to 6 give
             ' HistNr.
-            LengteHist = Convert.ToInt32(Mid(index(Hist), 7, 2))
+            LengteHist = Convert.ToInt32(Mid(System.IO.Path.GetFileName(jBnaam), 7, 2))
             Pvan = LengteHist
             Ptm = LengteHist
-            HistNr = DoubleToString(Val(Mid(index(Hist), 4, 3)))
+            HistNr = DoubleToString(Val(Mid(System.IO.Path.GetFileName(jBnaam), 4, 3)))
             Spec = False
             Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(ErBnaam)
                 Fase = 6
