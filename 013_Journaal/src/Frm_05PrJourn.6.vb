@@ -15,7 +15,9 @@ Partial Public Class Frm_05PrJourn
         Dim OleColor As Integer = &HFF00
         Dim NETColor As Color
         NETColor = ColorTranslator.FromOle(OleColor)
-        e.Graphics.FillRectangle(New SolidBrush(NETColor), 0, 0, 100, 100)
+        Using br As New SolidBrush(NETColor)
+            e.Graphics.FillRectangle(br, 0, 0, 100, 100)
+        End Using
     End Sub
     ''' <summary>
     ''' Builds the whole preview in a fixed order: units and document info, page layout, header and
@@ -241,6 +243,7 @@ Partial Public Class Frm_05PrJourn
                         'Print journaal 
 
                         Fase = 51
+                        Array.Clear(grtot, 0, grtot.Length)
                         Dim tbl1 As New RenderTable(CP)
                         Dim iMaxRow, iMaxCol As Integer
                         iMaxRow = MAXGT
