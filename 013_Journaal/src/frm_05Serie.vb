@@ -250,9 +250,24 @@ Public Class frm_05Serie
             Dim Frm_05Scripts As New Frm_05Scripts
             ' The script editor gets the same GeneralFunctions.Pad that this program uses.
             Frm_05Scripts.lgs_Scripts.Pad = GeneralFunctions.Pad
-            ' Show returns at once, so the rereading below runs straight after the editor opens.
+            ' The scripts are reread only once the editor is closed (Frm_05Scripts_FormClosed), so
+            ' the buttons and the list show the saved scripts.
+            AddHandler Frm_05Scripts.FormClosed, AddressOf Frm_05Scripts_FormClosed
             Frm_05Scripts.Show()
 
+        Catch ex As Exception
+            ErModule = "Journaal - Frm_05Serie - BtnScripts_Click"
+            ErPres()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Rereads the five scripts after the script editor is closed, unless this screen is already
+    ''' gone.
+    ''' </summary>
+    Private Sub Frm_05Scripts_FormClosed(sender As Object, e As FormClosedEventArgs)
+        Try
+            If Me.IsDisposed Then Exit Sub
             GeneralFunctions.Fase = 12
             For Pp = 1 To 5
                 LeesScript(Pp)
@@ -270,7 +285,7 @@ Public Class frm_05Serie
             DoeBulkKeuze()
 
         Catch ex As Exception
-            ErModule = "Journaal - Frm_05Serie - BtnScripts_Click"
+            ErModule = "Journaal - Frm_05Serie - Frm_05Scripts_FormClosed"
             ErPres()
         End Try
     End Sub
@@ -322,10 +337,13 @@ Public Class frm_05Serie
             ' GeneralFunctions.Pad. For example, "C:\LogiSal" becomes "C:\".
             If Trim(ExtraMap) = "" Then ExtraMap = Microsoft.VisualBasic.Left(GeneralFunctions.Pad, 2) & "\"
             FolderBrowserDialog1.SelectedPath = ExtraMap
-            ' The dialog's result is not checked. If the user cancels, SelectedPath keeps the
-            ' starting path, and that path is still written back.
-            FolderBrowserDialog1.ShowDialog()
-            ExtraMap = FolderBrowserDialog1.SelectedPath
+            ' Only a confirmed choice is taken. If the user cancels, the box's earlier value is
+            ' kept.
+            If FolderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+                ExtraMap = FolderBrowserDialog1.SelectedPath
+            Else
+                ExtraMap = txtExtraMap.Text
+            End If
             txtExtraMap.Text = ExtraMap
 
         Catch ex As Exception
