@@ -497,8 +497,11 @@ Public Class Frm_05WgKies
                 Dim formerSeletedIndex As Integer = lst_WerkGevers.SelectedIndex
                 SelectItem(lst_WerkGevers, searchFor, 3)
                 ' The list allows several selected items, so the previously selected item is
-                ' deselected after SelectItem, leaving only the found employer selected.
-                lst_WerkGevers.SetSelected(formerSeletedIndex, False)
+                ' deselected after SelectItem, unless it is the found employer itself, leaving only
+                ' the found employer selected.
+                If Microsoft.VisualBasic.Left(lst_WerkGevers.Items(formerSeletedIndex).ToString, 3) <> Microsoft.VisualBasic.Right(searchFor, 3) Then
+                    lst_WerkGevers.SetSelected(formerSeletedIndex, False)
+                End If
                 ' Cleared after each attempt, so the next three digits start a new number.
                 searchFor = ""
             End If
