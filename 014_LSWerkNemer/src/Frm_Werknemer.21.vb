@@ -329,9 +329,9 @@ Partial Public Class frm_WerkNemer
                 ' salary divides by WG(18); a sum of components divides by lgs_UrenWeek. Example:
                 ' 600 with WG(18) = 40 gives 15.00.
                 If lgs_SchaalSalarisVoltijd.GetalAsDouble > 0 Then
-                    Sa = Sa / Val(WG(18))
+                    If Val(WG(18)) <> 0 Then Sa = Sa / Val(WG(18)) Else Sa = 0
                 Else
-                    Sa = Sa / lgs_UrenWeek.GetalAsDouble
+                    If lgs_UrenWeek.GetalAsDouble <> 0 Then Sa = Sa / lgs_UrenWeek.GetalAsDouble Else Sa = 0
                 End If
                 ' Only a non-zero result is shown, rounded to two decimals by DoubleToDecs.
                 If Sa <> 0 Then
@@ -508,6 +508,7 @@ Partial Public Class frm_WerkNemer
         Catch ex As Exception
             ErModule = "Emp-frm_Werknemer-btnLBverklaring_Click"
             ErPres()
+            KnoppenAan()
 
         End Try
 
