@@ -478,6 +478,7 @@ Public Class frm_PrintWerknemer
             ' it must match s in each of those calls.
             reportItems.tableName = s
             reportItems.positionToPreviousControl = True
+            reportItems.positionOnSameLine = False
             reportItems.fontSize = 6
 
             '..........................................Tabel zelf opmaken - namen kolommen, posities kolommen
@@ -719,6 +720,7 @@ Public Class frm_PrintWerknemer
             ' instead.
             rptFunctions.AddText(report, reportItems, Emp(39).Trim, col12, 0)   'waarden in klein
 
+            reportItems.positionOnSameLine = False
             reportItems.positionLeft = leftPosStart
             GeneralFunctions.Fase = 1704
             rptFunctions.AddText(report, reportItems, "Straat", labelWidth, 0)         'labels in standaard-font
@@ -738,6 +740,7 @@ Public Class frm_PrintWerknemer
             GeneralFunctions.Fase = 1707
             rptFunctions.AddText(report, reportItems, Emp(37).Trim, col31, 0)       'waarden in normaal
 
+            reportItems.positionOnSameLine = False
             reportItems.positionLeft = leftPosStart
             GeneralFunctions.Fase = 1708
             rptFunctions.AddText(report, reportItems, "Huisnummer", labelWidth, 0)         'labels in standaard-font
@@ -757,6 +760,7 @@ Public Class frm_PrintWerknemer
             GeneralFunctions.Fase = 1712
             rptFunctions.AddText(report, reportItems, Emp(60).Trim, col31, 0)      'waarden in klein
 
+            reportItems.positionOnSameLine = False
             reportItems.positionLeft = leftPosStart
             GeneralFunctions.Fase = 1713
             rptFunctions.AddText(report, reportItems, "Postcode", labelWidth, 0)         'labels in standaard-font
@@ -776,8 +780,6 @@ Public Class frm_PrintWerknemer
             GeneralFunctions.Fase = 1716
             rptFunctions.AddText(report, reportItems, Emp(61).Trim, col31, 0)      'waarden in normaal
 
-            ' From this row on, each row begins by setting positionOnSameLine back to False, so
-            ' the label starts a new line.
             reportItems.positionOnSameLine = False
             reportItems.positionLeft = leftPosStart
             GeneralFunctions.Fase = 1717
@@ -2052,15 +2054,15 @@ Public Class frm_PrintWerknemer
                 rptFunctions.FillTableCell(report, "Verzekeringen", WG(i), rij, 0, False)
             Next i
 
-            ' Rows 1 to 29 get a value. Ja is possible only when character i-1 of Emp(95) is "1",
-            ' and even then a WG((i * 30) + 50 + 1) equal to "N" gives Neen. Example: i = 1 reads
-            ' character 0 of Emp(95) and, if it is "1", checks WG(81). Emp(95) must be at least 29
+            ' Rows 1 to 30 get a value. Ja is possible only when character i-1 of Emp(95) is "1",
+            ' and even then a WG(((i - 1) * 30) + 50 + 1) equal to "N" gives Neen. Example: i = 1 reads
+            ' character 0 of Emp(95) and, if it is "1", checks WG(51). Emp(95) must be at least 30
             ' characters long.
-            For i = 1 To 29
+            For i = 1 To 30
                 ' Fase holds the row number, so a failure shows which row was being filled.
                 GeneralFunctions.Fase = i
                 If Emp(95).Substring(i - 1, 1) = "1" Then
-                    linkerhelft = (i * 30) + 50
+                    linkerhelft = ((i - 1) * 30) + 50
                     If WG(linkerhelft + 1) = "N" Then
                         rptFunctions.FillTableCell(report, "Verzekeringen", "Neen", i, 1, False)
                     Else
