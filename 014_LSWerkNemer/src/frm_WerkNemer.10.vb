@@ -52,6 +52,7 @@ Partial Public Class frm_WerkNemer
                     End If
                 ElseIf Extensie.ToUpper = "ZIP" Then
                     File.Open(ofd_Import.FileName)
+                    Try
                     Fase = 63
                     ' The password is set before any entry is opened, so that OpenReader can read
                     ' the protected entries.
@@ -71,6 +72,7 @@ Partial Public Class frm_WerkNemer
                         Zipstream = entry.OpenReader
                         Fase = 661
                         Rd = New System.IO.StreamReader(Zipstream)
+                        Try
 
                         Fase = 67
                         Do While Rd.EndOfStream = False
@@ -82,9 +84,18 @@ Partial Public Class frm_WerkNemer
                         Fase = 69
                         BerLaatste = Bt
                         ' Closing the reader also closes the entry stream it wraps.
+                        Finally
                         Rd.Close()
+                        End Try
 
                     Next
+                    Finally
+                        File.Close()
+                    End Try
+                    If CheckImportbestand() = False Then
+                        MessageBox.Show("Niet herkend als importbestand voor LogiSal")
+                        Return
+                    End If
                 End If
                 ' StatusImport stays True while the fields are filled and is cleared on both the
                 ' normal path and the error path.

@@ -41,6 +41,11 @@ Namespace C1.C1Zip
             batch = Nothing
         End Sub
 
+        Public Sub Close()
+            CloseBatch()
+            zipPad = Nothing
+        End Sub
+
         Friend Sub Voegtoe(bestand As String, naam As String)
             Dim eigenBatch = batch Is Nothing
             If eigenBatch Then OpenBatch()
