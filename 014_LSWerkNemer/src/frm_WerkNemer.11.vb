@@ -80,7 +80,7 @@ Partial Public Class frm_WerkNemer
             If EmployeeChecks() = False Then Exit Sub
 
             ' Buttons stay off from here until KnoppenAan runs after the print dialog closes
-            ' normally.
+            ' or after an error is reported.
             KnoppenUit()
             ' The employee is written to the array and file before any card data is read.
             EmployeeToArray()
@@ -106,10 +106,12 @@ Partial Public Class frm_WerkNemer
             aForm.PrintGegevens = thisKaartgegevens
             ' The dialog is modal, so KnoppenAan waits until printing is finished.
             aForm.ShowDialog()
+            aForm.Dispose()
             KnoppenAan()
         Catch ex As Exception
             ErModule = "Emp-frm_Werknemer-cmd_StamKaart_Click"
             ErPres()
+            KnoppenAan()
         End Try
     End Sub
 
@@ -400,6 +402,7 @@ Partial Public Class frm_WerkNemer
             Fase = 0
 
             newForm.ShowDialog()
+            newForm.Dispose()
 
             ' When the dialog returns zero days, the current days and hours are kept unchanged.
             If roosterDagen > 0 Then
@@ -587,7 +590,7 @@ Partial Public Class frm_WerkNemer
             Fase = 0
             ErBnaam = ""
 
-            If e.Button = Windows.Forms.MouseButtons.Right Then
+            If e.Button = Windows.Forms.MouseButtons.Right AndAlso e.RowIndex >= 0 Then
                 dgv_LoonCodes.CurrentCell = dgv_LoonCodes.Rows(e.RowIndex).Cells(1)
                 dgv_LoonCodes_Click(sender, e)
             End If

@@ -562,8 +562,8 @@ Partial Public Class frm_WerkNemer
     ''' <summary>
     ''' Nothing happens when EmployeeChecks fails. Otherwise the buttons are switched off with
     ''' KnoppenUit and the record is stored through EmployeeToArray, EmployeeToFile and
-    ''' SaveOmschrijvingToFile. The print form is then shown modally, and KnoppenAan runs only after
-    ''' that dialog closes.
+    ''' SaveOmschrijvingToFile. The print form is then shown modally, and KnoppenAan runs after
+    ''' that dialog closes or after an error is reported.
     ''' </summary>
     Private Sub cmd_MsvPrint_Click(sender As System.Object, e As System.EventArgs) Handles cmd_MsvPrint.Click
         Dim stamGegevens As StamKaartGegevens = CType(Nothing, StamKaartGegevens)
@@ -609,6 +609,7 @@ Partial Public Class frm_WerkNemer
         Catch ex As Exception
             ErModule = "Emp-frm_Werknemer-cmd_MsvPrint_Click"
             ErPres()
+            KnoppenAan()
         End Try
     End Sub
 
