@@ -200,13 +200,13 @@ Partial Public Class frm_WerkNemer
                 If MessageBox.Show("U wijzigt ARTIEST BUITENLAND terwijl er al salarisspecificaties zijn." & Environment.NewLine & "Bij wijziging van deze status adviseren wij een nieuwe werknemer te maken." & Environment.NewLine & "Wilt u deze wijziging doorzetten?", "Controle", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No Then
                     ' On No, the checkbox is put back to the stored Emp(76) value and the
                     ' deduction reset below is skipped.
-                    chk_ArtiestBuitenland.Checked = Convert.ToBoolean(Emp(76))
+                    chk_ArtiestBuitenland.Checked = ConvertToInt32(Emp(76)) <> 0
                     Exit Sub
                 End If
             End If
-            ' This block runs on every Leave while the box is checked, even if nothing changed and
-            ' no warning was shown.
-            If chk_ArtiestBuitenland.Checked Then
+            ' This block runs on Leave while the box is checked and differs from the stored Emp(76)
+            ' value.
+            If chk_ArtiestBuitenland.Checked AndAlso Convert.ToInt32(chk_ArtiestBuitenland.Checked) <> ConvertToInt32(Emp(76)) Then
                 ' Emp(94) and Emp(95) are overwritten with thirty "0" characters each.
                 ' SetTabInstelling is then called so the settings tab reflects the cleared strings
                 ' before the message tells the user.
@@ -231,7 +231,7 @@ Partial Public Class frm_WerkNemer
             Fase = 0
             If Convert.ToInt32(chk_GeenLoonheffing.Checked) <> ConvertToInt32(Emp(56)) AndAlso SlipCheck() Then
                 If MessageBox.Show("U wijzigt GEEN LOONHEFFING INHOUDEN terwijl er al salarisspecificaties zijn." & Environment.NewLine & "Bij wijziging van deze status adviseren wij een nieuwe werknemer te maken." & Environment.NewLine & "Wilt u deze wijziging doorzetten?", "Controle", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No Then
-                    chk_GeenLoonheffing.Checked = Convert.ToBoolean(Emp(56))
+                    chk_GeenLoonheffing.Checked = ConvertToInt32(Emp(56)) <> 0
                     Exit Sub
                 End If
             End If
@@ -303,9 +303,8 @@ Partial Public Class frm_WerkNemer
             ' Uses the same change-and-payslip guard as the other status boxes, against Emp(79).
             If Convert.ToInt32(chk_SporterBuitenland.Checked) <> ConvertToInt32(Emp(79)) AndAlso SlipCheck() Then
                 If MessageBox.Show("U wijzigt BEROEPSSPORTER BUITENLAND terwijl er al salarisspecificaties zijn." & Environment.NewLine & "Bij wijziging van deze status adviseren wij een nieuwe werknemer te maken." & Environment.NewLine & "Wilt u deze wijziging doorzetten?", "Controle", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No Then
-                    ' On No the box is set to unchecked rather than to the value read from
-                    ' Emp(79).
-                    chk_SporterBuitenland.Checked = False
+                    ' On No the box is put back to the value read from Emp(79).
+                    chk_SporterBuitenland.Checked = ConvertToInt32(Emp(79)) <> 0
                     Exit Sub
                 End If
             End If
@@ -453,8 +452,12 @@ Partial Public Class frm_WerkNemer
                     MessageBox.Show("Denkt u aan het eventueel uitzetten van inhoudingen op tab Pensioen en Sociaal Fonds?", "SelnoDor", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
                 ' Exit Sub runs whatever the answer, so for an intern the previous-intern notice
-                ' and the temp-agency visibility block below are skipped. Those fields keep their
-                ' current visibility.
+                ' and the temp-agency visibility block below are skipped. Those fields are hidden
+                ' here first.
+                lbl_uitzendFaseFZ.Visible = False
+                cbo_UitzendFaseFZ.Visible = False
+                lbl_UitzendRedenEindeFlexwerker.Visible = False
+                cbo_UitzendRedenEindeFlexwerker.Visible = False
                 Exit Sub
             ElseIf cbo_DienstVerband.SelectedIndex = 6 Then
                 ' Preselects the second phase entry each time type 6 is chosen, replacing any
