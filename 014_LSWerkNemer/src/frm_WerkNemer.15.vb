@@ -55,9 +55,9 @@ Partial Public Class frm_WerkNemer
             LeesEmpStam()
             Try
                 ' Emp(2) is split after its 9th character, and both parts are trimmed. When Emp(2)
-                ' is shorter than 9 characters, Substring throws, the empty catch swallows it and
-                ' EmpNaam keeps its previous value.
-                EmpNaam = Emp(1).Trim & " " & Emp(2).Substring(0, 9).Trim & " " & Emp(2).Substring(9).Trim
+                ' is shorter than 9 characters, it is padded with spaces first, so the second
+                ' part is empty.
+                EmpNaam = Emp(1).Trim & " " & Emp(2).PadRight(9).Substring(0, 9).Trim & " " & Emp(2).PadRight(9).Substring(9).Trim
             Catch ex As Exception
             End Try
 
@@ -375,10 +375,11 @@ Partial Public Class frm_WerkNemer
                 System.Windows.Forms.MessageBox.Show("EDM is gemaakt als " & edmBestandsnaam,
                     "EDM", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
             End If
-            KnoppenAan()
         Catch ex As Exception
             ErModule = "Emp-frm_WerkNemer-cmd_Edm_Click"
             ErPres()
+        Finally
+            KnoppenAan()
         End Try
     End Sub
 
