@@ -193,7 +193,7 @@ Partial Public Class frm_WerkNemer
             Fase = 0
             ErBnaam = ""
             If File.Exists(xmlFileName) Then File.Delete(xmlFileName)
-            File.AppendAllText(xmlFileName, text)
+            File.AppendAllText(xmlFileName, text, System.Text.Encoding.GetEncoding("ISO-8859-1"))
         Catch ex As Exception
             ErModule = "Emp-frm_WerkNemer-SchrijfEdmBestand"
             ErPres()
