@@ -273,7 +273,7 @@ Partial Public Class frm_WerkNemer
 
 			Fase = 555
 			Select Case cbo_InvloedVerzekeringsPlicht.SelectedIndex
-				Case 1, 2, 3
+				Case 3
 					'DGA, familielid met 17
 					Fase = 653
 					' Answering No leaves the sub at once, so no data changes. This exit also
