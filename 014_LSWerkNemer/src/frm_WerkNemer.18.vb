@@ -284,7 +284,7 @@ Partial Public Class frm_WerkNemer
             ' Example with EmpLaatste = 3: at j = 1 next is EmpDex(2) and previous wraps to
             ' EmpDex(3); at j = 3 next wraps to EmpDex(1) and previous is EmpDex(2).
             If j = 1 Then
-                navigationToolTip.SetToolTip(Cmd_Volgende, "Naar " & EmpDex(j + 1))
+                navigationToolTip.SetToolTip(Cmd_Volgende, "Naar " & EmpDex(j Mod EmpLaatste + 1))
                 navigationToolTip.SetToolTip(Cmd_Vorige, "Naar " & EmpDex(EmpLaatste))
             ElseIf j = EmpLaatste Then
                 navigationToolTip.SetToolTip(Cmd_Volgende, "Naar " & EmpDex(1))
