@@ -25,9 +25,10 @@ Partial Public Class frm_WerkNemer
                 ' that follow.
                 EmployeeToArray()
                 If EmployeeChecks() = False Then
-                    ' Marks the close as cancelled when the checks fail; the save calls below
-                    ' still run in the same pass.
+                    ' Marks the close as cancelled when the checks fail and skips the save calls
+                    ' below.
                     e.Cancel = True
+                    Return
                 End If
                 EmployeeToFile()
                 SaveOmschrijvingToFile()
