@@ -357,8 +357,8 @@ Partial Public Class frm_WerkNemer
     ''' that order, and the first failure shows a message and returns False. With eeUpdate it
     ''' updates first and creates on "404"; without it, it creates first and updates on "404".
     ''' Errors are read from LessFoutMelding and LessFoutnr after each helper call and only
-    ''' reported. Once the calls finish it returns True even when the portal reported a failure;
-    ''' only a failed check or an exception returns False.
+    ''' reported. Once the calls finish it returns False when the last call failed (LessFoutMelding
+    ''' "404" or LessFoutnr 999), as a failed check or an exception does.
     ''' </summary>
     Private Function StuurEmpNaarEss(Optional eeUpdate As Boolean = False) As Boolean
         Try
@@ -462,7 +462,7 @@ Partial Public Class frm_WerkNemer
                     MessageBox.Show("Werknemer is (nieuw) aangemaakt in SelnoDor-ESS")
                 End If
             End If
-            If LessFoutMelding <> "" Or LessFoutnr <> 0 Then Fase = 5
+            If LessFoutMelding = "404" Or LessFoutnr = 999 Then Fase = 5 : Return False
             Fase = 92
             Return True
         Catch ex As Exception
