@@ -232,9 +232,8 @@ Partial Public Class frm_WerkNemer
                                                                              "3 Geen einde werk/einde contract, lopend arbeidscontract", "4 inlener heeft opdracht ingetrokken",
                                                                              "5 Uitzendkracht heeft ontslag genomen", "6 Einde werk/einde contract wegens ziekte"})
                 ' An uitzend employee whose Emp(45) starts with "10" also gets the two-digit bouw
-                ' CAO list. An Emp(45) shorter than two characters throws here, which leaves the
-                ' later lists empty.
-                If GeneralFunctions.Emp(45).Substring(0, 2) = "10" Then
+                ' CAO list.
+                If GeneralFunctions.Emp(45).StartsWith("10") Then
                     cbo_BouwCao.Items.AddRange(New Object() {"01 Cao Bouwnijverheid", "03 Cao Natuursteen", "04 Cao Dakbedekking", "05 Cao Mortel", "06 Cao UTA", "09 Cao Timmer", "17 Vroegpensioen", "91 Vrijwillig UTA", "92 Pensioen Bouw en uitzend", "99 Vakantiewerker"})
                 End If
             ElseIf currentSector = eSector.sectorSchoonmaak Then

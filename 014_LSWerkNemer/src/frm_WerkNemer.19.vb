@@ -286,7 +286,7 @@ Partial Public Class frm_WerkNemer
                     ' A temporary-agency employee whose CAO text starts with "10" takes the
                     ' construction fields from the construction controls. Other agency CAOs leave
                     ' those fields unchanged.
-                    If cbo_Cao.Text.Substring(0, 2) = "10" Then
+                    If cbo_Cao.Text.StartsWith("10") Then
                         olpInformatie.caoCode = If(cbo_BouwCao.SelectedIndex >= 0 = True, cbo_BouwCao.SelectedItem.ToString.Substring(0, cbo_BouwCao.SelectedItem.ToString.IndexOf(" ")), Nothing)
                         olpInformatie.beroepenCode = lgs_BouwBeroepsCode.GetalAsFormatted
                         olpInformatie.gemoedsBezwaard = If(cbo_BouwGemoedsBezwaarde.SelectedIndex >= 0, ConvertToBoolean(cbo_BouwGemoedsBezwaarde.SelectedItem.ToString), False)

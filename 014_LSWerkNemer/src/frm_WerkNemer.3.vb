@@ -255,10 +255,8 @@ Partial Public Class frm_WerkNemer
                     If cbo_Cao.Text & "" = "" Then
                         TydEmp(49) = txt_RelanPensRelNr.Text
                     Else
-                        ' A CAO text starting with "10" uses the construction relation number. The
-                        ' text needs at least two characters here; a shorter one throws into the
-                        ' Catch below.
-                        If cbo_Cao.Text.Substring(0, 2) = "10" Then
+                        ' A CAO text starting with "10" uses the construction relation number.
+                        If cbo_Cao.Text.StartsWith("10") Then
                             TydEmp(49) = txt_BouwRelatieNummerPensioen.Text
                         Else
                             TydEmp(49) = txt_RelanPensRelNr.Text

@@ -124,9 +124,9 @@ Partial Public Class frm_WerkNemer
                     Me.cbo_SchoonmaakOlpCode.Top = Me.lgs_SchoonmaakBeroepsCode.Top + controlDistance
 
                     Me.lbl_SchoonmaakRelatieNummerPensioen.Left = labelLinks
-                    Me.lbl_SchoonmaakRelatieNummerPensioen.Top = Me.lbl_SchoonmaakBeroepsCode.Top + controlDistance
+                    Me.lbl_SchoonmaakRelatieNummerPensioen.Top = Me.lbl_SchoonmaakOlpCode.Top + controlDistance
                     Me.txt_SchoonmaakRelatieNummerPensioen.Left = controlLinks
-                    Me.txt_SchoonmaakRelatieNummerPensioen.Top = Me.lgs_SchoonmaakBeroepsCode.Top + controlDistance
+                    Me.txt_SchoonmaakRelatieNummerPensioen.Top = Me.cbo_SchoonmaakOlpCode.Top + controlDistance
 
                     ' laatsteControlTop is taken from the pension relation number box, the last
                     ' row placed in this branch.
@@ -172,7 +172,7 @@ Partial Public Class frm_WerkNemer
 
                     Me.lbl_DetailHandelRelatieNummerPensioen.Left = labelLinks
                     Me.lbl_DetailHandelRelatieNummerPensioen.Top = Me.lbl_DetailHandelBeroepsCode.Top + controlDistance
-                    Me.txt_DetailHandelRelatieNummerPensioen.Left = labelLinks
+                    Me.txt_DetailHandelRelatieNummerPensioen.Left = controlLinks
                     Me.txt_DetailHandelRelatieNummerPensioen.Top = Me.lgs_DetailHandelBeroepsCode.Top + controlDistance
 
                     ' As in the other branches, the next free slot follows the last control
@@ -323,10 +323,9 @@ Partial Public Class frm_WerkNemer
                 Me.cbo_UitzendRedenEindeFlexwerker.SelectedIndex = sociaalInformatie.CodeRedenEindeFlexwerker
                 ' A temp-staffing employee whose agreement text starts with "10" also gets the
                 ' construction fields filled. The "" & prefix turns a Nothing text into an empty
-                ' string. Substring needs at least two characters, and shorter text throws into
-                ' the Catch.
+                ' string. A text shorter than two characters does not match the prefix.
                 If "" & Me.cbo_Cao.Text <> "" Then
-                    If Me.cbo_Cao.Text.Substring(0, 2) = "10" Then ' Bouw
+                    If Me.cbo_Cao.Text.StartsWith("10") Then ' Bouw
                         Me.cbo_BouwCao.SelectedIndex = GetIndex(olpInformatie.caoCode, cbo_BouwCao)
                         Me.txt_BouwRelatieNummerPensioen.Text = Emp(49)
                         Me.lgs_BouwBeroepsCode.AddValue(olpInformatie.beroepenCode)
@@ -396,11 +395,10 @@ Partial Public Class frm_WerkNemer
                 Me.lbl_UitzendRedenEindeFlexwerker.Visible = True
                 Me.cbo_UitzendRedenEindeFlexwerker.Visible = True
 
-                ' Same "10" prefix test as above, with the same two-character need. Here it
-                ' decides the layout and visibility of the construction rows for a "6" employee in
-                ' any sector.
+                ' Same "10" prefix test as above. Here it decides the layout and visibility of the
+                ' construction rows for a "6" employee in any sector.
                 If "" & Me.cbo_Cao.Text <> "" Then
-                    If Me.cbo_Cao.Text.Substring(0, 2) = "10" Then ' Bouw
+                    If Me.cbo_Cao.Text.StartsWith("10") Then ' Bouw
                         Me.lbl_BouwCaoCode.Left = laatsteLabelLeft
                         ' Continuing the example, with the end-reason combo at 350, the agreement
                         ' combo lands at 375 and its label at 377. The following rows chain one
