@@ -60,6 +60,7 @@ Partial Public Class frm_WerkNemer
                 Uren += h1
                 If h1 > 0 Then Dgn += 1
             End If
+            Uren = Math.Round(Uren, 2)
             ' The day count is capped at 5 but the hours are not: seven days of "0400" give Uren
             ' 28 and Dgn 5.
             If Dgn > 5 Then Dgn = 5
