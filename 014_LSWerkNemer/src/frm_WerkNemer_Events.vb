@@ -41,10 +41,10 @@ Partial Public Class frm_WerkNemer
             Fase = 0
             ErBnaam = ""
 
-            ' Clearing the selection on every key release means the list shows no selection while
-            ' a code is only partly typed. It also stays unselected if the finished code matches
-            ' nothing.
-            lst_LoonCodes.SelectedIndex = -1
+            ' Clearing the selection on a key release while a code is being typed means the list
+            ' shows no selection while a code is only partly typed. It also stays unselected if the
+            ' finished code matches nothing.
+            If getypteLoonCode.Length > 0 Then lst_LoonCodes.SelectedIndex = -1
 
             ' Example: typing 1, 2, 5 gives "125" on the third KeyUp; Val gives 125, inside the 99
             ' to 200 range, so the item whose text begins "125" is selected. Typing 0, 5, 0 gives
@@ -185,7 +185,7 @@ Partial Public Class frm_WerkNemer
 
     ''' <summary>
     ''' An empty box leaves Emp(10) and the age label untouched. Years before 1900 and the current
-    ''' year itself are refused: the box is reset and focus is returned to it.
+    ''' year or any later year are refused: the box is reset and focus is returned to it.
     ''' </summary>
     Private Sub lgs_GeboorteDatum_Leave(sender As System.Object, e As System.EventArgs) Handles lgs_GeboorteDatum.Leave
         Try
@@ -197,7 +197,7 @@ Partial Public Class frm_WerkNemer
                 MessageBox.Show("Werknemer kan niet geboren zijn voor 1900.", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 lgs_GeboorteDatum.Reset(False)
                 lgs_GeboorteDatum.Focus()
-            ElseIf lgs_GeboorteDatum.DatumAsJaar = Now.Year Then
+            ElseIf lgs_GeboorteDatum.DatumAsJaar >= Now.Year Then
                 MessageBox.Show("Werknemer kan niet geboren zijn in dit jaar.", "LogiSal", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 lgs_GeboorteDatum.Reset(False)
                 lgs_GeboorteDatum.Focus()
@@ -236,9 +236,9 @@ Partial Public Class frm_WerkNemer
 #Region "Historische Datum indienst Events"
 
     ''' <summary>
-    ''' Years before 1900, or more than one past instellingen.boekJaar, are refused with a message
-    ''' and the box is reselected. With a booking year Y, year Y+1 passes and Y+2 is refused. A
-    ''' non-numeric boekJaar makes Int32.Parse throw, which ends in the Catch.
+    ''' Years before 1900, or more than one past instellingen.boekJaar, are refused with a message:
+    ''' the box is put back to Emp(44) and reselected. With a booking year Y, year Y+1 passes and
+    ''' Y+2 is refused. A non-numeric boekJaar makes Int32.Parse throw, which ends in the Catch.
     ''' </summary>
     Private Sub lgs_HistorischInDienst_Leave(sender As System.Object, e As System.EventArgs) Handles lgs_HistorischInDienst.Leave
         Try
@@ -248,14 +248,18 @@ Partial Public Class frm_WerkNemer
 
             If lgs_HistorischInDienst.DatumAsJaar < 1900 Then
                 MessageBox.Show("Jaartal kan niet voor 1900 liggen.", "Controle Historische datum in dienst", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                lgs_HistorischInDienst.AddValue(Emp(44), True)
                 lgs_HistorischInDienst.Select()
+                Exit Sub
             ElseIf lgs_HistorischInDienst.DatumAsJaar > Int32.Parse(instellingen.boekJaar) + 1 Then
                 MessageBox.Show("Jaartal klopt niet.", "Controle Historische datum in dienst", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                lgs_HistorischInDienst.AddValue(Emp(44), True)
                 lgs_HistorischInDienst.Select()
+                Exit Sub
             End If
 
-            ' Reached after the checks whether or not they showed a message, so Emp(44) always
-            ' takes the box's current file value.
+            ' Reached only when the checks showed no message, so Emp(44) takes the box's current
+            ' file value.
             Emp(44) = lgs_HistorischInDienst.DatumAsForFile
         Catch ex As Exception
             ErModule = "Emp-frm_Werknemer-lgs_HistorischInDienst_Leave"
@@ -603,6 +607,7 @@ Partial Public Class frm_WerkNemer
             printWerknemer.PrintOnderdeel = frm_PrintWerknemer.Onderdeel.PrintMeldingSocialeVerz
             printWerknemer.PrintGegevens = stamGegevens
             printWerknemer.ShowDialog()
+            printWerknemer.Dispose()
 
             KnoppenAan()
 
