@@ -241,7 +241,7 @@ Partial Public Class frm_WerkNemer
                 chk_ZwVerzekerd.Checked = False
                 Fase = 271
                 'look for item number
-                For n = 1 To 20
+                For n = 1 To 30
                     If WG(22 + n * 30) = "WNSZVWV*" Then
                         CaoVolgorde = n
                         Exit For
@@ -343,9 +343,10 @@ Partial Public Class frm_WerkNemer
                     If MessageBox.Show("U wijzigt ARTIEST BINNENLAND terwijl er al salarisspecificaties zijn." & Environment.NewLine _
                                        & "Bij wijziging van deze status adviseren wij u een nieuwe werknemer te maken." & Environment.NewLine _
                                        & "Wilt u deze wijziging to doorzetten", "Controle", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.No Then
-                        ' Declining clears the box and leaves before Emp(72) and the ZVW settings
-                        ' are written.
-                        chk_ArtiestBinnenland.Checked = False
+                        ' Declining restores the box and the fee that unchecking cleared to the
+                        ' stored values and leaves before Emp(72) and the ZVW settings are written.
+                        chk_ArtiestBinnenland.Checked = Convert.ToBoolean(ConvertToInt32(Emp(72)))
+                        lgs_ArtiestGage.AddValue(Emp(73))
                         Exit Sub
                     End If
                 End If
