@@ -200,11 +200,12 @@ Public Class FrmOpslag
         Try
             Cursor = Cursors.WaitCursor : CmdDoe.Enabled = False : CmdPrint.Enabled = False : Cmdeind.Enabled = False
             ToolStripStatusLabel1.Text = "Uw print wordt samengesteld.  Moment a.u.b." : ToolStripStatusLabel1.Visible = True : Refresh()
-            ' Buttons are re-enabled before this form hides, so they work when it is shown again.
-            ' The Catch block re-enables them as well.
-            My.Forms.FrmPrOpslag.Show() : KnoppenAan() : Hide()
+            ' Buttons other than Start are re-enabled before this form hides, so they work when it
+            ' is shown again. Start stays off because the raise has already been applied.
+            ' The Catch block does the same.
+            My.Forms.FrmPrOpslag.Show() : KnoppenAan() : CmdDoe.Enabled = False : Hide()
         Catch ex As System.Exception
-            KnoppenAan() : ErModule = "OpslagDN - FrmOpslag - CdmPrint Click" : ErPres()
+            KnoppenAan() : CmdDoe.Enabled = False : ErModule = "OpslagDN - FrmOpslag - CdmPrint Click" : ErPres()
         End Try
     End Sub
     Sub KnoppenAan()
