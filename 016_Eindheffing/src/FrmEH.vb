@@ -729,9 +729,8 @@ Public Class FrmEH
                 Next
                 EmpSelLaatste = J
                 Fase = 39
-                ' The same text is shown first by MsgBox and then by MessageBox. Only the
-                ' MessageBox answer in Antw decides between booking a lump sum and returning to
-                ' the employee list.
+                ' The text is shown by MessageBox. The answer in Antw decides between booking a
+                ' lump sum and returning to the employee list.
                 If EmpSelLaatste = 0 Then
                     Oude = "U heeft geen werknemers geselecteerd."
                     Oude = Oude + Chr(13)
@@ -742,7 +741,6 @@ Public Class FrmEH
                     Oude = Oude + "Dus het bedrag wat u ingeeft wordt afgedragen."
                     Oude = Oude + Chr(13)
                     Oude = Oude + "Wilt u dit bedrag als lupsum boeken."
-                    Resp = MsgBox(Oude, MsgBoxStyle.YesNo, "Let op!!!!!!")
                     MessKop = "Let op !!!!"
                     MessBody = Oude
                     Antw = MessageBox.Show(MessBody, MessKop, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
@@ -1652,9 +1650,10 @@ Public Class FrmEH
 
     Private Sub DtpPerDatum_CloseUp(sender As Object, e As EventArgs) Handles DtpPerDatum.CloseUp
         Try
-            ' Applies the date once when the calendar closes, because DtpPerDatum_DropDown
-            ' detached the value handler while the calendar was open.
+            ' Applies the date once when the calendar closes and attaches the value handler again,
+            ' because DtpPerDatum_DropDown detached it while the calendar was open.
             DtpPerDatum_ValueChanged(sender, EventArgs.Empty)
+            AddHandler DtpPerDatum.ValueChanged, AddressOf DtpPerDatum_ValueChanged
         Catch ex As Exception
             ErModule = "EHdn - FrmEH - DtpPerDatum_CloseUp"
             ErPres()
