@@ -277,6 +277,7 @@ Public Class FrmSubs
                     Oude = Oude & "U mag (van LogiSal) dus wel handmatig bedragen boeken in eerdere perioden."
                     Oude = Oude & vbCr
                     Oude = Oude & "Als u alles boekt in periode 1 dan verrekent LogiSal zoveel mogelijk in periode 1. De rest in periode 2 enz."
+                    MsgBox(Oude, MsgBoxStyle.Information, "Afdrachtvermindering.")
             End Select
             Fase = 17
             If LstSubs.Text = "3g Arbo non-profit" And Val(GSubs.Text) > 0 Then
@@ -648,11 +649,12 @@ Public Class FrmSubs
     End Sub
 
     ''' <summary>
-    ''' ValueChanged is detached while the calendar is open, so this runs it once with the final
-    ''' choice.
+    ''' ValueChanged is detached while the calendar is open, so this attaches it again and runs it
+    ''' once with the final choice.
     ''' </summary>
     Private Sub DtpPerDatum_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DtpPerDatum.CloseUp
         Try
+            AddHandler DtpPerDatum.ValueChanged, AddressOf DtpPerDatum_ValueChanged
             DtpPerDatum_ValueChanged(sender, EventArgs.Empty)
         Catch ex As Exception
             ErModule = "Eindheffing DN - FrmSubs - DtpPerDatum_CloseUp"
