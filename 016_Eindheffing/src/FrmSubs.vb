@@ -434,8 +434,9 @@ Public Class FrmSubs
             ErBnaam = Pad & WgNr & "\" & WgNr & "SUBS.DAT"
             SBlaatste = 0
             Fase = 3
-            ' When the file cannot be opened, for example for an employer with no bookings yet,
-            ' the exception is caught without a message. SB stays cleared and SBlaatste stays 0.
+            ' An employer with no bookings yet has no file: SB stays cleared and SBlaatste stays 0.
+            ' A file that can't be read is reported through ErPres.
+            If Not File.Exists(ErBnaam) Then Exit Sub
             Using sr1 As New StreamReader(ErBnaam)
                 While Not sr1.EndOfStream
                     sr = sr1.ReadLine.Replace(Chr(34), "")
@@ -453,6 +454,7 @@ Public Class FrmSubs
             End Using
         Catch ex As Exception
             ErModule = "EHdn - FrmSubs - SubsHaal"
+            ErPres()
             Err.Clear()
         End Try
     End Sub

@@ -140,8 +140,9 @@ Module ModBas
 
             Fase = 3
 
-            ' A missing file throws here and lands in the Catch, leaving EHBLaatste at 0 with no
-            ' message shown.
+            ' A missing file means no levies booked yet: EHBLaatste stays 0 without a message. A
+            ' file that can't be read lands in the Catch and is reported through ErPres.
+            If Not File.Exists(ErBnaam) Then Exit Sub
             Using sr As StreamReader = New StreamReader(ErBnaam)
                 Dim A As String
                 Dim B() As String
@@ -175,6 +176,7 @@ Module ModBas
         Catch ex As Exception
             ErModule = "EHdn - FrmEH - Eindheffingenhalen"
             EHBLaatste = 0
+            ErPres()
             Err().Clear()
         End Try
     End Sub
@@ -182,6 +184,8 @@ Module ModBas
     Sub SubsidiesHalen()
         Try
             Fase = 1
+
+            SBlaatste = 0
 
             ErBnaam = Pad & WgNr & "\" & WgNr & "SUBS.DAT"
 
@@ -214,6 +218,7 @@ Module ModBas
         Catch ex As Exception
             ErModule = "EHdn - FrmEH - Subsidieshalen"
             SBlaatste = 0
+            ErPres()
             Err().Clear()
         End Try
     End Sub
