@@ -163,9 +163,9 @@ Public Class FrmEmpKies
             Next
 
             ' Each change of SelectedIndex raises SelectedIndexChanged, which loads the employees.
-            ' After Items.Clear the handler can run twice: once for index 0 and again for idx.
+            ' After Items.Clear index 0 is set first only when idx is 0, so only idx loads.
             ' With an empty list nothing is selected.
-            If lst_WerkGevers.SelectedItems.Count = 0 And lst_WerkGevers.Items.Count > 0 Then lst_WerkGevers.SelectedIndex = 0
+            If lst_WerkGevers.SelectedItems.Count = 0 And lst_WerkGevers.Items.Count > 0 And idx = 0 Then lst_WerkGevers.SelectedIndex = 0
             If lst_WerkGevers.Items.Count > 0 Then
                 lst_WerkGevers.SelectedIndex = idx
             End If
@@ -295,6 +295,8 @@ Public Class FrmEmpKies
         Try
             ErBnaam = ""
             Fase = 0
+
+            If lst_WerkGevers.SelectedIndex = -1 Then Exit Sub
 
             ' In mutirelease kan iemand aan de administratie zijn kop zitten. Voorkom dat
             If instellingen.multiUser = "199959" Then
