@@ -4,8 +4,8 @@ Imports SelnoDor.Instellingen
 Public Class FrmKeuze
 
     ''' <summary>
-    ''' Counts the listed slips and is the last index used in SK. Only Load sets it to zero, so each
-    ''' KiesSlip call counts on from the value the previous call left.
+    ''' Counts the listed slips and is the last index used in SK. Load and each KiesSlip call set it
+    ''' to zero, so every rebuild of the list counts from the start.
     ''' </summary>
     Dim SKteller As Integer         'aantal sliptellers
     ''' <summary>
@@ -143,6 +143,7 @@ Public Class FrmKeuze
 
             Fase = 5660
             LKteller = 0
+            SKteller = 0
             BoeknEind = False
             Do While BoeknEind = False
                 LKteller = LKteller + 1
@@ -372,8 +373,12 @@ Public Class FrmKeuze
             Fase = 131
             MessKop = "Verwijderen"
             MessBody = Oude
-            Antw = MessageBox.Show(MessBody, MessKop,
-                   MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            If Vraag Then
+                Antw = MessageBox.Show(MessBody, MessKop,
+                       MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            Else
+                Antw = Windows.Forms.DialogResult.Yes
+            End If
             ' No ends here before anything is deleted; only Yes reaches VerwijderEenBoeking.
             If Antw = Windows.Forms.DialogResult.No Then
                 Exit Sub
