@@ -144,6 +144,7 @@ Public Class Frm1Tijdvak
             For i = 1 To XLHlaatste
                 Index = ConvertToInt32(Mid(XLHs(i), 21, 2))
                 If Index >= 80 And Index < 90 Then
+                    Oude = Mid(XLHs(i), 23, 4) & " - "
                     lstReeds.Items.Add(Oude & "Jaarcorrectie " & Index - 80)
                 End If
             Next
@@ -397,14 +398,14 @@ Public Class Frm1Tijdvak
 
             ' Als alles in orde is, dan tijdvak kiezen en verder naar bevestiging.
             KnopOkClick()
-            ' The form closes either way. A declined period returns nowhere, while a confirmed one
-            ' opens Frm2Log1 first.
+            ' A declined period keeps this form open so another can be chosen, while a confirmed
+            ' one opens Frm2Log1 and closes this form.
             If StoppenReedsIngediend Then
                 StoppenReedsIngediend = False
             Else
                 Frm2Log1.Show()
+                Close()
             End If
-            Close()
 
         Catch ex As Exception
             ErModule = "LA(dn) - FrmTijdvak - cmdOK_click"
