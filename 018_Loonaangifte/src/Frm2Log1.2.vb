@@ -124,7 +124,7 @@ Partial Public Class Frm2Log1
                             ' Fout at 0, so it never raises the fatal message. Sector 9 requires
                             ' group exactly 3. Sectors 1, 3, 33, 54, 56, 64 and 67 allow a group
                             ' of at most 2.
-                            If p <> 1 And p <> 3 And p <> 9 And p <> 33 And p <> 54 And p <> 56 And p <> 64 And p <> 67 Then
+                            If p <> 1 And p <> 3 And p <> 9 And p <> 33 And p <> 52 And p <> 54 And p <> 56 And p <> 64 And p <> 67 Then
                                 Oude = "1"
                             ElseIf p = 1 And Val(Oude) > 2 Then
                                 Fout = p
@@ -135,7 +135,7 @@ Partial Public Class Frm2Log1
                             ElseIf p = 33 And Val(Oude) > 2 Then
                                 Fout = p
                             ElseIf p = 52 Then
-                                If Val(Oude) < 7 And Val(Oude) > 11 Then Fout = p
+                                If Val(Oude) < 7 Or Val(Oude) > 11 Then Fout = p
                             ElseIf p = 54 And Val(Oude) > 2 Then
                                 Fout = p
                             ElseIf p = 56 And Val(Oude) > 2 Then
@@ -911,6 +911,13 @@ Partial Public Class Frm2Log1
                     XEmpsMetCijfers = XEmpsMetCijfers + 1
                     Pri1(EN) = True
                 Else
+                    SchrTeNorm = True
+                    If IsDatum(Emp(19)) Then
+                        If DateDiff("d", CDatum(Emp(19), "00/00/0000"), CDatum(LaTV(AangifteTijdvak, 0), "00/00/0000")) > 0 Then SchrTeNorm = False
+                    End If
+                    If IsDatum(Emp(14)) Then
+                        If DateDiff("d", CDatum(Emp(14), "00/00/0000"), CDatum(LaTV(AangifteTijdvak, 1), "00/00/0000")) < 0 Then SchrTeNorm = False
+                    End If
                     If SchrTeNorm Then
                         LTe = EmpDex(EmpT) & "GEEN slips wel in dienst dus mee aangeven."
                         If Not LaSerie Then LL.Items.Add(LTe)
