@@ -31,8 +31,9 @@ Partial Public Class Frm2Log1
                 For Xaantal = 1 To XLHlaatste
                     Xreeks = ConvertToInt32(Mid(XLHs(Xaantal), 22, 2))
                     ' Characters 21–22 of each record are compared with Oude numerically, so "05"
-                    ' and "5" count as equal. Oude is reused for the message text on a match, so
-                    ' records after that are compared against Val of the message instead.
+                    ' and "5" count as equal. Oude is reused for the message text on a match, and
+                    ' the loop or the Sub is left after the answer, so no later records are
+                    ' compared.
                     If Val(Mid(XLHs(Xaantal), 21, 2)) = Val(Oude) Then
                         Oude = "Voor dit tijdvak is reeds een aangifte ingediend."
                         Oude += Chr(13)
@@ -49,12 +50,11 @@ Partial Public Class Frm2Log1
                         Oude += "Wilt u doorgaan?"
                         MessKop = "Controle op tijdvak"
                         MessBody = Oude
-                        ' Yes opens Frm0WgKies and closes this form. No closes the form and leaves
-                        ' the Sub before Frm3Log2 can be shown.
+                        ' Yes leaves the loop and goes on to Frm3Log2 below. No closes the form and
+                        ' leaves the Sub before Frm3Log2 can be shown.
                         Antw = MessageBox.Show(MessBody, MessKop, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If Antw = DialogResult.Yes Then
-                            Frm0WgKies.Show()
-                            Me.Close()
+                            Exit For
                         Else
                             Me.Close()
                             Exit Sub
