@@ -99,12 +99,12 @@ Partial Public Class Frm2Log1
                 ElseIf Strings.Left(EHB(EHX, 6), 2) = "2K" Then
                     EHGebrAuto(1, TN) = EHGebrAuto(1, TN) + Val(EHB(EHX, 13))
                 Else
-                    ' The warning is skipped in series mode, but End still terminates the whole
-                    ' application, so one unknown code stops all further records.
+                    ' The warning is skipped in series mode, and the record is passed over so the
+                    ' remaining records are still processed.
                     If Not LaSerie Then
                         MessageBox.Show("EINDHEFFING " + EHB(EHX, 6) + " KAN NIET WORDEN TOEGEKEND. WAARSCHUW RENVOFEN.")
                     End If
-                    End
+                    Continue For
                 End If
             Next
             '*****************************
@@ -170,10 +170,10 @@ Partial Public Class Frm2Log1
                         ErBnaam = ErBnaam + " malformed"
                         ErPres()
                     Catch ex As Exception
-                        ' Any error other than a malformed line leaves the method at once without
-                        ' a report and before SBlaatste is set, so no subsidy record is processed.
+                        ' Any error other than a malformed line is reported, and the records read
+                        ' before it are kept, as SBlaatste is still set below.
                         SBX = Err.Number
-                        Exit Sub
+                        ErPres()
                     End Try
                 End With
                 SBlaatste = SBrecord
@@ -200,8 +200,7 @@ Partial Public Class Frm2Log1
                     VrlAVSO(1, TN) = VrlAVSO(1, TN) + Val(SB(SBX, 4))
                 Else
                     ' An unknown subsidy code only shows a warning with the last "column= record"
-                    ' text and moves on to the next record, unlike the levy codes, which end the
-                    ' application.
+                    ' text and moves on to the next record, like the levy codes.
                     MessageBox.Show("AFDRACHTVERM " + SB(SBX, 3) + " KAN NIET WORDEN TOEGEKEND. WAARSCHUW RENVOFEN." + ErBnaam)
                 End If
             Next
