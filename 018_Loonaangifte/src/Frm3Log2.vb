@@ -320,7 +320,7 @@ Public Class Frm3Log2
                     EindHTot = ZoekInX("<GebrSwPakket>", TA2, BerLaatste)
                     If EindHTot > 0 Then
                         Dim SwPakket As String = Mid(Ber(EindHTot), P1, P2 - P1)
-                        If SwPakket.Substring(0, 8) = "SWO00222" Then gevonden = True
+                        If Strings.Left(SwPakket, 8) = "SWO00222" Then gevonden = True
                     End If
                     If gevonden = True Then
                         TA2 = 1
@@ -1579,8 +1579,8 @@ Public Class Frm3Log2
                         PrWAOAof(1, H1, 0) = PrWAOAof(1, H1, 0) + PrWAOAof(0, H1, H3)
                         PrWgaWhk(1, H1, 0) = PrWgaWhk(1, H1, 0) + PrWgaWhk(0, H1, H3)
                         PrAwf(1, H1, 0) = PrAwf(1, H1, 0) + PrAwf(0, H1, H3)
-                        For H7 = 1 To 4
-                            ' PrWgf and GrWgf add sectors one to four of each period into sector 0
+                        For H7 = 0 To 4
+                            ' PrWgf and GrWgf add sectors zero to four of each period into sector 0
                             ' of the year cell.
                             PrWgf(1, H1, 0, 0) = PrWgf(1, H1, 0, 0) + PrWgf(0, H1, H3, H7)
                             GrWgf(1, H1, 0, 0) = GrWgf(1, H1, 0, 0) + GrWgf(0, H1, H3, H7)
@@ -1647,6 +1647,7 @@ Public Class Frm3Log2
                         ' sector 1, the largest at 600.4, becomes 601.4.
                         If Math.Abs(Int(GrWgaWhk(1, 0, H3))) - Math.Abs(SomGrWgf) = 1 Then
                             Getal = GrWgf(1, 0, H3, 0)
+                            SrMax = 0
                             If GrWgf(1, 0, H3, 1) > Getal Then
                                 Getal = GrWgf(1, 0, H3, 1)
                                 SrMax = 1
