@@ -90,21 +90,22 @@ Partial Public Class Frm5Log3
             ' Builds a yyyy-mm-ddThh:mm:ss timestamp from local time. Each part after the year
             ' gets 100 added and only its last two characters kept, so a month of 3 becomes 103
             ' and then 03, and a minute of 45 becomes 145 and then 45.
-            X = Year(Now).ToString
+            Dim Nu As Date = Now
+            X = Nu.Year.ToString
             X = X & "-"
-            i = Month(Now) + 100
+            i = Nu.Month + 100
             X = X & Strings.Right(GeneralFunctions.IntegerToString(i), 2)
             X = X & "-"
-            i = Now.Day + 100
+            i = Nu.Day + 100
             X = X & Strings.Right(GeneralFunctions.IntegerToString(i), 2)
             X = X & "T"
-            i = TimeOfDay.Hour + 100
+            i = Nu.Hour + 100
             X = X & Strings.Right(GeneralFunctions.IntegerToString(i), 2)
             X = X & ":"
-            i = TimeOfDay.Minute + 100
+            i = Nu.Minute + 100
             X = X & Strings.Right(GeneralFunctions.IntegerToString(i), 2)
             X = X & ":"
-            i = TimeOfDay.Second + 100
+            i = Nu.Second + 100
             X = X & Strings.Right(GeneralFunctions.IntegerToString(i), 2)
             ' The timestamp is kept in XmlTijdstip as well as being written as DatTdAanm.
             XmlTijdstip = X
@@ -379,9 +380,9 @@ Partial Public Class Frm5Log3
                 If Int(PrWAOAof(1, 0, AangifteTijdvak)) <> 0.0# And Int(GrWAOAof(1, 0, AangifteTijdvak)) = 0 Then
                     GeneralFunctions.Oude = "FATAAL: WaoAof premie > 0 maar grondslag =0 (L0026)"
                     FataalFout = True
+                    LTe = "L3-xmlkop " & GeneralFunctions.Oude
                     If LaSerie = False Then
                         LL.Items.Add(GeneralFunctions.Oude)
-                        LTe = "L3-xmlkop " & GeneralFunctions.Oude
                     End If
                     Pft = Pft + 1
                     If Pft <= 20 Then
@@ -401,9 +402,9 @@ Partial Public Class Frm5Log3
                 If Int(PrWgaWhk(1, 0, AangifteTijdvak)) <> 0.0# And Int(GrWgaWhk(1, 0, AangifteTijdvak)) = 0 Then
                     GeneralFunctions.Oude = "FATAAL: Whk premie > 0 maar grondslag =0 (L0028)"
                     FataalFout = True
+                    LTe = "L3-xmlkop " & GeneralFunctions.Oude
                     If LaSerie = False Then
                         LL.Items.Add(GeneralFunctions.Oude)
-                        LTe = "L3-xmlkop " & GeneralFunctions.Oude
                     End If
                     Pft = Pft + 1
                     If Pft <= 20 Then
@@ -480,21 +481,21 @@ Partial Public Class Frm5Log3
                 If Int(PrAwf(1, 0, AangifteTijdvak)) <> 0.0# And Int(GrAwf(1, 0, AangifteTijdvak)) = 0 Then
                     GeneralFunctions.Oude = "FATAAL: Awf premie > 0 maar grondslag =0 (L0030)"
                     FataalFout = True
+                    LTe = "L3-xmlkop " & GeneralFunctions.Oude
                     If LaSerie = False Then
                         LL.Items.Add(GeneralFunctions.Oude)
-                        LTe = "L3-xmlkop " & GeneralFunctions.Oude
                     End If
                     Pft = Pft + 1
                     If Pft <= 20 Then
                         PrFouten(Pft) = LTe
                     End If
                 End If
-                If Int(GrAwf(1, 0, AangifteTijdvak)) = 0.0# And Int(PrAwf(1, 0, AangifteTijdvak)) > 0.0# Then
+                If Int(GrAwf(1, 0, AangifteTijdvak)) > 0.0# And Int(PrAwf(1, 0, AangifteTijdvak)) = 0.0# Then
                     GeneralFunctions.Oude = "FATAAL: Awf grondslag > 0 maar premie =0 (L0032)"
                     FataalFout = True
+                    LTe = "L3-xmlkop " & GeneralFunctions.Oude
                     If LaSerie = False Then
                         LL.Items.Add(GeneralFunctions.Oude)
-                        LTe = "L3-xmlkop " & GeneralFunctions.Oude
                     End If
                     Pft = Pft + 1
                     If Pft <= 20 Then
