@@ -104,7 +104,7 @@ Partial Public Class Frm5Log3
                     CheckIso8859()
                     Oude = DoubleToString(Val(Microsoft.VisualBasic.Left(sectRisCode(Teller), 3)))
                     ' A sector code of "000" is fatal, but the block is still written.
-                    If Oude = "000" Then
+                    If Oude = "0" Then
                         LTe = "FATAAL: SECTORCODE=000."
                         If Not LaSerie Then
                             LL.Items.Add(LTe)
@@ -130,7 +130,7 @@ Partial Public Class Frm5Log3
                         Fout = J
                     ElseIf J = 33 And Val(Oude) > 2 Then
                         Fout = J
-                    ElseIf J = 52 And Val(Oude) < 7 And Val(Oude) > 11 Then
+                    ElseIf J = 52 And (Val(Oude) < 7 Or Val(Oude) > 11) Then
                         Fout = J
                     ElseIf J = 54 And Val(Oude) > 2 Then
                         Fout = J

@@ -230,7 +230,7 @@ Partial Public Class Frm5Log3
                                     Fout = minSecRis
                                 ElseIf minSecRis = 33 And Val(Oude) > 2 Then
                                     Fout = minSecRis
-                                ElseIf minSecRis = 52 And Val(Oude) < 7 And Val(Oude) > 11 Then
+                                ElseIf minSecRis = 52 And (Val(Oude) < 7 Or Val(Oude) > 11) Then
                                     Fout = minSecRis
                                 ElseIf minSecRis = 54 And Val(Oude) > 2 Then
                                     Fout = minSecRis
@@ -320,7 +320,7 @@ Partial Public Class Frm5Log3
                                         Fout = minSecRis
                                     ElseIf minSecRis = 33 And Val(Oude) > 2 Then
                                         Fout = minSecRis
-                                    ElseIf minSecRis = 52 And Val(Oude) < 7 And Val(Oude) > 11 Then
+                                    ElseIf minSecRis = 52 And (Val(Oude) < 7 Or Val(Oude) > 11) Then
                                         Fout = minSecRis
                                     ElseIf minSecRis = 54 And Val(Oude) > 2 Then
                                         Fout = minSecRis
