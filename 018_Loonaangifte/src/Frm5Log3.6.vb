@@ -171,11 +171,11 @@ Partial Public Class Frm5Log3
                     ' with Val.
                     If GtvI > -1 Then Oude = DoubleToString(Val(Strings.Right(sectRisCode(GtvI), 2)))
                     ' The default "00" is replaced by "1", or by "7" when SRcodeWG starts with
-                    ' "052". Substring(0, 3) needs SRcodeWG to have at least three characters; a
-                    ' shorter value throws and ends the method in the Catch.
+                    ' "052". A SRcodeWG shorter than three characters does not match and keeps
+                    ' "1".
                     If Oude = "00" Then
                         Oude = "1"
-                        If SRcodeWG.Substring(0, 3) = "052" Then Oude = "7"
+                        If Strings.Left(SRcodeWG, 3) = "052" Then Oude = "7"
                     End If
                     'Invullen Risicogroep bij verzekerd, en vragen omzetten
                     GeneralFunctions.Fase = 144
