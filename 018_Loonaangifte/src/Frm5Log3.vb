@@ -290,6 +290,10 @@ Partial Public Class Frm5Log3
         Exit Sub
         Catch ex As Exception
             ErModule = "LA(dn) - FrmLog3 - SubLog3Actief"
+            Try
+                If myStreamWriter IsNot Nothing Then myStreamWriter.Close()
+            Catch
+            End Try
         ErPres()
         End Try
     End Sub
