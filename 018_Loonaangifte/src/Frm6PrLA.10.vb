@@ -420,6 +420,7 @@ Partial Public Class Frm6PrLA
         Try
             If ModLA.JopBel = True Then 'Vanuit LogiPoort_Bapi aangeroepen.
                 Me.Close()
+                Exit Sub
             End If
             ' From history, the history form is shown again before this form closes.
             If VanHist = True Then 'Kan alleen effect hebben als die wordt aangeroepen vanuit FrmCrHist/ FrmHist
