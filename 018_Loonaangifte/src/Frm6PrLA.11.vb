@@ -208,6 +208,7 @@ Partial Public Class Frm6PrLA
                             Zippen = True
                             wwPdf = PdfWachtwoord.txtWw.Text.Trim
                         End If
+                        PdfWachtwoord.Dispose()
 
                     End If
                     ' A zip is made only when zipping was chosen and a non-blank password is

@@ -469,6 +469,7 @@ Partial Public Class Frm6PrLA
                         MetPdfWw = True
                         Ww = WwBox.txtWw.Text.Trim
                     End If
+                    WwBox.Dispose()
                 End If
 
                 If MetPdfWw Then
@@ -583,6 +584,7 @@ Partial Public Class Frm6PrLA
                     MetPdfWw = True
                     Ww = WwBox.txtWw.Text.Trim
                 End If
+                WwBox.Dispose()
             End If
 
             Dim MailList As New List(Of LogiSal.objMailGegevens)
