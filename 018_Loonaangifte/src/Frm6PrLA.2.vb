@@ -153,8 +153,8 @@ Partial Public Class Frm6PrLA
             Fase = 0
 
             ' Hiding these two buttons only lasts in the branches below that do not set them
-            ' visible again. The final Else of the error check shows them again, and it also
-            ' undoes the hiding of cmdEmail and cmdWebLA done for "72" and "73".
+            ' visible again. The final Else of the error check shows them again, but it keeps
+            ' cmdEmail and cmdWebLA hidden for "72" and "73".
             If instellingen.keuzeMenu = "77" Then
                 cmdXmlBapi.Visible = False
                 cmdLis.Visible = False
@@ -287,13 +287,13 @@ Partial Public Class Frm6PrLA
             ElseIf VanHist = True Then 'originele afdrukken
                 Fase = 8
             Else
-                ' Only the branch with no errors, not cumulative and not from history, makes all
-                ' send buttons visible.
+                ' Only the branch with no errors, not cumulative and not from history, makes the
+                ' send buttons visible; cmdEmail and cmdWebLA stay hidden for "72" and "73".
                 cmdXmlBapi.Visible = True
                 cmdXml.Visible = True
                 cmdCentraal.Visible = True
-                cmdEmail.Visible = True
-                cmdWebLA.Visible = True
+                cmdEmail.Visible = LaPaKeuze <> "72" And LaPaKeuze <> "73"
+                cmdWebLA.Visible = LaPaKeuze <> "72" And LaPaKeuze <> "73"
                 cmdLis.Visible = True
             End If
             Fase = 10
@@ -396,10 +396,10 @@ Partial Public Class Frm6PrLA
                 puls = puls + "Hierdoor is niet gecontroleerd op mogelijke verschillen in de totalen."
                 puls = puls + Chr(13)
                 puls = puls + "De kans daarop is heel klein maar toch neemt u hiermee een risico."
-
+                MessageBox.Show(puls)
             End If
 
-            ' No message is shown when there are no errors, when there is a fatal or counting
+            ' Below, no message is shown when there are no errors, when there is a fatal or counting
             ' error, or for a print from history. The suspected-error warning appears only when
             ' VermoedFout is the single flag set.
             If VanHist = False And FataalFout = False And VermoedFout = False And TellingFout = False Then

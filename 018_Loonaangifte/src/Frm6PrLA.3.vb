@@ -650,7 +650,8 @@ Partial Public Class Frm6PrLA
 
     ''' <summary>
     ''' Shows the same nine buttons that KnoppenNietZichtbaar hides. The print, setup and PDF
-    ''' buttons are not part of this set, so their visibility never changes here.
+    ''' buttons are not part of this set, so their visibility never changes here. cmdEmail and
+    ''' cmdWebLA stay hidden for "72" and "73", as the form load hid them.
     ''' </summary>
     Public Sub KnoppenZien()
         Try
@@ -661,8 +662,8 @@ Partial Public Class Frm6PrLA
             CmdEinde.Visible = True
             btnSepa.Visible = True
             cmdTerug.Visible = True
-            cmdEmail.Visible = True
-            cmdWebLA.Visible = True
+            cmdEmail.Visible = LaPaKeuze <> "72" And LaPaKeuze <> "73"
+            cmdWebLA.Visible = LaPaKeuze <> "72" And LaPaKeuze <> "73"
 
         Catch ex As Exception
             LogiSal.GeneralFunctions.ErModule = "LA(dn) - FrmPrLa - KnoppenZien"
