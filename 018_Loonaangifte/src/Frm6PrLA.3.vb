@@ -213,7 +213,7 @@ Partial Public Class Frm6PrLA
             JeBentInPrintCorr = True
 
             ' Each pass handles one block, then moves SchuifcBage past its closing tag. The loop
-            ' ends when no further opening tag is found (Co1 = 0).
+            ' ends when no further opening tag (Co1 = 0) or closing tag (Co2 = 0) is found.
             Do
 
                 Co1 = ZoekInX("<TijdvakCorrectie>", SchuifcBage, LogiSal.GeneralFunctions.BerLaatste)
@@ -283,7 +283,7 @@ Partial Public Class Frm6PrLA
                 ' the same one again.
                 SchuifcBage = Co2 + 1
 
-            Loop Until Co1 = 0
+            Loop Until Co1 = 0 Or Co2 = 0
 
             JeBentInPrintCorr = False
 
@@ -339,6 +339,8 @@ Partial Public Class Frm6PrLA
             cmdPrint.Enabled = True
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            cmdPrint.Enabled = True
             LogiSal.GeneralFunctions.ErModule = "LA(dn) - FrmPrLa - CmdPrint_Click"
             LogiSal.GeneralFunctions.ErPres()
         End Try
@@ -362,6 +364,8 @@ Partial Public Class Frm6PrLA
             cmdSetup.Enabled = True
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            cmdSetup.Enabled = True
             LogiSal.GeneralFunctions.ErModule = "LA(dn) - FrmPrLa - CmdSetup_Click"
             LogiSal.GeneralFunctions.ErPres()
         End Try
