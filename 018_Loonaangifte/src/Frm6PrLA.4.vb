@@ -73,7 +73,7 @@ Partial Public Class Frm6PrLA
 
                 ' The due date is worked out only when the period end text passes isDatum;
                 ' otherwise row 9 gets the fixed text.
-                If isDatum(Mid(Ber(Z2), p1, p2 - p1)) Then
+                If Z2 > 0 AndAlso isDatum(Mid(Ber(Z2), p1, p2 - p1)) Then
                     Dim D1 As Date = CDatum(Mid(Ber(Z2), p1, p2 - p1), "00/00/0000")
                     Fase = 212
                     ' Monthly filers get exactly one month after the period end, and DateAdd moves
@@ -199,8 +199,13 @@ Partial Public Class Frm6PrLA
             Z3 = ZoekInX("<TotGen>", Z1, Z2)
             ' Val reads only the leading numeric part of the text and yields 0 when there is none,
             ' so a missing or empty value shows as 0.
-            strTbl(1, 1) = LogiSal.GeneralFunctions.FormatNumber(Val(Mid(Ber(Z3), p1, p2 - p1)), 0, False, False, False, 0)
-            ETotTeBetalen = Mid(Ber(Z3), p1, p2 - p1)
+            If Z3 > 0 Then
+                strTbl(1, 1) = LogiSal.GeneralFunctions.FormatNumber(Val(Mid(Ber(Z3), p1, p2 - p1)), 0, False, False, False, 0)
+                ETotTeBetalen = Mid(Ber(Z3), p1, p2 - p1)
+            Else
+                strTbl(1, 1) = "0"
+                ETotTeBetalen = "0"
+            End If
 
             With tbl1
                 .Y = "prev.bottom + 10mm"
