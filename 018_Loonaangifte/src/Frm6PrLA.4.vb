@@ -288,9 +288,9 @@ Partial Public Class Frm6PrLA
                     If Z3 > 0 Then Getal = Getal + Val(Mid(Ber(Z3), p1, p2 - p1))
                 End If
             End If
-            ' A positive sum is shown under PrLnSectP. A sum of zero or less swaps the header to
+            ' A non-zero sum is shown under PrLnSectP. A sum of zero swaps the header to
             ' PrLnUFO and shows that value instead, or "0" when the tag is absent.
-            If Getal > 0 Then
+            If Getal <> 0 Then
                 strTbl(1, 2) = LogiSal.GeneralFunctions.FormatNumber(Getal, 0, False, False, False, 0)
                 strTbl(0, 2) = "PrLnSectP"
             Else

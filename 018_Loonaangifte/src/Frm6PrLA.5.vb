@@ -90,7 +90,7 @@ Partial Public Class Frm6PrLA
             Fase = 781
             ' If the sum is zero, the code falls back to <PrUFO> and renames the column header to
             ' match. The PrUFO value is printed but is not stored in any Wg total.
-            If Getal > 0 Then
+            If Getal <> 0 Then
                 Tabel(1, 4) = FormatNumber(Getal, 0, False, False, False, 0)
             Else
                 Z3 = ZoekInX("<PrUFO>", Z1, Z2)
