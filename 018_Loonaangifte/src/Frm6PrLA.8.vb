@@ -127,7 +127,7 @@ Partial Public Class Frm6PrLA
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.Auto
                 .Width = C1.C1Preview.Unit.Auto
                 .Cols(0).Width = "25mm"
-                For i = 1 To 6
+                For i = 1 To 7
                     .Cols(i).Width = "17mm"
                 Next
                 .Style.GridLines.All = New C1.C1Preview.LineDef("0.5pt", Color.Gray)
@@ -273,16 +273,16 @@ Partial Public Class Frm6PrLA
                             ' TeltCor are filled in the order they appear in the document.
                             TellVullen += 1
                             ' Mid takes P2 - P1 characters of Ber(Z4), starting at position P1.
-                            PrintArr(TellVullen, 0) = Mid(Ber(Z4), P1, P2 - P1)
+                            If Z4 > 0 Then PrintArr(TellVullen, 0) = Mid(Ber(Z4), P1, P2 - P1)
                         End If
                         'DatEindTv
                         Z4 = ZoekInX("<DatEindTv>", Z3, Z2)
                         ' The end date and the amount are searched from the same block start Z3,
                         ' so they land in the same row as the start date.
-                        If Z3 > 0 Then PrintArr(TellVullen, 1) = Mid(Ber(Z4), P1, P2 - P1)
+                        If Z4 > 0 Then PrintArr(TellVullen, 1) = Mid(Ber(Z4), P1, P2 - P1)
                         'Saldo
                         Z4 = ZoekInX("<Saldo>", Z3, Z2)
-                        If Z3 > 0 Then PrintArr(TellVullen, 2) = Mid(Ber(Z4), P1, P2 - P1)
+                        If Z4 > 0 Then PrintArr(TellVullen, 2) = Mid(Ber(Z4), P1, P2 - P1)
                     End If
                     X = Z3 + 1
                 Loop Until Z3 <= 0
