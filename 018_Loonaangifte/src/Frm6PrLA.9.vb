@@ -301,6 +301,7 @@ Partial Public Class Frm6PrLA
       Catch ex As Exception
          ErModule = "LA(dn) - FrmPrLa - XmlOpslaanOpSchijf"
          ErPres()
+         KnoppenZien()
       End Try
    End Sub
 
