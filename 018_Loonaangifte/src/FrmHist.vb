@@ -222,7 +222,7 @@ Public Class FrmHist
                 ' characters 23–26.
                 MndCde = ConvertToInt32(Mid(XLHs(a), 21, 2))
                 accJaar = Mid(XLHs(a), 25 - 2, 4) & " - "
-                If MndCde >= 90 Then
+                If MndCde >= 90 And MndCde <> 91 And MndCde <> 92 Then
                     lstHist.Items.Add(accJaar & "Jaar(loonOpgaaf) " & XLHs(a) & " Gemaakt " & Oude)
                 ElseIf MndCde = 91 Then
                     lstHist.Items.Add(accJaar & Tijdvakken(1) & " " & XLHs(a) & " - Gemaakt " & Oude)
