@@ -303,8 +303,8 @@ Public Class FrmLaSerie
             End If
             Fase = 10
             nw = lblOpslag.Text
-            ' The buttons are re-enabled only at the normal end of the Try. An exception leaves
-            ' them disabled.
+            ' The buttons are re-enabled at the normal end of the Try, and in the catch block
+            ' after an exception.
             cmdOK.Enabled = False
             cmdScrippie.Enabled = False
             cmdTerug.Enabled = False
@@ -609,6 +609,10 @@ Klaar:
             cmdEinde.Enabled = True
         Catch ex As Exception
             ErModule = "LA(dn) - FrmLaSerie - CmdOk_click"
+            cmdOK.Enabled = True
+            cmdScrippie.Enabled = True
+            cmdTerug.Enabled = True
+            cmdEinde.Enabled = True
             ErPres()
         End Try
     End Sub
@@ -638,9 +642,10 @@ Klaar:
         Try
             Fase = 0
             ErBnaam = ""
-            Dim TkDi As New frmScript()
-            TkDi.lgs_Scripts.Pad = Pad
-            TkDi.ShowDialog()
+            Using TkDi As New frmScript()
+                TkDi.lgs_Scripts.Pad = Pad
+                TkDi.ShowDialog()
+            End Using
             Fase = 12
             For i As Integer = 1 To 5
                 LeesScript(i)
