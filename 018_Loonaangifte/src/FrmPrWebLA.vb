@@ -1093,9 +1093,9 @@ Public Class FrmPrWebLA
             S06(0, 0) = "PREMIE SECTORFONDS"
             S06(0, 1) = FigID
             For Z4 = 1 To AantalG
-                ' The lookups are not narrowed to the sector block held in D1 and D2; each tag is
-                ' searched across the whole employment, and the first match is used.
-                Z3 = ZoekInX(G(Z4, 0), Z1, Z2)
+                ' The lookups are narrowed to the sector block held in D1 and D2; each tag is
+                ' searched within that block, and the first match is used.
+                Z3 = ZoekInX(G(Z4, 0), D1, D2)
                 Oude = "*"
                 If Z3 <> 0 Then Oude = Mid(Ber(Z3), P1, P2 - P1)
                 S06(Z4, 0) = G(Z4, 1) : S06(Z4, 1) = Oude
@@ -1443,6 +1443,9 @@ Public Class FrmPrWebLA
         Catch ex As Exception
             ErModule = "LA(dn) - FrmPrwebLa - CmdPrint_Click"
             ErPres()
+        Finally
+            Me.Cursor = Cursors.Default
+            cmdPrint.Enabled = True
         End Try
     End Sub
 
@@ -1461,6 +1464,9 @@ Public Class FrmPrWebLA
         Catch ex As Exception
             ErModule = "LA(dn) - FrmPrwebLa - CmdSetup_Click"
             ErPres()
+        Finally
+            Me.Cursor = Cursors.Default
+            cmdSetup.Enabled = True
         End Try
     End Sub
 
