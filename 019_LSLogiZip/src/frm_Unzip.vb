@@ -165,6 +165,7 @@ Public Class frm_Unzip
     Private Sub lst_ZipBestanden_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lst_ZipBestanden.SelectedIndexChanged
         Try
             Fase = 0 : ErBnaam = ""
+            If lst_ZipBestanden.SelectedItem Is Nothing Then Exit Sub
             GetAdministraties()
             cmd_Unzip.Enabled = True
         Catch ex As Exception
@@ -228,9 +229,9 @@ Public Class frm_Unzip
     ''' lst_Administraties after a blank line and a "LOG " header, below the selectable codes.
     ''' </summary>
     Private Sub DoeC1Unzip()
+        Dim zipobj As New C1.C1Zip.C1ZipFile
         Try
             Fase = 2
-            Dim zipobj As New C1.C1Zip.C1ZipFile
             Dim zipbestand As String
 
             zipbestand = txt_Bron.Text + lst_ZipBestanden.SelectedItem.ToString
@@ -280,7 +281,7 @@ Public Class frm_Unzip
             ' For example, "001/x.dat" gives "001" and then 1, which passes. "000" gives 0 and is
             ' rejected with the message below.
             zipadmplus1 = entr.FileName.Substring(0, 3)
-            ZIPadm = Convert.ToInt32(zipadmplus1)
+            If Not Integer.TryParse(zipadmplus1, ZIPadm) Then ZIPadm = 0
 
             If ZIPadm > 0 And ZIPadm < 1000 Then
             Else
@@ -420,6 +421,8 @@ Public Class frm_Unzip
         Catch ex As Exception
             ErModule = "LogiZip - frm_CopierenTerug - DoeC1Unzip" : ErPres()
             Cursor = Cursors.Default
+        Finally
+            zipobj.Close()
         End Try
     End Sub
 
