@@ -193,4 +193,22 @@ Public Class LSLoonCodesTests
         Assert.EndsWith(";""0"";""""", File.ReadAllLines(map & "maslk.fix")(0))
         Assert.StartsWith("""0"";""Salaris""", File.ReadAllLines(map & "001/001lk.dat")(0))
     End Sub
+
+    <Fact>
+    Public Sub GeavanceerdAndereTyperingNaNettoBankrekeningBlijftGekozen()
+        MaakWerkgever()
+        Dim gekozen = -1
+        MetAntwoord(Sub()
+                        OpenLoonCodes(New LS_LoonCodes.frm_KiesWerkgever)
+                        For Each keuze In {14, 1, -1}
+                            Dim gl As New LS_LoonCodes.frm_Geavanceerd
+                            gl.Show()
+                            Dim lijst = CType(gl.Controls.Find("lst_Typeringen", True)(0), ListBox)
+                            If keuze < 0 Then gekozen = lijst.SelectedIndex : Exit For
+                            lijst.SelectedIndex = keuze
+                            CType(gl.Controls.Find("cmd_OK", True)(0), Button).PerformClick()
+                        Next
+                    End Sub)
+        Assert.Equal(1, gekozen)
+    End Sub
 End Class
