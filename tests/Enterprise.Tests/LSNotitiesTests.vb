@@ -112,4 +112,18 @@ Public Class LSNotitiesTests
         Assert.Equal("0002", tabel2)
         Assert.Null(tabel3)
     End Sub
+
+    <Fact>
+    Public Sub AndereSorteringHoudtZoekfilter()
+        Opzet()
+        Dim items As String() = {}
+        MetAntwoord(Sub()
+                        Dim frm As New frm_KiesWerkgever
+                        frm.Show()
+                        Veld(Of TextBox)(frm, "txt_ZoekWg").Text = "gar"
+                        Veld(Of RadioButton)(frm, "rdb_WerkgeverNaam").Checked = True
+                        items = Veld(Of ListBox)(frm, "lst_WerkGevers").Items.Cast(Of String).ToArray
+                    End Sub)
+        Assert.Equal({"002 Garage"}, items)
+    End Sub
 End Class
