@@ -219,4 +219,56 @@ Public Class LogiMailTests
         Next
         Assert.Contains("Checklist mailen salarisspecificaties", tekst)
     End Sub
+
+    <Fact>
+    Public Sub SerieMailDieNietVerzondenKanWordtGeteld()
+        Dim map = Opzet("0")
+        File.WriteAllText(map & "LogiMailLajan.tmp", "0;Jan;28-02-2026;001 Bakker;1234;100,00;bakker@example.nl")
+        Dim log = ""
+        MetAntwoord(Sub()
+                        Veld(Of Button)(OpenMail("SERIELA"), "cmd_SmtpSend").PerformClick()
+                        log = Veld(Of TextBox)(Application.OpenForms.OfType(Of frm_MailLog).Single, "txt_Log").Text
+                    End Sub)
+        Assert.Contains("FOUT Wg: 001 Bakker", log)
+        Assert.Contains("Totaal mails niet verstuurd: 1", log)
+    End Sub
+
+    <Fact>
+    Public Sub EindeBewaartAfzendernaamEnFouteAfzenderNiet()
+        Dim map = Opzet()
+        File.WriteAllText(map & "emeeljan.txt", "klant@example.nl" & vbLf & "Onderwerp" & vbLf & "Tekst")
+        MetAntwoord(Sub()
+                        Dim frm = OpenMail()
+                        Veld(Of TextBox)(frm, "txt_AfzNaam").Text = "Salarisadministratie"
+                        Veld(Of TextBox)(frm, "txt_AfzEmail").Text = "geen-adres"
+                        Veld(Of Button)(frm, "cmd_Einde").PerformClick()
+                    End Sub)
+        Assert.Equal("loon@example.nl;Salarisadministratie", File.ReadAllLines(map & "mail.fix")(3))
+    End Sub
+
+    <Fact>
+    Public Sub StandaardtekstTerugOverschrijftOpgeslagenTekstNiet()
+        Dim map = Opzet()
+        File.WriteAllText(map & "emeeljan.txt", "klant@example.nl" & vbLf & "Onderwerp" & vbLf & "Tekst")
+        File.WriteAllText(map & "mailtekst1.kop", "Vaste tekst een")
+        MetAntwoord(Sub()
+                        Dim frm = OpenMail()
+                        Veld(Of Button)(frm, "btn_T1").PerformClick()
+                        Veld(Of Button)(frm, "btn_T0").PerformClick()
+                        Veld(Of Button)(frm, "cmd_MailLokaal").PerformClick()
+                    End Sub, DialogResult.Yes)
+        Assert.Equal("Vaste tekst een", File.ReadAllText(map & "mailtekst1.kop"))
+    End Sub
+
+    <Fact>
+    Public Sub MailtoLinkHeeftCcNaVraagtekenEnGecodeerdeTekst()
+        Dim map = Opzet()
+        File.WriteAllText(map & "emeeljan.txt", "klant@example.nl" & vbLf & "Loon & uren" & vbLf & "Tekst")
+        MetAntwoord(Sub()
+                        Dim frm = OpenMail()
+                        Veld(Of TextBox)(frm, "txt_CC").Text = "kopie@example.nl"
+                        Roep(frm, "MailViaProces")
+                    End Sub)
+        Assert.Contains(Beantwoord, Function(b) b.Contains("mailto:klant@example.nl?subject=Loon%20%26%20uren&cc=kopie@example.nl&body=Geachte%20heer%2Fmevrouw%2C"))
+    End Sub
 End Class
