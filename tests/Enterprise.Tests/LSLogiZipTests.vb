@@ -237,4 +237,22 @@ Public Class LSLogiZipTests
         Threading.Thread.Sleep(1000)
         Assert.False(File.Exists(Pad & "gestart"))
     End Sub
+
+    <Fact>
+    Public Sub UnzipVanZipZonderAdministratiemappenMeldtDat()
+        Dim doel = Opzet()
+        Directory.CreateDirectory(doel & "foto")
+        File.WriteAllText(doel & "foto/a.jpg", "foto")
+        Dim z As New C1ZipFile
+        z.Create(doel & "ander.zip")
+        z.Entries.Add(doel & "foto/a.jpg", 1)
+        MetAntwoord(Sub()
+                        Dim frm As New frm_Unzip
+                        frm.Show()
+                        Veld(Of ListBox)(frm, "lst_ZipBestanden").SelectedIndex = 0
+                        Veld(Of ListBox)(frm, "lst_Administraties").SetSelected(0, True)
+                        Veld(Of Button)(frm, "cmd_Unzip").PerformClick()
+                    End Sub)
+        Assert.Contains("Dit lijkt geen zip met SelnoDor mappen", String.Join("|", Beantwoord))
+    End Sub
 End Class
