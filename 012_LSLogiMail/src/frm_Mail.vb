@@ -556,7 +556,7 @@ Public Class frm_Mail
 
     Private Sub VulMailAan(ByRef mail As MailBee.SmtpMail.Smtp, Optional ByVal mailItem As objMailGegevens = Nothing)
         Dim empLijst() As String, empLijstEmail() As String
-        Dim toiem As String
+        Dim adres As String
         Dim email As String
 
 
@@ -567,8 +567,8 @@ Public Class frm_Mail
             If mailItem Is Nothing Then
                 If txt_Aan.Text.Trim.Length > 0 Then
                     empLijst = txt_Aan.Text.Split(";")
-                    For Each toiem In empLijst
-                        mail.To.Add(toiem)
+                    For Each adres In empLijst
+                        mail.To.Add(adres)
                     Next
                 End If
             Else
@@ -591,15 +591,15 @@ Public Class frm_Mail
     ''' </summary>
     Private Sub VulMailCc(ByRef mail As MailBee.SmtpMail.Smtp)
         Dim empLijst() As String
-        Dim toiem As String
+        Dim adres As String
         Try
             Fase = 0
             ErBnaam = ""
 
             If txt_CC.Text.Trim.Length > 0 Then
                 empLijst = txt_CC.Text.Split(";")
-                For Each toiem In empLijst
-                    mail.Cc.Add(toiem)
+                For Each adres In empLijst
+                    mail.Cc.Add(adres)
                 Next
             End If
 
@@ -614,7 +614,7 @@ Public Class frm_Mail
     ''' </summary>
     Private Sub VulMailBcc(ByRef mail As MailBee.SmtpMail.Smtp)
         Dim empLijst() As String
-        Dim toiem As String
+        Dim adres As String
 
         Try
             Fase = 0
@@ -622,8 +622,8 @@ Public Class frm_Mail
 
             If txt_BCC.Text.Trim.Length > 0 Then
                 empLijst = txt_BCC.Text.Split(";")
-                For Each toiem In empLijst
-                    mail.Bcc.Add(toiem)
+                For Each adres In empLijst
+                    mail.Bcc.Add(adres)
                 Next
             End If
 
