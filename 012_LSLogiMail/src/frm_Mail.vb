@@ -1260,16 +1260,16 @@ Public Class frm_Mail
 
             ' Writes the list back with the updated MailVerzonden flags, so a later run can offer
             ' to send only the failures.
-            Dim x As New objMailGegevens
+            Dim mailGegevens As New objMailGegevens
             Select Case optie
                 Case "SERIELA"
-                    x.WriteFile(listMailGegevens, objMailGegevens.eOptie.SerieLa, gebruiker.loginNaam)
+                    mailGegevens.WriteFile(listMailGegevens, objMailGegevens.eOptie.SerieLa, gebruiker.loginNaam)
                 Case "SERIEPRINTENSLIPS"
-                    x.WriteFile(listMailGegevens, objMailGegevens.eOptie.SeriePrintenSlips, gebruiker.loginNaam)
+                    mailGegevens.WriteFile(listMailGegevens, objMailGegevens.eOptie.SeriePrintenSlips, gebruiker.loginNaam)
                 Case "SERIEPRINTENKOSTPRIJS"
-                    x.WriteFile(listMailGegevens, objMailGegevens.eOptie.SeriePrintenKostPrijs, gebruiker.loginNaam)
+                    mailGegevens.WriteFile(listMailGegevens, objMailGegevens.eOptie.SeriePrintenKostPrijs, gebruiker.loginNaam)
                 Case "SERIEJO"
-                    x.WriteFile(listMailGegevens, objMailGegevens.eOptie.SerieJo, gebruiker.loginNaam)
+                    mailGegevens.WriteFile(listMailGegevens, objMailGegevens.eOptie.SerieJo, gebruiker.loginNaam)
             End Select
 
             Return True
@@ -1333,9 +1333,9 @@ Public Class frm_Mail
             Fase = 0
             ErBnaam = ""
 
-            Dim x As New objMailGegevens
+            Dim mailGegevens As New objMailGegevens
 
-            If x.ReadFile(listMailGegevens, objMailGegevens.eOptie.Overig, gebruiker.loginNaam) = True Then
+            If mailGegevens.ReadFile(listMailGegevens, objMailGegevens.eOptie.Overig, gebruiker.loginNaam) = True Then
                 FillListView(frm, "Overig")
                 Fase = 75
                 frm.txt_Aan.Text = listMailGegevens(0).Email
@@ -1397,9 +1397,9 @@ Public Class frm_Mail
                                      "Gmail: Server=smtp.gmail.com. Authenticatie aan. Vul uw Gmail email en ww in. Poort=465. TLS uit."
 
             frm.txt_Onderwerp.Text = "Kostprijsspecificaties"
-            Dim x As New objMailGegevens
+            Dim mailGegevens As New objMailGegevens
 
-            If x.ReadFile(listMailGegevens, objMailGegevens.eOptie.SeriePrintenKostPrijs, gebruiker.loginNaam) = True Then
+            If mailGegevens.ReadFile(listMailGegevens, objMailGegevens.eOptie.SeriePrintenKostPrijs, gebruiker.loginNaam) = True Then
                 FillListView(frm, "SeriePrintenSlips")
 
                 ' The attachment buttons are hidden because rows are mail items here. CC is hidden
@@ -1446,9 +1446,9 @@ Public Class frm_Mail
                                      "Gmail: Server=smtp.gmail.com. Authenticatie aan. Vul uw Gmail email en ww in. Poort=465. TLS uit."
 
             frm.txt_Onderwerp.Text = "Salarisspecificaties"
-            Dim x As New objMailGegevens
+            Dim mailGegevens As New objMailGegevens
 
-            If x.ReadFile(listMailGegevens, objMailGegevens.eOptie.SeriePrintenSlips, gebruiker.loginNaam) = True Then
+            If mailGegevens.ReadFile(listMailGegevens, objMailGegevens.eOptie.SeriePrintenSlips, gebruiker.loginNaam) = True Then
 
                 FillListView(frm, "SeriePrintenSlips")
 
@@ -1490,9 +1490,9 @@ Public Class frm_Mail
                                      "Gmail: Server=smtp.gmail.com. Authenticatie aan. Vul uw Gmail email en ww in. Poort=465. TLS uit."
             frm.txt_Onderwerp.Text = "Jaaropgave"
 
-            Dim x As New objMailGegevens
+            Dim mailGegevens As New objMailGegevens
 
-            If x.ReadFile(listMailGegevens, objMailGegevens.eOptie.SerieJo, gebruiker.loginNaam) = True Then
+            If mailGegevens.ReadFile(listMailGegevens, objMailGegevens.eOptie.SerieJo, gebruiker.loginNaam) = True Then
                 FillListView(frm, "SerieJo")
                 Fase = 541
                 frm.cmd_Toevoegen.Visible = False
@@ -1535,9 +1535,9 @@ Public Class frm_Mail
 
             frm.txt_Onderwerp.Text = "Loonaangifte betaalinformatie"
 
-            Dim x As New objMailGegevens
+            Dim mailGegevens As New objMailGegevens
 
-            If x.ReadFile(listMailGegevens, objMailGegevens.eOptie.SerieLa, gebruiker.loginNaam) = True Then
+            If mailGegevens.ReadFile(listMailGegevens, objMailGegevens.eOptie.SerieLa, gebruiker.loginNaam) = True Then
                 FillListView(frm, "SerieLa")
                 Fase = 241
                 frm.cmd_Toevoegen.Visible = False
