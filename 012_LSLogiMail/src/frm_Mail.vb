@@ -1107,11 +1107,11 @@ Public Class frm_Mail
             SetAtachments(mail, cmdLine, item)
 
             Fase = 30
-            Dim msvr As New MailBee.SmtpMail.SmtpServer
+            Dim server As MailBee.SmtpMail.SmtpServer
             Fase = 32
-            msvr = SetSMTPSettings()
+            server = SetSMTPSettings()
             Fase = 34
-            mail.SmtpServers.Add(msvr)
+            mail.SmtpServers.Add(server)
 
             Fase = 40
             ' Success means Send raised no exception; on an exception the server message is shown,
@@ -1287,9 +1287,6 @@ Public Class frm_Mail
     ''' </summary>
     Private Sub SetMailInstellingen(ByVal frm As frm_Mail)
         ' Zet de mailinstellingen in het scherm
-
-        Dim pwd As String = ""
-        Dim CMpwd As String = ""
 
         Try
             Fase = 0
@@ -1685,7 +1682,6 @@ Public Class frm_Mail
         Dim bericht As String
 
         Try
-            server = New MailBee.SmtpMail.SmtpServer
             server = SetSMTPSettings()
             mail = New MailBee.SmtpMail.Smtp
             mail.SmtpServers.Add(server)
