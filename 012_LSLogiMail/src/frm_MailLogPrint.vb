@@ -54,28 +54,28 @@ Public Class frm_MailLogPrint
             GetReportPosition(Me)
 
             Fase = 123
-            Dim Ibegin As Int32
-            Dim IEnd As Int32
+            Dim waardeEind As Int32
+            Dim waardeBegin As Int32
             Dim ms As String
             Dim KleurDef As Int32
 
             ms = instellingen.KnoppenHoofdmenu
 
             ' InStr is 1-based and Substring is 0-based. For ms = "/KNO255/...", InStr gives 1, so
-            ' IEnd = 4, which as a 0-based index points at "2". The next "/" is found at 1-based
+            ' waardeBegin = 4, which as a 0-based index points at "2". The next "/" is found at 1-based
             ' position 8, and the length 8 - 4 - 1 = 3 takes "255".
-            IEnd = InStr(ms, "/KNO") + 3
-            Ibegin = InStr(IEnd + 1, ms, "/")
+            waardeBegin = InStr(ms, "/KNO") + 3
+            waardeEind = InStr(waardeBegin + 1, ms, "/")
             ' If no "/" follows the entry, InStr returns 0 and the length goes negative. Substring
             ' then throws, and the Catch leaves the rest of Load undone.
-            KleurDef = ConvertToInt32(ms.Substring(IEnd, Ibegin - IEnd - 1))
+            KleurDef = ConvertToInt32(ms.Substring(waardeBegin, waardeEind - waardeBegin - 1))
 
             ' When the /KNO value is 123456, the colour is read from the /JOU entry instead, using
             ' the same slash-delimited parsing.
             If KleurDef = 123456 Then
-                IEnd = InStr(ms, "/JOU") + 3
-                Ibegin = InStr(IEnd + 1, ms, "/")
-                KleurDef = ConvertToInt32(ms.Substring(IEnd, Ibegin - IEnd - 1))
+                waardeBegin = InStr(ms, "/JOU") + 3
+                waardeEind = InStr(waardeBegin + 1, ms, "/")
+                KleurDef = ConvertToInt32(ms.Substring(waardeBegin, waardeEind - waardeBegin - 1))
             End If
 
             ' FromOle reads the integer as an OLE colour, with red in the low byte, so 255 becomes
