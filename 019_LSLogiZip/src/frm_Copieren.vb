@@ -238,7 +238,7 @@ Public Class frm_Copieren
     Private Sub ActieIsZippen(Optional Wachtwoord As String = "", Optional Helpdesk As Boolean = False)
         Dim Antwoord As String
         Dim DatumTijd As String
-        Dim Minuten As String
+        Dim Seconden As String
         Dim Zipnaam As String
         Dim AllWerkgevers As Boolean
         Dim WerkGevers As List(Of objListWerkGever)
@@ -253,8 +253,8 @@ Public Class frm_Copieren
             ' The last two characters of this timestamp are the seconds, so at 14:07:42 the
             ' staging folder becomes Pad & TeZippenMap42.
             DatumTijd = Date.Now.ToString("yyyy/MM/dd HH:mm:ss")
-            Minuten = DatumTijd.Substring(DatumTijd.Length - 2)
-            TijdelijkeMap = Pad & "TeZippenMap" & Minuten
+            Seconden = DatumTijd.Substring(DatumTijd.Length - 2)
+            TijdelijkeMap = Pad & "TeZippenMap" & Seconden
             Fase = 3
             ' AllWerkgevers ends up True for exactly one selection and False for several; callers
             ' have already refused an empty selection.
