@@ -240,7 +240,7 @@ Public Class frm_Copieren
         Dim DatumTijd As String
         Dim Seconden As String
         Dim Zipnaam As String
-        Dim AllWerkgevers As Boolean
+        Dim EenWerkgever As Boolean
         Dim WerkGevers As List(Of objListWerkGever)
         Dim aantal As Integer
         Dim TekstWerkgevers As String
@@ -256,14 +256,14 @@ Public Class frm_Copieren
             Seconden = DatumTijd.Substring(DatumTijd.Length - 2)
             TijdelijkeMap = Pad & "TeZippenMap" & Seconden
             Fase = 3
-            ' AllWerkgevers ends up True for exactly one selection and False for several; callers
+            ' EenWerkgever ends up True for exactly one selection and False for several; callers
             ' have already refused an empty selection.
             If lst_WerkGevers.SelectedItems.Count > 1 Then
                 Fase = 14
-                AllWerkgevers = False
+                EenWerkgever = False
             Else
                 Fase = 21
-                AllWerkgevers = True
+                EenWerkgever = True
             End If
             ' The bar starts at 1; each branch sets its own Maximum and finally jumps straight to
             ' it.
@@ -278,7 +278,7 @@ Public Class frm_Copieren
             GetDirectories(WerkGevers, False)
 
             Fase = 41
-            If AllWerkgevers Then
+            If EenWerkgever Then
                 Fase = 51
                 TekstWerkgevers = ""
                 ' For one selection this gives 1 - 1 + 5 = 5, so the two steps here move the bar
