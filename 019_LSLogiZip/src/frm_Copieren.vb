@@ -536,7 +536,7 @@ Public Class frm_Copieren
     Private Sub cmd_TerugCopieren_Click(sender As Object, e As EventArgs) Handles cmd_TerugCopieren.Click
         Dim keuzeMessage As String
         Dim myInputBox As New InputBox
-        Dim antwoorduUzip As String = ""
+        Dim antwoordTerugzetten As String = ""
 
         Dim CopierenTeruggaan As frm_CopierenTerug
         Dim unzip As frm_Unzip
@@ -549,15 +549,15 @@ Public Class frm_Copieren
             myInputBox.OnlyNumbers = True
             ' The prompt repeats until the answer is 1 or 2; Cancel leaves without hiding this
             ' form.
-            Do Until antwoorduUzip = "1" Or antwoorduUzip = "2"
-                If myInputBox.ShowDialog("Administraties terugzetten", keuzeMessage, "1", antwoorduUzip, False, 0, 0) = Windows.Forms.DialogResult.Cancel Then
+            Do Until antwoordTerugzetten = "1" Or antwoordTerugzetten = "2"
+                If myInputBox.ShowDialog("Administraties terugzetten", keuzeMessage, "1", antwoordTerugzetten, False, 0, 0) = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 End If
             Loop
             ' This form is only hidden, not closed, so it and its settings stay in memory while
             ' the restore screen is open.
             Me.Visible = False
-            If antwoorduUzip = "1" Then
+            If antwoordTerugzetten = "1" Then
                 CopierenTeruggaan = New frm_CopierenTerug
                 CopierenTeruggaan.Show()
             Else

@@ -246,7 +246,7 @@ Public Class frm_Unzip
             Dim adm3 As String = ""
             Dim ZIPadm As Integer
             Dim pwdOK As Boolean
-            Dim zipadmplus1 As String
+            Dim zipadmEerste As String
 
             Fase = 8
             ' Only the first entry is used for the password check; all later entries are extracted
@@ -280,8 +280,8 @@ Public Class frm_Unzip
             Fase = 9
             ' For example, "001/x.dat" gives "001" and then 1, which passes. "000" gives 0 and is
             ' rejected with the message below.
-            zipadmplus1 = entr.FileName.Substring(0, 3)
-            If Not Integer.TryParse(zipadmplus1, ZIPadm) Then ZIPadm = 0
+            zipadmEerste = entr.FileName.Substring(0, 3)
+            If Not Integer.TryParse(zipadmEerste, ZIPadm) Then ZIPadm = 0
 
             If ZIPadm > 0 And ZIPadm < 1000 Then
             Else
