@@ -502,14 +502,14 @@ Public Class frm_KiesWerkgever
             ' Overwrites the shared Emp(2) with a space-padded copy, asking AddCharToString for a
             ' length 11 more than before, so the ten-character Substring below has enough text.
             Emp(2) = LogiSal.GeneralFunctions.AddCharToString(Emp(2), " ", Emp(2).Length + 11, 1, 0)
-            ' The first ten characters are the surname and the rest are first names. For "Jansen
-            ' Piet", achternaam is "Jansen" and voornamen is " Piet", so the name gets two spaces
-            ' before "Piet".
-            Dim achternaam As String = Emp(2).Substring(0, 10).Trim
-            Dim voornamen As String = " " & Mid(Emp(2), 11, Len(Emp(2)) - 10).Trim
+            ' The first ten characters are the initials and the rest is the tussenvoegsel. For
+            ' "J.P.      van", voorletters is "J.P." and tussenvoegsel is " van", so the name gets two
+            ' spaces before "van".
+            Dim voorletters As String = Emp(2).Substring(0, 10).Trim
+            Dim tussenvoegsel As String = " " & Mid(Emp(2), 11, Len(Emp(2)) - 10).Trim
 
 
-            naam = $"{Emp(1).Trim} {achternaam} {voornamen}"
+            naam = $"{Emp(1).Trim} {voorletters} {tussenvoegsel}"
 
 
         Catch ex As Exception
