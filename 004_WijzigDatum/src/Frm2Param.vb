@@ -25,9 +25,9 @@ Public Class Frm2Param
     End Sub
     Private Sub Frm3Procent_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            Dim Zz As String = "U bent bezig met administratie " & WgNaam
-            Zz = Zz & Chr(13)
-            lbl_FormTitle.Text = Zz
+            Dim titel As String = "U bent bezig met administratie " & WgNaam
+            titel = titel & Chr(13)
+            lbl_FormTitle.Text = titel
             ' LeesWgStam runs before WG is read, so WG(27) and WG(28) hold the stored period
             ' number and period date; both date boxes start with that same stored date.
             LeesWgStam() : Oude = WgNr
