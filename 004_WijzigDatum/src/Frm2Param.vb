@@ -5,7 +5,7 @@ Public Class Frm2Param
     ''' turns Enter into Tab so Enter moves to the next field instead of pressing a button, and
     ''' opens the help page on F1 or F2.
     ''' </summary>
-    Private Sub Frm3Procent_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Frm2Param_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
             Fase = 0 : ErBnaam = ""
             If e.KeyCode = Keys.Enter Then
@@ -23,7 +23,7 @@ Public Class Frm2Param
         End Try
 
     End Sub
-    Private Sub Frm3Procent_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm2Param_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Dim titel As String = "U bent bezig met administratie " & WgNaam
             titel = titel & Chr(13)
