@@ -59,7 +59,6 @@ Public Class frm_Geavanceerd
             ' While throughCode is True, the CheckedChanged handlers do not set gegevensGewijzigd,
             ' so the boxes ticked below are not counted as user edits.
             throughCode = True
-            Dim frmLoonCode As Form = frm_LoonCode
             ' Builds the caption from the wage code number and the description that the caller put
             ' in loonCodeOmschrijving.
             Me.Text = "Geavanceerde instellingen van " & currentLoonCode & " " & loonCodeOmschrijving & "."
