@@ -242,8 +242,8 @@ Public Class frm_Unzip
             zipobj.Open(zipbestand)
             Fase = 6
 
-            Dim adm2 As String = ""
-            Dim adm3 As String = ""
+            Dim admAkkoord As String = ""
+            Dim admGeweigerd As String = ""
             Dim ZIPadm As Integer
             Dim pwdOK As Boolean
             Dim zipadmEerste As String
@@ -300,7 +300,7 @@ Public Class frm_Unzip
                 Dim FileNaam As String = entr.FileName
                 Dim zipadmString = FileNaam.Substring(0, 3)
 
-                Dim AdmOntbr As Boolean = False
+                Dim AdmUitpakken As Boolean = False
                 Dim AdmWordtGelezen As Boolean = False
                 Dim ExtractError As Boolean = False
 
@@ -325,20 +325,20 @@ Public Class frm_Unzip
                 If AdmWordtGelezen = True Then
                     Fase = 24
                     ExtractError = False
-                    ' adm2 holds the last code approved for extraction and adm3 the last code
+                    ' admAkkoord holds the last code approved for extraction and admGeweigerd the last code
                     ' refused, so the folder check and the question happen once per
                     ' administration. Because only the most recent code of each is kept, this
                     ' works only when each administration's entries are consecutive in the zip.
-                    If adm2 = zipadmString Then
-                        AdmOntbr = True
+                    If admAkkoord = zipadmString Then
+                        AdmUitpakken = True
                     Else
-                        If adm3 = zipadmString Then
-                            AdmOntbr = False
+                        If admGeweigerd = zipadmString Then
+                            AdmUitpakken = False
                         Else
 
                             ' Only the first entry of a code gets here. When its folder exists,
                             ' Yes deletes the whole tree and creates it again empty, so no old
-                            ' files stay behind. No stores the code in adm3, and all of that
+                            ' files stay behind. No stores the code in admGeweigerd, and all of that
                             ' code's entries are then skipped.
                             If IO.Directory.Exists(Pad + zipadmString) Then ' geldt voor eerste keer dat admin wordt gelezen.
                                 LogiZipGeneral.MessKop = "SelnoDor Unzip"
@@ -357,18 +357,18 @@ Public Class frm_Unzip
                                     lst_Administraties.Items.Add("Map " + zipadmString.ToString + " verwijderd.")
                                     Refresh()
                                     Threading.Thread.Sleep(1000)
-                                    ' adm2 is set before any extraction, so the following entries
+                                    ' admAkkoord is set before any extraction, so the following entries
                                     ' of this code go straight to extraction without asking again.
-                                    adm2 = zipadmString  ' Hier al doen zodat volgende records wel terugkomen.
-                                    AdmOntbr = True
+                                    admAkkoord = zipadmString  ' Hier al doen zodat volgende records wel terugkomen.
+                                    AdmUitpakken = True
                                     IO.Directory.CreateDirectory(Pad + zipadmString)
                                     lst_Administraties.Items.Add("Map " + zipadmString.ToString + " gemaakt.")
                                     lst_Administraties.Items.Add("Map " + zipadmString.ToString + " wordt unzipt. ")
                                     Refresh()
 
                                 Else ' DialogResult.No
-                                    adm3 = zipadmString
-                                    AdmOntbr = False
+                                    admGeweigerd = zipadmString
+                                    AdmUitpakken = False
                                     lst_Administraties.Items.Add("Map " + zipadmString.ToString + " bestaat al.")
                                     lst_Administraties.Items.Add("Terugzetten niet akkoord. ")
                                 End If
@@ -376,18 +376,18 @@ Public Class frm_Unzip
                             Else
                                 Fase = 40
                                 ' When no folder exists yet, it is created without asking, and the
-                                ' code is recorded in adm2 so its remaining entries are extracted
+                                ' code is recorded in admAkkoord so its remaining entries are extracted
                                 ' too.
                                 MkDir(Pad + zipadmString)
-                                adm2 = zipadmString  'adm2 is dient voor de check of er meerdere mappen van dezelfde admin comen (ook andere records)
+                                admAkkoord = zipadmString  'admAkkoord is dient voor de check of er meerdere mappen van dezelfde admin comen (ook andere records)
                                 lst_Administraties.Items.Add("Map " + zipadmString.ToString + " wordt unzipt. ")
-                                AdmOntbr = True
+                                AdmUitpakken = True
                             End If
 
                         End If
                     End If ' Ja of nee
                     Fase = 51
-                    If AdmOntbr Then
+                    If AdmUitpakken Then
                         Fase = 53
                         Dim PadMetBestand As String
                         ' Substring(4) drops the three-character code and the separator after it.
