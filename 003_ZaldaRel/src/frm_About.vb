@@ -36,8 +36,6 @@ Public Class frm_About
 
     Private Sub frm_About_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim pad_file As String = ""
-
         Try
 			Fase = 0
 			ErBnaam = ""
