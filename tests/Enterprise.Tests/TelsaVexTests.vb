@@ -371,4 +371,19 @@ Public Class TelsaVexTests
                         Assert.Equal("      Jaar=26.  Tijdvak=44.  Volgnummer=0001.  Datum=260501.", Rij(frm, "Aangiften", 2))
                     End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ReorganiserenZonderWerkgeverMappenMeldtHet()
+        NieuwePad()
+        instellingen.KnoppenHoofdmenu = "/KNO4194304/"
+        Beantwoord.Clear()
+        Dim gevonden = True
+        MetAntwoord(Sub()
+                        Dim frm As New frm_Reorg
+                        frm.Show()
+                        gevonden = CBool(Roep(frm, "Fase1"))
+                    End Sub)
+        Assert.False(gevonden)
+        Assert.Contains("geen directories met werkgevers", String.Join("|", Beantwoord))
+    End Sub
 End Class
