@@ -60,14 +60,14 @@ Module ImpAdmGeneral
             importSettings.importEenWerknemerBij = False
 
             Fase = 30
-            Dim werkintB As Integer
+            Dim conversieJaar As Integer
             If instellingen.conversieID <> "0" And _
                 instellingen.conversieID <> "" And _
                 instellingen.conversieID <> Nothing _
                 Then
                 If instellingen.conversieID.Length >= 4 Then
-                    werkintB = Convert.ToInt16(instellingen.conversieID.Substring(0, 4))
-                    If werkintB = importSettings.huidigJaar Then
+                    conversieJaar = Convert.ToInt16(instellingen.conversieID.Substring(0, 4))
+                    If conversieJaar = importSettings.huidigJaar Then
                         If instellingen.conversieID.IndexOf("M", 4) <> -1 Then
                             importSettings.importMasterBestanden = False
                         End If
@@ -105,7 +105,7 @@ Module ImpAdmGeneral
             Fase = 0
             Dim inhoudBestand As String
             inhoudBestand = ""
-            Dim uitStuttArray() As String
+            Dim velden() As String
             Dim inLezen As IO.StreamReader
 
             Fase = 5
@@ -115,9 +115,9 @@ Module ImpAdmGeneral
             Using inLezen
                 For i As Int32 = 1 To 99
                     inhoudBestand = inLezen.ReadLine
-                    uitStuttArray = inhoudBestand.Split(Chr(59))
-                    ConvAfb(i, 0) = uitStuttArray(0)
-                    ConvAfb(i, 1) = uitStuttArray(1)
+                    velden = inhoudBestand.Split(Chr(59))
+                    ConvAfb(i, 0) = velden(0)
+                    ConvAfb(i, 1) = velden(1)
                 Next
             End Using
         Catch ex As Exception
@@ -392,12 +392,12 @@ Module ImpAdmGeneral
             ' kijk of grootboek conform CAO is opgebouwd voor dotnet. Zo ja, dan wordt grootboek niet geconverteerd.
             ' Zo nee? dan overschrijven.
             If administratie.dotNetVersie = False Then
-                Dim uitStuttArray(100) As String
+                Dim grootboekRegels(100) As String
                 ' lezen bronbestand
                 Using inLezen As New IO.StreamReader(ErBnaam, System.Text.Encoding.Default, True)
                     For i = 0 To 99
                         Fase = i
-                        uitStuttArray(i) = inLezen.ReadLine.Replace(Chr(34), "")
+                        grootboekRegels(i) = inLezen.ReadLine.Replace(Chr(34), "")
                     Next
                     inLezen.Close()
                 End Using
@@ -411,7 +411,7 @@ Module ImpAdmGeneral
                 'samengesteld grootboek wegschrijven
                 Using outSchrijven As New IO.StreamWriter(ErBnaam)
                     For i As Integer = 0 To 99
-                        outSchrijven.WriteLine(Chr(34) & uitStuttArray(i) & Chr(34))
+                        outSchrijven.WriteLine(Chr(34) & grootboekRegels(i) & Chr(34))
                     Next
                 End Using
             Else
