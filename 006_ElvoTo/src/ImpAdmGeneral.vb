@@ -685,7 +685,7 @@ Module ImpAdmGeneral
                 Using inLezen
                     Do While Not (inLezen.EndOfStream)
                         regel += 1
-                        Dim lijn As String = CStr(inLezen.ReadLine)
+                        Dim lijn As String = inLezen.ReadLine
                         Dim velden() As String = lijn.Substring(1, lijn.Length - 2).Split(New String() {Chr(34) & "," & Chr(34)}, StringSplitOptions.None)
                         wkr(regel, 1) = velden(0)
                         wkr(regel, 2) = velden(1)
