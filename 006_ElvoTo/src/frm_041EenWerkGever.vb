@@ -15,7 +15,7 @@ Public Class frm_041EenWerkGever
     ''' Position in listAdministraties of the administration this form works on, set in Load. If no
     ''' entry has userSelected it stays 0, so the first administration is used.
     ''' </summary>
-    Private indexAdministrie As Integer
+    Private indexAdministratie As Integer
     Private listAdministraties As List(Of objAdministratie)
     ''' <summary>
     ''' Must be set before the form loads, because Load indexes into this list. The list is held by
@@ -61,7 +61,7 @@ Public Class frm_041EenWerkGever
             ' The first administration with userSelected wins, and later ones are ignored.
             For i As Integer = 0 To listAdministraties.Count - 1
                 If listAdministraties(i).userSelected Then
-                    indexAdministrie = i
+                    indexAdministratie = i
                     Exit For
                 End If
             Next
@@ -71,7 +71,7 @@ Public Class frm_041EenWerkGever
             ' Three modes: a new administration gets multiple selection; one with an empty
             ' nieuwNummer gets single selection and importEenWerknemerBij; any other gets multiple
             ' selection with the toggle button enabled.
-            If listAdministraties(indexAdministrie).nieuw Then
+            If listAdministraties(indexAdministratie).nieuw Then
                 lblString = "U kunt de werknemers selecteren." & Environment.NewLine &
                             "Gebruik Ctrl-Klik voor meervoudigde selectie." & Environment.NewLine &
                             "Standaard zijn alle werknemers al geselecteerd." & Environment.NewLine &
@@ -83,7 +83,7 @@ Public Class frm_041EenWerkGever
                 ' selection comes from the loop after the items are added.
                 cmd_Toggle.PerformClick()
                 importSettings.importEenWerknemerBij = False
-            ElseIf listAdministraties(indexAdministrie).nieuwNummer = "" Then
+            ElseIf listAdministraties(indexAdministratie).nieuwNummer = "" Then
                 lblString = "U kunt 1 werknemer selecteren en deze toevoegen"
                 lst_Werknemers.SelectionMode = SelectionMode.One
                 cmd_Toggle.Enabled = False
@@ -102,7 +102,7 @@ Public Class frm_041EenWerkGever
 
             ' Each item's text starts with the employee nummer, which Volgende and
             ' CheckIfWerkNemerBestaat read back from the first four characters.
-            For Each werknemer As objWerknemer In listAdministraties(indexAdministrie).listWerknemers
+            For Each werknemer As objWerknemer In listAdministraties(indexAdministratie).listWerknemers
                 lst_Werknemers.Items.Add(werknemer.nummer & " " & werknemer.naam)
             Next
 
@@ -173,19 +173,19 @@ Public Class frm_041EenWerkGever
 
             ' Clears every employee first, so only the items selected now end up flagged, even
             ' after going back and forth.
-            For Each werknemer As objWerknemer In listAdministraties(indexAdministrie).listWerknemers
+            For Each werknemer As objWerknemer In listAdministraties(indexAdministratie).listWerknemers
                 werknemer.userSelected = False
             Next
 
             For i = 0 To lst_Werknemers.SelectedItems.Count - 1
-                For Each werknemer As objWerknemer In listAdministraties(indexAdministrie).listWerknemers
+                For Each werknemer As objWerknemer In listAdministraties(indexAdministratie).listWerknemers
                     ' Matches on the first four characters of the item text. For example, item
                     ' "0012 Jansen" gives "0012", which must equal nummer exactly, so numbers of
                     ' any other length never match.
                     If werknemer.nummer = lst_Werknemers.SelectedItems(i).ToString.Substring(0, 4) Then
                         werknemer.userSelected = True
                         Fase = 883
-                        WgNr = listAdministraties(indexAdministrie).nummer
+                        WgNr = listAdministraties(indexAdministratie).nummer
                         EmpNr = werknemer.nummer
                         ErBnaam = "Wgnr " & WgNr & "  empnr " & EmpNr
                         ' LeesEmpStam runs with Pad pointing at importSettings.bron. Pad is put
@@ -204,7 +204,7 @@ Public Class frm_041EenWerkGever
             Next
 
             'Setting some options
-            If listAdministraties(indexAdministrie).nieuw Or listAdministraties(indexAdministrie).nieuwNummer <> Nothing Then
+            If listAdministraties(indexAdministratie).nieuw Or listAdministraties(indexAdministratie).nieuwNummer <> Nothing Then
                 ' In VB, comparing a String with Nothing treats Nothing and "" alike, so this
                 ' covers a new administration or any non-empty nieuwNummer.
                 importSettings.importOntslag = True
@@ -217,7 +217,7 @@ Public Class frm_041EenWerkGever
             End If
 
 
-            ' Uses the first administration's dotNetVersie, not the one at indexAdministrie. In
+            ' Uses the first administration's dotNetVersie, not the one at indexAdministratie. In
             ' this case most import options are switched off and the options form is skipped.
             If importSettings.importJaar = importSettings.huidigJaar And Not listAdministraties(0).dotNetVersie Then
                 importSettings.importOntslag = False
@@ -229,7 +229,7 @@ Public Class frm_041EenWerkGever
                 importSettings.importMasterBestanden = False
                 importSettings.importLayOut = False
                 'if nieuw, go to confirm else to check if werknemer bestaat, then confirm iv not nieuw
-                If listAdministraties(indexAdministrie).nieuw Then
+                If listAdministraties(indexAdministratie).nieuw Then
                     frm_06Confirm.SetData = listAdministraties
                     frm_06Confirm.Show()
                     Me.Close()
@@ -237,7 +237,7 @@ Public Class frm_041EenWerkGever
                 Else
                     ' An empty nieuwNummer is the single-selection mode, so
                     ' CheckIfWerkNemerBestaat has exactly one SelectedItem to read.
-                    If listAdministraties(indexAdministrie).nieuwNummer = "" Then
+                    If listAdministraties(indexAdministratie).nieuwNummer = "" Then
                         If CheckIfWerkNemerBestaat() Then
                             frm_042ControleWerkNemers.SetData = listAdministraties
                             frm_042ControleWerkNemers.Show()
@@ -260,11 +260,11 @@ Public Class frm_041EenWerkGever
                 ' form. Others go to the employee check if the employee file exists, otherwise to
                 ' confirmation.
                 If importSettings.importJaar <> importSettings.huidigJaar Or listAdministraties(0).dotNetVersie Then
-                    If listAdministraties(indexAdministrie).nieuw Then
+                    If listAdministraties(indexAdministratie).nieuw Then
                         frm_05ImportOptions.SetData = listAdministraties
                         frm_05ImportOptions.Show()
                         Me.Close()
-                    ElseIf listAdministraties(indexAdministrie).nieuwNummer = "" Then
+                    ElseIf listAdministraties(indexAdministratie).nieuwNummer = "" Then
                         If CheckIfWerkNemerBestaat() Then
                             frm_042ControleWerkNemers.SetData = listAdministraties
                             frm_042ControleWerkNemers.Show()
@@ -346,8 +346,8 @@ Public Class frm_041EenWerkGever
             ' The path is kept in ErBnaam so an error report shows it. For example, Pad
             ' "C:\Data\", administration nummer "105" and item "0012 Jansen" give
             ' "C:\Data\105\105EM0012.dat".
-            ErBnaam = Pad & listAdministraties(indexAdministrie).nummer & "\" &
-                            listAdministraties(indexAdministrie).nummer & "EM" & lst_Werknemers.SelectedItem.ToString.Substring(0, 4) & ".dat"
+            ErBnaam = Pad & listAdministraties(indexAdministratie).nummer & "\" &
+                            listAdministraties(indexAdministratie).nummer & "EM" & lst_Werknemers.SelectedItem.ToString.Substring(0, 4) & ".dat"
 
             If System.IO.File.Exists(ErBnaam) Then
                 Return True

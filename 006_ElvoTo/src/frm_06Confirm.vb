@@ -14,7 +14,7 @@ Public Class frm_06Confirm
     ''' Position in listAdministraties of the employer whose employees are listed; Load sets it
     ''' when importEenWerkgever is on and again when exactly one employer is listed.
     ''' </summary>
-    Private indexAdministrie As Integer
+    Private indexAdministratie As Integer
     Private listAdministraties As List(Of objAdministratie)
     WriteOnly Property SetData As List(Of objAdministratie)
         Set(value As List(Of objAdministratie))
@@ -55,7 +55,7 @@ Public Class frm_06Confirm
                 ' The loop never stops early, so the last selected entry wins: with entries 1 and
                 ' 3 selected, the index ends at 3.
                 For i As Integer = 0 To listAdministraties.Count - 1
-                    If listAdministraties(i).userSelected Then indexAdministrie = i
+                    If listAdministraties(i).userSelected Then indexAdministratie = i
                 Next
             End If
             For Each admin As objAdministratie In listAdministraties
@@ -63,12 +63,12 @@ Public Class frm_06Confirm
             Next
 
             ' The number of listed employers, not the flag, decides whether employees are shown;
-            ' with one, the employees come from the entry at indexAdministrie.
+            ' with one, the employees come from the entry at indexAdministratie.
             If lst_WerkgeversSelected.Items.Count = 1 Then ' het is 1 werkgevers, welke werknemers?
                 lbl_WerknemersSelected.Visible = True
                 lst_WerknemersSelected.Visible = True
-                indexAdministrie = listAdministraties.FindIndex(Function(a) a.userSelected)
-                For Each werknemer As objWerknemer In listAdministraties(indexAdministrie).listWerknemers
+                indexAdministratie = listAdministraties.FindIndex(Function(a) a.userSelected)
+                For Each werknemer As objWerknemer In listAdministraties(indexAdministratie).listWerknemers
                     If werknemer.userSelected Then
                         lst_WerknemersSelected.Items.Add(werknemer.nummer & " " & werknemer.naam)
                     End If
