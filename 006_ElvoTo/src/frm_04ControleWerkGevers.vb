@@ -34,7 +34,6 @@ Public Class frm_04ControleWerkGevers
 
     Private Sub frm_04ControleWerkGevers_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim folders() As String
-        Dim dim1 As Integer = 1
         Dim werkzaam As Boolean = False
 
         Try
