@@ -413,7 +413,7 @@ Module InstellingenAlgemeen
         Dim fileArray() As String
         Dim rij As Integer, pos As Integer = 0
         Dim brancheMasterInhoudingGegevens As objBrancheMasterInhoudingen, inhouding As Integer
-        Dim branchemasterFondsGegavens As objBrancheMasterInhoudingen
+        Dim branchemasterFondsGegevens As objBrancheMasterInhoudingen
         Try
             Fase = 0
             ErBnaam = ""
@@ -465,29 +465,29 @@ Module InstellingenAlgemeen
                 objBrancheMasterFondsen.listInhoudingen.Add(brancheMasterInhoudingGegevens)
                 Fase = 40
                 For inhouding = 0 To 29
-                    branchemasterFondsGegavens = New objBrancheMasterInhoudingen
-                    branchemasterFondsGegavens.nummer = (inhouding + 1).ToString
+                    branchemasterFondsGegevens = New objBrancheMasterInhoudingen
+                    branchemasterFondsGegevens.nummer = (inhouding + 1).ToString
                     ' For deduction index 2, for example, the name is WG(110), the shares are
                     ' WG(115) and WG(116), and the fund key is WG(133).
-                    branchemasterFondsGegavens.naam = WG(inhouding * 30 + 50)
+                    branchemasterFondsGegevens.naam = WG(inhouding * 30 + 50)
                     Fase = 50
                     brKeyBoek = ConvertToInt32(WG(inhouding * 30 + 73))
                     ' A key of 0 marks an unlinked deduction: it is shown as "-", with no shares
                     ' or year filled.
                     If brKeyBoek <> 0 Then
-                        branchemasterFondsGegavens.koppelingMet = lvp6(brKeyBoek, 2)
+                        branchemasterFondsGegevens.koppelingMet = lvp6(brKeyBoek, 2)
                         ' The column 15 text is appended only when that cell is set, longer than
                         ' two characters and starts with SR; other funds show just their name.
                         If Not IsNothing(lvp6(brKeyBoek, 15)) AndAlso lvp6(brKeyBoek, 15).Length > 2 AndAlso lvp6(brKeyBoek, 15).Substring(0, 2) = "SR" Then
-                            branchemasterFondsGegavens.koppelingMet &= " : " & lvp6(brKeyBoek, 15)
+                            branchemasterFondsGegevens.koppelingMet &= " : " & lvp6(brKeyBoek, 15)
                         End If
-                        branchemasterFondsGegavens.fondsWerkGever = WG(inhouding * 30 + 55)
-                        branchemasterFondsGegavens.fondsWerkNemer = WG(inhouding * 30 + 56)
-                        branchemasterFondsGegavens.jaar = lvp6(brKeyBoek, 3)
+                        branchemasterFondsGegevens.fondsWerkGever = WG(inhouding * 30 + 55)
+                        branchemasterFondsGegevens.fondsWerkNemer = WG(inhouding * 30 + 56)
+                        branchemasterFondsGegevens.jaar = lvp6(brKeyBoek, 3)
                     Else
-                        branchemasterFondsGegavens.koppelingMet = "-"
+                        branchemasterFondsGegevens.koppelingMet = "-"
                     End If
-                    objBrancheMasterFondsen.listInhoudingen.Add(branchemasterFondsGegavens)
+                    objBrancheMasterFondsen.listInhoudingen.Add(branchemasterFondsGegevens)
                 Next inhouding
             Next rij
             Return objBrancheMasterFondsen
@@ -600,7 +600,7 @@ Module InstellingenAlgemeen
     Private Function GetPensioenLoonGegevens() As objChecklistPensioenLoon
         Dim objChecklistPensioenLoon As New objChecklistPensioenLoon
         Dim sectorNaam As String, posSector As Integer, wg1 As String
-        Dim objCeckListPeriode As objChecklistPeriode
+        Dim objCheckListPeriode As objChecklistPeriode
         Dim rij As Integer
         Try
             Fase = 0
@@ -629,16 +629,16 @@ Module InstellingenAlgemeen
                     If wg1.Length < 2 Then wg1 = ""
                 End If
                 sectorNaam = GetSectorNaam()
-                objCeckListPeriode = New objChecklistPeriode
-                objCeckListPeriode.werkGever = WGdex(rij)
+                objCheckListPeriode = New objChecklistPeriode
+                objCheckListPeriode.werkGever = WGdex(rij)
                 If instellingen.keuzeMenu = "28" Then
-                    IndexeerLoonAangifte(sectorNaam, objCeckListPeriode, objChecklistPensioenLoon)
+                    IndexeerLoonAangifte(sectorNaam, objCheckListPeriode, objChecklistPensioenLoon)
                 Else
                     ' Only the pension checklist adds this code to the employer label.
-                    objCeckListPeriode.werkGever &= " - " & wg1
-                    IndexeerPensioenAangifte(sectorNaam, objCeckListPeriode, objChecklistPensioenLoon)
+                    objCheckListPeriode.werkGever &= " - " & wg1
+                    IndexeerPensioenAangifte(sectorNaam, objCheckListPeriode, objChecklistPensioenLoon)
                 End If
-                objChecklistPensioenLoon.listCheckListPeriode.Add(objCeckListPeriode)
+                objChecklistPensioenLoon.listCheckListPeriode.Add(objCheckListPeriode)
             Next rij
             Return objChecklistPensioenLoon
         Catch ex As Exception
