@@ -879,7 +879,7 @@ Module InstellingenAlgemeen
     ''' </summary>
     Private Sub IndexeerPaAzl(ByVal ffBnaam As String)
         Try
-            Dim feld As Integer, ffReg As Integer = 0
+            Dim gevondenRegel As Integer, ffReg As Integer = 0
             Dim PaAanvangLa As String
             ErBnaam = ffBnaam
             Using invoerfl1 As New System.IO.StreamReader(ffBnaam)
@@ -890,18 +890,18 @@ Module InstellingenAlgemeen
                 Loop
             End Using
             ''   '<DatAanvTv>2001-01-01</DatAanvTv>
-            feld = ZoekInX("<DatAanvTv>", 0, 20)  ' zoeken van het veld DatAanvTv
+            gevondenRegel = ZoekInX("<DatAanvTv>", 0, 20)  ' zoeken van het veld DatAanvTv
             PaAanvangLa = ""
-            If feld > 0 Then
+            If gevondenRegel > 0 Then
                 ' The tag content has the form yyyy-mm-dd. Characters 8-9 (day) and 5-6 (month)
                 ' are joined as ddmm, and the end date is added after a dash, giving ddmm-ddmm.
-                PaAanvangLa = Mid(Ber(feld), P1, P2 - P1).Substring(8, 2) & Mid(Ber(feld), P1, P2 - P1).Substring(5, 2)  ' tijdvak
+                PaAanvangLa = Mid(Ber(gevondenRegel), P1, P2 - P1).Substring(8, 2) & Mid(Ber(gevondenRegel), P1, P2 - P1).Substring(5, 2)  ' tijdvak
             Else
                 Oude = ""
             End If
-            feld = ZoekInX("<DatEindTv>", 0, 20)  ' zoeken van het veld DatEindTv
-            If feld > 0 Then
-                PaAanvangLa = PaAanvangLa & "-" & Mid(Ber(feld), P1, P2 - P1).Substring(8, 2) & Mid(Ber(feld), P1, P2 - P1).Substring(5, 2) ' einde tijdvak
+            gevondenRegel = ZoekInX("<DatEindTv>", 0, 20)  ' zoeken van het veld DatEindTv
+            If gevondenRegel > 0 Then
+                PaAanvangLa = PaAanvangLa & "-" & Mid(Ber(gevondenRegel), P1, P2 - P1).Substring(8, 2) & Mid(Ber(gevondenRegel), P1, P2 - P1).Substring(5, 2) ' einde tijdvak
             Else
                 Oude = ""
             End If
