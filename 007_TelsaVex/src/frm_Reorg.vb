@@ -90,7 +90,7 @@ Public Class frm_Reorg
     ''' Employees counted by Fase5 and employers written by SchrijfWgDir (wgsTeller); both feed the
     ''' closing message and instellingen.leeg13.
     ''' </summary>
-    Private EmpiesTeller As Integer
+    Private werknemersTeller As Integer
     Private wgsTeller As Integer
     ''' <summary>
     ''' Set by Ctrl-R: skips the confirmation question in Reorganiseren and lets StartReorganiseren
@@ -148,14 +148,14 @@ Public Class frm_Reorg
             If foutenGevonden Then
                 message = "Reorganiseren is voltooid." & Environment.NewLine &
                         "Werkgevers: " & wgsTeller.ToString &
-                        ". Werknemers: " & EmpiesTeller.ToString &
+                        ". Werknemers: " & werknemersTeller.ToString &
                         "." & Environment.NewLine &
                         "Er zijn bijzonderheden." & Environment.NewLine &
                         "Klik op OK en bekijk de regels met HOOFDLETTERS."
             Else
                 message = "Reorganiseren is voltooid." & Environment.NewLine &
                         "Werkgevers: " & wgsTeller.ToString &
-                        ". Werknemers: " & EmpiesTeller.ToString &
+                        ". Werknemers: " & werknemersTeller.ToString &
                         "." & Environment.NewLine &
                         "Er zijn geen bijzonderheden."
             End If
@@ -164,7 +164,7 @@ Public Class frm_Reorg
             ' Stores the summary as employers*employees*largest*date: 3 employers, 45 employees
             ' and at most 20 in one folder give "3*45*20*" followed by today's date. The "/" in
             ' the format is replaced by the culture's date separator.
-            instellingen.leeg13 = wgsTeller.ToString & "*" & EmpiesTeller.ToString & "*" & werkgeverGrootste.ToString & "*" & vandaag
+            instellingen.leeg13 = wgsTeller.ToString & "*" & werknemersTeller.ToString & "*" & werkgeverGrootste.ToString & "*" & vandaag
 
             ' Set before the message box so the Activated handler, which runs again when the box
             ' closes and the form regains focus, does not show a second result message.
@@ -787,7 +787,7 @@ Public Class frm_Reorg
                     ' Werknemerindex
                     werkNemers(werknemerTeller) = bestanden(teller).Substring(5, 4)
                     werknemerTeller += 1
-                    EmpiesTeller += 1
+                    werknemersTeller += 1
                 End If
             Next
 
@@ -1272,7 +1272,7 @@ Public Class frm_Reorg
     ''' </summary>
     Private Sub SchrijfWgDir()
 
-        Dim bdlWG As StreamWriter
+        Dim swWgDex As StreamWriter
         Dim index As Integer
 
         Try
@@ -1281,17 +1281,17 @@ Public Class frm_Reorg
 
             ErBnaam = Pad & "dexwg.kop"
 
-            bdlWG = New StreamWriter(ErBnaam)
+            swWgDex = New StreamWriter(ErBnaam)
 
-            Using bdlWG
+            Using swWgDex
                 For index = 1 To InstellingenAlgemeen.WgDirectorylaatste - 1
                     ' Skip disbarred dirs
                     If WGdirs(index).Trim <> "XXX" Then
-                        bdlWG.WriteLine("""" & WGdirs(index) & """")
+                        swWgDex.WriteLine("""" & WGdirs(index) & """")
                         wgsTeller += 1
                     End If
                 Next
-                bdlWG.Flush()
+                swWgDex.Flush()
             End Using
 
         Catch ex As Exception
@@ -1322,7 +1322,7 @@ Public Class frm_Reorg
             foutenGevonden = False
             werknemerLaatste = 0
             werknemerTotaal = 0
-            EmpiesTeller = 0
+            werknemersTeller = 0
             wgsTeller = 0
             werkgeverGrootste = 0
             Me.Refresh()
