@@ -132,4 +132,19 @@ Public Class LSSpawwTests
         Assert.Equal({"NL91ABNA0417164300", "NL20INGB0001234567"}, x.Descendants(ns + "IBAN").Select(Function(i) i.Value))
         Assert.Equal("PAWW-regeling", x.Descendants(ns + "Cdtr").Single.Value)
     End Sub
+
+    <Fact>
+    Public Sub VanDatumVolgtDeKiezerOokNaDeKalender()
+        Opzet()
+        Dim tekst = ""
+        MetAntwoord(Sub()
+                        Dim kp = Kies()
+                        Dim dtp = CType(Knop(kp, "DtpDdVan"), DateTimePicker)
+                        GetType(DateTimePicker).GetMethod("OnDropDown", Vlag).Invoke(dtp, {EventArgs.Empty})
+                        GetType(DateTimePicker).GetMethod("OnCloseUp", Vlag).Invoke(dtp, {EventArgs.Empty})
+                        dtp.Value = New Date(2026, 3, 5)
+                        tekst = Knop(kp, "MebDdVan").Text
+                    End Sub)
+        Assert.Equal("05/03", tekst)
+    End Sub
 End Class
