@@ -163,4 +163,22 @@ Public Class SolriLioTests
         Assert.Equal("0001;Jansen, Piet;01/01/2020;;100;2500.00;105;150.50;", verloning(1))
         Assert.Equal("0003;Visser, Kees;01/01/2020;31/12/2024;", verloning(3))
     End Sub
+
+    <Fact>
+    Public Sub ExportLayoutDeelVanVeldZonderPuntkomma()
+        Opzet()
+        Dim regels = Export("ExportToExcel2018", ";", {"", "", "", "4;ALG;Nummer;1", "5;ALG;Naam;1;;;;;1;1"})
+        Assert.Equal({"Nummer;Naam;EINDE", "0001;Jansen;EINDE", "0002;Bakker;EINDE", "0003;Visser;EINDE"}, regels)
+    End Sub
+
+    <Fact>
+    Public Sub OnbekendeBurgerlijkeStaatNietVanDeVorigeWerknemer()
+        Dim map = Opzet()
+        Dim em = File.ReadAllLines(map & "001/001EM0002.dat")
+        em(10) = "3V"
+        File.WriteAllLines(map & "001/001EM0002.dat", em)
+        Dim staat = "?"
+        MetAntwoord(Sub() staat = Gegevens(Sortering()).Single(Function(w) w.nummer = "0002").burgerlijkeStaat)
+        Assert.Equal("", staat)
+    End Sub
 End Class
