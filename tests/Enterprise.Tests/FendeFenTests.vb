@@ -288,4 +288,21 @@ Public Class FendeFenTests
         Assert.Equal(0, open)
         Assert.Empty(Beantwoord)
     End Sub
+
+    <Fact>
+    Public Sub NieuweWerkgeverZonderBicEnOptiesMaaktSepaEnBewaartOpties()
+        Dim map = Opzet("geheim")
+        Dim wg = File.ReadAllLines(map & "001/001wg.dat")
+        wg(10) = "NL91ABNA0417164300" : wg(39) = ""
+        File.WriteAllLines(map & "001/001wg.dat", wg)
+        Dim g = Staat(Sub(frm)
+                          BestandKiezen(frm, "sfd_SaveBestandAs")
+                          Veld(Of CheckBox)(frm, "chk_TsfEnVakgFonds").Checked = True
+                          Veld(Of CheckBox)(frm, "chk_SepaBestand").Checked = True
+                          Veld(Of LogiSalDateBox)(frm, "lgs_BetaalDatum").AddValue(Date.Today.AddDays(1))
+                      End Sub)
+        Assert.Equal({"NL91ABNA0417164300", "ABNANL2A"}, {g.ibanWerkgever, g.bicWerkgever})
+        Assert.Single(Directory.GetFiles(map, "SEPA*.XML"))
+        Assert.Equal("11110010", File.ReadAllLines(map & "001/001wg.dat")(39).Trim(""""c).Substring(22, 8))
+    End Sub
 End Class
