@@ -74,4 +74,11 @@ Public Class PremieKorrTests
         Corrigeer(4, 1, 8, 7.5)
         Assert.StartsWith("""951"";""2000.00"";""150.00"";""7.5""", Regel(map, 3, "951"))
     End Sub
+
+    <Fact>
+    Public Sub BijzVanAndereInhoudingLaatHetNieuwePercentageStaan()
+        Dim map = WijzigDatumTests.MaakBoekingen({"703", "2000.00", "100.00", "5.00", ""}, {"805", "2000.00", "10.00", "5.00", ""})
+        Corrigeer(3, 3, 5, 4)
+        Assert.StartsWith("""703"";""2000.00"";""80.00"";""4""", File.ReadAllLines(map & "001/001SL0001.dat")(19))
+    End Sub
 End Class
