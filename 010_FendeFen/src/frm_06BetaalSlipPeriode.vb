@@ -427,7 +427,7 @@ Public Class frm_06BetaalSlipPeriode
         Dim wachtWoord As String
         Dim eenWachtWoordCheck As frm_PdfWachtwoord
         Dim nietVragen As String
-        Dim newValue As Boolean
+        Dim vlagGewijzigd As Boolean
         Dim bicNummer As objBicNummer
         Dim i As Integer
 
@@ -575,7 +575,7 @@ Public Class frm_06BetaalSlipPeriode
                     ' box are read only afterwards.
                     eenWachtWoordCheck.ShowDialog()
 
-                    newValue = False
+                    vlagGewijzigd = False
                     nietVragen = "0"
 
                     If eenWachtWoordCheck.ChkNietVragen.Checked Then
@@ -586,7 +586,7 @@ Public Class frm_06BetaalSlipPeriode
                     ' is paired with Substring(37, 1) in WerkWgBij and Load.
                     If WG(40).Substring(39, 1) <> nietVragen Then
                         WG(40) = VervangDeelString(WG(40), 40, nietVragen)
-                        newValue = True
+                        vlagGewijzigd = True
                     End If
 
                     ' The employer record is saved at most once. It is saved when a changed
@@ -595,7 +595,7 @@ Public Class frm_06BetaalSlipPeriode
                     If eenWachtWoordCheck.txtWw.Text.Trim <> WG(39).Trim And eenWachtWoordCheck.chkOpslaan.Checked Then
                         WG(39) = eenWachtWoordCheck.txtWw.Text.Trim
                         SchrijfWgStam()
-                    ElseIf newValue = True Then
+                    ElseIf vlagGewijzigd = True Then
                         SchrijfWgStam()
                     End If
 

@@ -409,23 +409,23 @@ Public Class frm_06PrintKasStaat
                 ' The password dialog opens with the stored password filled in.
                 Dim frmW As New frm_PdfWachtwoord
                 Fase = 12
-                frmW.txtWw.Text = (WG(39).Trim)
+                frmW.txtWw.Text = WG(39).Trim
                 frmW.ShowDialog()
-                Dim ww00 As Boolean = False
-                Dim ww02 As String = "0"
-                If frmW.ChkNietVragen.Checked Then ww02 = "1"
+                Dim vlagGewijzigd As Boolean = False
+                Dim nietVragen As String = "0"
+                If frmW.ChkNietVragen.Checked Then nietVragen = "1"
                 ' The don't-ask checkbox is written back into position 40 only when it differs
                 ' from the stored flag.
-                If WG(40).Substring(39, 1) <> ww02 Then
-                    WG(40) = VervangDeelString(WG(40), 40, ww02)
-                    ww00 = True
+                If WG(40).Substring(39, 1) <> nietVragen Then
+                    WG(40) = VervangDeelString(WG(40), 40, nietVragen)
+                    vlagGewijzigd = True
                 End If
                 ' SchrijfWgStam is called at most once per click: either for a changed password
                 ' the user chose to keep, or for a flag change alone.
                 If frmW.txtWw.Text.Trim <> WG(39).Trim And frmW.chkOpslaan.Checked Then
                     WG(39) = frmW.txtWw.Text.Trim
                     SchrijfWgStam()
-                ElseIf ww00 Then
+                ElseIf vlagGewijzigd Then
                     SchrijfWgStam()
                 End If
                 ' Any non-blank entry encrypts this export, even when the user did not save it.
@@ -528,19 +528,19 @@ Public Class frm_06PrintKasStaat
                 Else
                     Dim frmW As New frm_PdfWachtwoord
                     Fase = 12
-                    frmW.txtWw.Text = (WG(39).Trim)
+                    frmW.txtWw.Text = WG(39).Trim
                     frmW.ShowDialog()
-                    Dim ww00 As Boolean = False
-                    Dim ww02 As String = "0"
-                    If frmW.ChkNietVragen.Checked Then ww02 = "1"
-                    If WG(40).Substring(39, 1) <> ww02 Then
-                        WG(40) = VervangDeelString(WG(40), 40, ww02)
-                        ww00 = True
+                    Dim vlagGewijzigd As Boolean = False
+                    Dim nietVragen As String = "0"
+                    If frmW.ChkNietVragen.Checked Then nietVragen = "1"
+                    If WG(40).Substring(39, 1) <> nietVragen Then
+                        WG(40) = VervangDeelString(WG(40), 40, nietVragen)
+                        vlagGewijzigd = True
                     End If
                     If frmW.txtWw.Text.Trim <> WG(39).Trim And frmW.chkOpslaan.Checked Then
                         WG(39) = frmW.txtWw.Text.Trim
                         SchrijfWgStam()
-                    ElseIf ww00 Then
+                    ElseIf vlagGewijzigd Then
                         SchrijfWgStam()
                     End If
                     If frmW.txtWw.Text.Trim <> "" Then
