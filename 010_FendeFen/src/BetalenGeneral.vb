@@ -88,7 +88,7 @@ Module BetalenGeneral
             ErBnaam = Pad & WgNr & "\" & WgNr & "grt.dat"
             Using sr As New StreamReader(ErBnaam)
                 For i As Integer = 1 To 100
-                    Grt(i) = CStr(sr.ReadLine())
+                    Grt(i) = sr.ReadLine()
                 Next
             End Using
         Catch ex As Exception
@@ -154,9 +154,8 @@ Module BetalenGeneral
                 Dim findbic As New objBicNummer
                 werkNemerGegevens.bic = findbic.GetBicNummer(werkNemerGegevens.iban)
             End If
-            Dim tmpIban As String = bankRegel.Substring(0, 34)
             ' The check uses the untrimmed 34-character field, not the trimmed iban.
-            If CheckIban(tmpIban, True) Then
+            If CheckIban(bankRegel.Substring(0, 34), True) Then
                 ' A valid IBAN that is marked to skip SEPA still goes to cash, and "***" is
                 ' appended to flag it on the list.
                 If werkNemerGegevens.sepaOverslaan Then
