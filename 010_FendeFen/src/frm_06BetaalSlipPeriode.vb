@@ -783,13 +783,8 @@ Public Class frm_06BetaalSlipPeriode
 
             Fase = 8
             If chk_SepaBestand.Checked Then
-                Fase = 10
-                If WG(11).Length < 34 Then
-                    AddCharToString((WG(11)), " ", 34, GeneralFunctions.StartPosition.Left, 0)
-                End If
-
                 Fase = 16
-                Dim iBan As String = AddCharToString(WG(11), " ", 34, GeneralFunctions.StartPosition.Left, 0).Substring(0, 34)
+                Dim iBan As String = AddCharToString(WG(11), " ", 34, GeneralFunctions.StartPosition.Left, 0)
 
                 Fase = 18
                 ' The same IBAN check as chk_SepaBestand_CheckedChanged, here on the first 34
