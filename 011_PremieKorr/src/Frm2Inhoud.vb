@@ -6,8 +6,6 @@ Public Class Frm2Inhoud
     ''' reset on every key press.
     ''' </summary>
     Private Sub Frm2Inhoud_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        Dim Tekst As String
-        Dim Lfout As Long
         Try
             Fase = 0
             ErBnaam = ""
@@ -34,7 +32,6 @@ Public Class Frm2Inhoud
     Private Sub Frm2Inhoud_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim Tekst As String
         Dim Cnt1, Cnt2, Tel As Integer
-        Dim Lfout As Long
         Try
             Fase = 4    'pad tot werkgever
             Bnaam = Pad + WgNr + "\" + WgNr + "WG.dat"
