@@ -525,7 +525,7 @@ Public Class frm_SorteringOpties
     Public Sub GetGegevens(ByRef werknemerList As List(Of objWerkNemerForPrint))
         Try
             Fase = 0 : ErBnaam = ""
-            Dim bBur As String = "", iEnd As Integer, bIsammen As Boolean, dUitDienst As Date, dContractEindDatum As Date
+            Dim bBur As String = "", iEnd As Integer, bMeenemen As Boolean, dUitDienst As Date, dContractEindDatum As Date
             ' LeesEmpDex fills EmpDex and EmpLaatste; the loop runs from 1 to EmpLaatste, so an
             ' index with no entries produces an empty list.
             LeesEmpDex()
@@ -535,15 +535,15 @@ Public Class frm_SorteringOpties
                 ' lblEmpNr on screen.
                 EmpNr = EmpDex(iEnd).Substring(0, 4) : ErBnaam = EmpNr : lblEmpNr.Text = EmpNr
                 LeesEmpStam()
-                bIsammen = True
+                bMeenemen = True
                 ' An employee is left out only when all three hold: the dismissed-staff box is
                 ' unchecked, the departure date is before today, and Emp(18) is "1". Example: with
                 ' the box unchecked and a departure date last month but Emp(18) = "0", the
                 ' employee is still included.
                 If ontslagenWerkNemersMeenemen = False And DatumUitDienstAlGeweest(Emp(19)) = True Then
-                    If Emp(18) = "1" Then bIsammen = False Else bIsammen = True
+                    If Emp(18) = "1" Then bMeenemen = False Else bMeenemen = True
                 End If
-                If bIsammen = True Then
+                If bMeenemen = True Then
                     Dim werkNemer As New objWerkNemerForPrint
                     werkNemer.nummer = EmpNr
                     werkNemer.AddVolledigeNaam(Emp(1), Emp(2), Emp(30))
