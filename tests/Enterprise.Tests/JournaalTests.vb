@@ -443,4 +443,40 @@ Public Class JournaalTests
         instellingen.sleutel = "ABC"
         Assert.False(DemoVersie)
     End Sub
+
+    <Fact>
+    Public Sub ExportNaarOntbrekendeMapAfgebrokenBoektNiets()
+        Dim map = Opzet()
+        SchrijfRegels(map & "001/001bhp.dat", {"EXCEL", map & "weg\export.csv"})
+        MetAntwoord(Sub()
+                        Kies("CmdOpen_Click")
+                        Knop(Journaal("01", "01"), "CmdExport").PerformClick()
+                    End Sub, invullen:=Klik(Nothing, "Cancel"))
+        Assert.Contains("Pad fout: " & map & "weg\", String.Join("|", Beantwoord))
+        Assert.False(File.Exists(map & "001/00100101.JRN"))
+    End Sub
+
+    <Fact>
+    Public Sub ExportMetLegeZevendeInstellingSchrijftDeRegels()
+        Dim map = Opzet()
+        SchrijfRegels(map & "001/001bhp.dat", {"EXACT", Pad & "export.csv", "4", "0", "0", "0", ""})
+        MetAntwoord(Sub()
+                        Kies("CmdOpen_Click")
+                        Knop(Journaal("01", "01"), "CmdExport").PerformClick()
+                    End Sub, invullen:=Klik(Nothing, "Save"))
+        Assert.Contains("""Rekening 72"",""310126"",""0072""", File.ReadAllLines(map & "export.csv")(4))
+        Assert.Single(Beantwoord)
+    End Sub
+
+    <Fact>
+    Public Sub ExactOnlineExportIsGeldigeXml()
+        Dim map = Opzet()
+        SchrijfRegels(map & "001/001GRT.DAT", Enumerable.Range(1, 100).Select(Function(i) i.ToString("0000") & " Lonen & <salaris> " & i))
+        SchrijfRegels(map & "001/001bhp.dat", {"EXACT-ONLINE", Pad & "export.xml", "4"})
+        MetAntwoord(Sub()
+                        Kies("CmdOpen_Click")
+                        Knop(Journaal("01", "01"), "CmdExport").PerformClick()
+                    End Sub, invullen:=Klik(Nothing, "Save"))
+        Assert.Contains("Lonen & <salaris> 72", Xml.Linq.XDocument.Load(map & "export.xml").Descendants("Description").Select(Function(d) d.Value))
+    End Sub
 End Class
