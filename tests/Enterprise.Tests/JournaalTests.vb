@@ -479,4 +479,23 @@ Public Class JournaalTests
                     End Sub, invullen:=Klik(Nothing, "Save"))
         Assert.Contains("Lonen & <salaris> 72", Xml.Linq.XDocument.Load(map & "export.xml").Descendants("Description").Select(Function(d) d.Value))
     End Sub
+
+    <Fact>
+    Public Sub NummerVanDeGekozenWerkgeverTypenHoudtHemGekozen()
+        Opzet()
+        Dim gekozen As Integer() = {}
+        MetAntwoord(Sub()
+                        Dim frm As New Frm_05WgKies
+                        Dim lst = CType(Knop(frm, "lst_WerkGevers"), ListBox)
+                        lst.Items.AddRange({"001 Bakker", "002 Garage"})
+                        lst.SelectedIndex = 0
+                        For Each c In "001"
+                            GetType(Frm_05WgKies).GetMethod("lst_WerkGevers_KeyDown", Vlag).Invoke(frm, {lst, New KeyEventArgs(Keys.D0)})
+                            GetType(Frm_05WgKies).GetMethod("lst_WerkGevers_KeyPress", Vlag).Invoke(frm, {lst, New KeyPressEventArgs(c)})
+                            GetType(Frm_05WgKies).GetMethod("lst_WerkGevers_KeyUp", Vlag).Invoke(frm, {lst, New KeyEventArgs(Keys.D0)})
+                        Next
+                        gekozen = lst.SelectedIndices.Cast(Of Integer).ToArray
+                    End Sub)
+        Assert.Equal({0}, gekozen)
+    End Sub
 End Class
