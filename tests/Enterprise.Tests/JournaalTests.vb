@@ -399,6 +399,21 @@ Public Class JournaalTests
     End Sub
 
     <Fact>
+    Public Sub ScriptsNaHetSluitenVanDeEditorOpnieuwGelezen()
+        Dim map = Opzet()
+        Dim titel As String = ""
+        MetAntwoord(Sub()
+                        Kies("btnSerie_Click")
+                        Dim se = Venster("frm_05Serie")
+                        Knop(se, "btn_Scripts").PerformClick()
+                        SchrijfRegels(map & "SCRIPT1.KOP", {"Nieuw", "", "", ""})
+                        Venster("Frm_05Scripts").Close()
+                        titel = CType(Knop(se, "OptBulkKeuze1"), RadioButton).Text
+                    End Sub)
+        Assert.Equal("Nieuw", titel)
+    End Sub
+
+    <Fact>
     Public Sub GrootboekSchrijftInstellingenEnStartGrootboek()
         Dim map = Opzet()
         MetAntwoord(Sub() Kies("CmdGrootboek_Click", 1))
