@@ -141,7 +141,7 @@ Public Class Frm_05WgKies
         Try
             Fase = 0
             ErBnaam = ""
-            Dim tmpReadListWerkiveGevers As New objListWerkGever
+            Dim tmpReadListWerkGevers As New objListWerkGever
             Dim listToFill As List(Of objListWerkGever)
             Dim teller As Integer
             Dim setIndexOnLastWerkGeverOpened As Integer
@@ -152,7 +152,7 @@ Public Class Frm_05WgKies
             'read file or use filled List of werkgevers
             If listWerkGeversFromSearch Is Nothing Then
                 If listWerkGevers.Count = 0 Then
-                    listWerkGevers = tmpReadListWerkiveGevers.ReadFile(instellingen, gebruiker, "")
+                    listWerkGevers = tmpReadListWerkGevers.ReadFile(instellingen, gebruiker, "")
                     listToFill = listWerkGevers
                 Else
                     listToFill = listWerkGevers
@@ -162,7 +162,7 @@ Public Class Frm_05WgKies
             End If
 
             ' Sorteer deze, LINQ is hiervoor helemaal niet nodig
-            tmpReadListWerkiveGevers.Sorteer(listToFill, Rdb_werkgevernummer.Checked)
+            tmpReadListWerkGevers.Sorteer(listToFill, Rdb_werkgevernummer.Checked)
 
             For Each s As objListWerkGever In listToFill
                 teller += +1
@@ -494,13 +494,13 @@ Public Class Frm_05WgKies
             ' Searching starts once at least three digits are collected, the length of an employer
             ' number, unless the last key was a navigation key.
             If searchFor.Length >= 3 And Me.useSearch = True Then
-                Dim formerSeletedIndex As Integer = lst_WerkGevers.SelectedIndex
+                Dim formerSelectedIndex As Integer = lst_WerkGevers.SelectedIndex
                 SelectItem(lst_WerkGevers, searchFor, 3)
                 ' The list allows several selected items, so the previously selected item is
                 ' deselected after SelectItem, unless it is the found employer itself, leaving only
                 ' the found employer selected.
-                If Microsoft.VisualBasic.Left(lst_WerkGevers.Items(formerSeletedIndex).ToString, 3) <> Microsoft.VisualBasic.Right(searchFor, 3) Then
-                    lst_WerkGevers.SetSelected(formerSeletedIndex, False)
+                If Microsoft.VisualBasic.Left(lst_WerkGevers.Items(formerSelectedIndex).ToString, 3) <> Microsoft.VisualBasic.Right(searchFor, 3) Then
+                    lst_WerkGevers.SetSelected(formerSelectedIndex, False)
                 End If
                 ' Cleared after each attempt, so the next three digits start a new number.
                 searchFor = ""
