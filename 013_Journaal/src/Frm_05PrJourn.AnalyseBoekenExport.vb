@@ -255,7 +255,7 @@ Partial Public Class Frm_05PrJourn
    Private Sub CmdBoek_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdBoek.Click
       Dim moErr As Exception
       Dim TVP As Integer
-      Dim Xoek As Integer
+      Dim Zoek As Integer
       Try
          Fase = 0
          ErBnaam = ""
@@ -305,13 +305,13 @@ Partial Public Class Frm_05PrJourn
 
             If Not Aanv Then
                Fout = 0
-               For Xoek = 1 To JRNlaatste
+               For Zoek = 1 To JRNlaatste
                   ' Entries shorter than 7 characters cannot hold a period and are skipped;
                   ' characters 7 and 8 are read as the period number, so "xxxxxx05" matches period
                   ' 5.
-                  If Len(index(Xoek)) < 7 Then Continue For
+                  If Len(index(Zoek)) < 7 Then Continue For
 
-                  If Convert.ToInt32(Mid$(index(Xoek), 7, 2)) = PerPr Then
+                  If Convert.ToInt32(Mid$(index(Zoek), 7, 2)) = PerPr Then
                      Fout = 1
                      Exit For
                   End If
