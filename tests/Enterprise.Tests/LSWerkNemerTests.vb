@@ -543,4 +543,92 @@ Public Class LSWerkNemerTests
                         Assert.Equal("150.00", Veld(Of LogiSalNumberBox)(frm, "lgs_ArtiestGage").GetalAsFormatted)
                     End Sub)
     End Sub
+    <Fact>
+    Public Sub SluitenMetFoutSlaatNietsOp()
+        Opzet()
+        Werknemer("0001", "Jansen")
+        MetAntwoord(Sub()
+                        Dim frm = Open("0001")
+                        Veld(Of TextBox)(frm, "txt_Straat").Text = "Kerkstraat"
+                        Veld(Of LogiSalDateBox)(frm, "lgs_DatumInDienst").Reset()
+                        frm.Close()
+                        Assert.True(frm.Visible)
+                    End Sub, DialogResult.Yes)
+        Assert.Equal("", Regel("0001", 3))
+    End Sub
+
+    <Fact>
+    Public Sub GeweigerdeHistorischeDatumNietOpgeslagen()
+        Opzet()
+        Werknemer("0001", "Jansen")
+        MetAntwoord(Sub()
+                        Dim frm = Open("0001")
+                        Veld(Of LogiSalDateBox)(frm, "lgs_HistorischInDienst").AddValue("01/01/2030")
+                        GetType(frm_WerkNemer).GetMethod("lgs_HistorischInDienst_Leave", Vlag).Invoke(frm, {frm, EventArgs.Empty})
+                        Klik(frm, "cmd_Terug")
+                    End Sub, DialogResult.Yes)
+        Assert.Contains("Jaartal klopt niet.", String.Join("|", Beantwoord))
+        Assert.Equal("00/00/0000", Regel("0001", 44))
+    End Sub
+
+    <Fact>
+    Public Sub CaoVanEenTekenWordtOpgeslagen()
+        Opzet()
+        Werknemer("0001", "Jansen")
+        MetAntwoord(Sub()
+                        Dim frm = Open("0001")
+                        Veld(Of TextBox)(frm, "txt_Straat").Text = "Kerkstraat"
+                        Veld(Of ComboBox)(frm, "cbo_Cao").Text = "9"
+                        Klik(frm, "cmd_Terug")
+                    End Sub, DialogResult.Yes)
+        Assert.Equal("Kerkstraat", Regel("0001", 3))
+        Assert.Equal("9", Regel("0001", 45))
+    End Sub
+
+    <Fact>
+    Public Sub UurloonZonderUrenPerWeek()
+        Opzet()
+        Werknemer("0001", "Jansen")
+        Emp(93) = ""
+        SchrijfEmpStam()
+        File.WriteAllLines(Pad.TrimEnd("\"c) & "/001/001LK0001.dat", {"100", "2000.00"})
+        MetAntwoord(Sub() Assert.Equal("", Veld(Of Label)(Open("0001"), "lbl_Uurloon").Text))
+    End Sub
+
+    <Fact>
+    Public Sub StamkaartElkeRijOpEigenRegel()
+        Opzet()
+        Werknemer("0001", "Jansen")
+        Dim tekst = ""
+        MetAntwoord(Sub() Klik(Open("0001"), "cmd_StamKaart"), DialogResult.Yes, Venster(Of frm_PrintWerknemer)(Sub(afdruk) tekst = Voorbeeld(afdruk)))
+        Dim regels = Split(tekst, vbCrLf).Select(Function(r) r.Trim)
+        For Each begin In {"Straat", "Huisnummer", "Postcode", "Banken Jansen", "Looncodes"}
+            Assert.Contains(regels, Function(r) r.StartsWith(begin))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub MeldingSocialeVerzekeringNeemtVlagVanEigenBlok()
+        Opzet()
+        Werknemer("0001", "Jansen")
+        Dim tekst = ""
+        MetAntwoord(Sub() Klik(Open("0001"), "cmd_MsvPrint"), DialogResult.Yes, Venster(Of frm_PrintWerknemer)(Sub(afdruk) tekst = Voorbeeld(afdruk),
+                    Function(f)
+                        If Not f.Controls.OfType(Of TextBox).Any Then Return False
+                        f.DialogResult = DialogResult.OK
+                        f.Close()
+                        Return True
+                    End Function))
+        Assert.Matches("Pensioenfonds +Ja", tekst)
+        Assert.Matches("WW +Ja", tekst)
+    End Sub
+
+    <Fact>
+    Public Sub EerstedagsmeldingInLatin1()
+        Opzet()
+        Werknemer("0001", "Müller")
+        Dim xml = Pad.TrimEnd("\"c) & "/edm.xml"
+        MetAntwoord(Sub() Klik(Open("0001"), "cmd_Edm"), DialogResult.Yes, Bestand(xml))
+        Assert.Contains("<SignNm>MÜLLER</SignNm>", File.ReadAllText(xml, Text.Encoding.GetEncoding("ISO-8859-1")))
+    End Sub
 End Class
