@@ -4,15 +4,15 @@ Partial Public Class frm_WerkNemer
     Inherits System.Windows.Forms.Form
 
     Private Sub cmd_WebImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_WebImport.Click
-        ' Bsn is reused as the scratch value for every imported field, not only the BSN; ErrMsg
-        ' collects the problems that the final message shows.
-        Dim Bsn As String = ""
+        ' waarde holds each imported field in turn; ErrMsg collects the problems that the final
+        ' message shows.
+        Dim waarde As String = ""
         Dim Bruto As String = ""
         Dim ErrMsg As String
-        Dim B As Integer
+        Dim afdeling As Integer
         Dim Bt As Integer
         ErrMsg = ""
-        B = 0
+        afdeling = 0
         ' Bt is the next free slot in Ber. It starts at 1, so the ZIP branch never writes Ber(0).
         Bt = 1
 
@@ -115,47 +115,47 @@ Partial Public Class frm_WerkNemer
                 txt_TelefoonNummer.Text = GetValueFromArray("TelNr", 10, BerLaatste)
 
                 Fase = 3020
-                Bsn = GetValueFromArray("Bsn", 10, BerLaatste)
+                waarde = GetValueFromArray("Bsn", 10, BerLaatste)
                 ' A BSN that fails the check is not stored, and a note is added to ErrMsg instead.
-                If CheckBSNNummer(Bsn, False) Then
-                    lgs_BsnNummer.AddValue(Bsn)
+                If CheckBSNNummer(waarde, False) Then
+                    lgs_BsnNummer.AddValue(waarde)
                 Else
                     ErrMsg = "BSN afgekeurd cq niet opgenomen." & System.Environment.NewLine
                 End If
 
                 Fase = 3030
-                Bsn = GetValueFromArray("GebDat", 10, BerLaatste)
+                waarde = GetValueFromArray("GebDat", 10, BerLaatste)
                 ' The import date is yyyy-mm-dd and the field expects dd-mm-yyyy: the last two
                 ' characters become the day, Substring(5, 2) becomes the month and the first four
                 ' become the year.
-                If Bsn.Length = 10 Then
-                    Bsn = Bsn.Substring(Bsn.Length - 2) & "-" & Bsn.Substring(5, 2) & "-" & Bsn.Substring(0, 4)
-                    lgs_GeboorteDatum.AddValue(Bsn, True)
+                If waarde.Length = 10 Then
+                    waarde = waarde.Substring(waarde.Length - 2) & "-" & waarde.Substring(5, 2) & "-" & waarde.Substring(0, 4)
+                    lgs_GeboorteDatum.AddValue(waarde, True)
                     ZieLeeftijd()
-                ElseIf Bsn.Length = 9 Then
-                    Bsn = "0" & Bsn.Substring(Bsn.Length - 1) & "-" & Bsn.Substring(5, 2) & "-" & Bsn.Substring(0, 4)
-                    lgs_GeboorteDatum.AddValue(Bsn, True)
+                ElseIf waarde.Length = 9 Then
+                    waarde = "0" & waarde.Substring(waarde.Length - 1) & "-" & waarde.Substring(5, 2) & "-" & waarde.Substring(0, 4)
+                    lgs_GeboorteDatum.AddValue(waarde, True)
                     ZieLeeftijd()
                 End If
 
                 Fase = 3040
-                Bsn = GetValueFromArray("BurgSt", 10, BerLaatste)
+                waarde = GetValueFromArray("BurgSt", 10, BerLaatste)
                 ' Matching is exact and case-sensitive. Any value other than these two clears the
                 ' selection with -1.
-                If Bsn = "Gehuwd" Then
+                If waarde = "Gehuwd" Then
                     cbo_BurgerlijkeStaat.SelectedIndex = 2
-                ElseIf Bsn = "Ongehuwd" Then
+                ElseIf waarde = "Ongehuwd" Then
                     cbo_BurgerlijkeStaat.SelectedIndex = 1
                 Else
                     cbo_BurgerlijkeStaat.SelectedIndex = -1
                 End If
 
                 Fase = 3050
-                Bsn = GetValueFromArray("Geslacht", 10, BerLaatste)
+                waarde = GetValueFromArray("Geslacht", 10, BerLaatste)
                 ' Any value other than "Man" or "Vrouw" selects index 0.
-                If Bsn = "Man" Then
+                If waarde = "Man" Then
                     cbo_MV.SelectedIndex = 1
-                ElseIf Bsn = "Vrouw" Then
+                ElseIf waarde = "Vrouw" Then
                     cbo_MV.SelectedIndex = 2
                 Else
                     cbo_MV.SelectedIndex = 0
@@ -163,23 +163,23 @@ Partial Public Class frm_WerkNemer
                 txt_Beroep.Text = GetValueFromArray("BeroepOm", 10, BerLaatste)
 
                 Fase = 3060
-                Bsn = GetValueFromArray("Did", 10, BerLaatste)
-                If Bsn.Length = 10 Then
-                    Bsn = Bsn.Substring(Bsn.Length - 2) & "-" & Bsn.Substring(5, 2) & "-" & Bsn.Substring(0, 4)
-                    lgs_DatumInDienst.AddValue(Bsn, False)
+                waarde = GetValueFromArray("Did", 10, BerLaatste)
+                If waarde.Length = 10 Then
+                    waarde = waarde.Substring(waarde.Length - 2) & "-" & waarde.Substring(5, 2) & "-" & waarde.Substring(0, 4)
+                    lgs_DatumInDienst.AddValue(waarde, False)
                     'eventuele correctie plaats vervallen Datum1maand.
-                    If Convert.ToDouble(Bsn.Substring(Bsn.Length - 4)) = AP(33) Then
-                        lgs_LoonHeffingTijdvak1.AddValue(Bsn.Substring(0, 5), False)
+                    If Convert.ToDouble(waarde.Substring(waarde.Length - 4)) = AP(33) Then
+                        lgs_LoonHeffingTijdvak1.AddValue(waarde.Substring(0, 5), False)
                     Else
                         lgs_LoonHeffingTijdvak1.AddValue("01/01", False)
                     End If
 
-                ElseIf Bsn.Length = 9 Then
-                    Bsn = "0" & Bsn.Substring(Bsn.Length - 1) & "-" & Bsn.Substring(5, 2) & "-" & Bsn.Substring(0, 4)
-                    lgs_DatumInDienst.AddValue(Bsn, False)
+                ElseIf waarde.Length = 9 Then
+                    waarde = "0" & waarde.Substring(waarde.Length - 1) & "-" & waarde.Substring(5, 2) & "-" & waarde.Substring(0, 4)
+                    lgs_DatumInDienst.AddValue(waarde, False)
                     'eventuele correctie plaats vervallen Datum1maand.
-                    If Convert.ToDouble(Bsn.Substring(Bsn.Length - 4)) = AP(33) Then
-                        lgs_LoonHeffingTijdvak1.AddValue(Bsn.Substring(0, 5), False)
+                    If Convert.ToDouble(waarde.Substring(waarde.Length - 4)) = AP(33) Then
+                        lgs_LoonHeffingTijdvak1.AddValue(waarde.Substring(0, 5), False)
                     Else
                         lgs_LoonHeffingTijdvak1.AddValue("01/01", False)
                     End If
@@ -187,78 +187,78 @@ Partial Public Class frm_WerkNemer
                 End If
 
                 Fase = 3070
-                Bsn = GetValueFromArray("Dud", 10, BerLaatste)
+                waarde = GetValueFromArray("Dud", 10, BerLaatste)
                 ' Unlike a missing start date, which is skipped silently, a missing or badly sized
                 ' end date adds a line to ErrMsg.
-                If Bsn.Length = 10 Then
-                    Bsn = Bsn.Substring(Bsn.Length - 2) & "-" & Bsn.Substring(5, 2) & "-" & Bsn.Substring(0, 4)
-                    lgs_DatumEindContract.AddValue(Bsn, False)
-                ElseIf Bsn.Length = 9 Then
-                    Bsn = "0" & Bsn.Substring(Bsn.Length - 1) & "-" & Bsn.Substring(5, 2) & "-" & Bsn.Substring(0, 4)
-                    lgs_DatumEindContract.AddValue(Bsn, False)
+                If waarde.Length = 10 Then
+                    waarde = waarde.Substring(waarde.Length - 2) & "-" & waarde.Substring(5, 2) & "-" & waarde.Substring(0, 4)
+                    lgs_DatumEindContract.AddValue(waarde, False)
+                ElseIf waarde.Length = 9 Then
+                    waarde = "0" & waarde.Substring(waarde.Length - 1) & "-" & waarde.Substring(5, 2) & "-" & waarde.Substring(0, 4)
+                    lgs_DatumEindContract.AddValue(waarde, False)
                 Else
                     ErrMsg = ErrMsg & "Datum eind contract niet opgenomen" & System.Environment.NewLine
                 End If
 
                 Fase = 3080
-                Bsn = GetValueFromArray("ContrDuur", 10, BerLaatste)
+                waarde = GetValueFromArray("ContrDuur", 10, BerLaatste)
                 ' Anything except "Onbepaald", including an empty value, selects index 1.
-                If Bsn = "Onbepaald" Then
+                If waarde = "Onbepaald" Then
                     cbo_ContractsDuur.SelectedIndex = 0
                 Else
                     cbo_ContractsDuur.SelectedIndex = 1
                 End If
 
                 Fase = 3090
-                Bsn = GetValueFromArray("DagenWeek", 10, BerLaatste)
+                waarde = GetValueFromArray("DagenWeek", 10, BerLaatste)
                 ' Val reads leading digits, so "6" is capped to "5". Text that is not numeric
                 ' gives 0 and is passed on unchanged.
-                If Val(Bsn) > 5 Then Bsn = "5"
-                lgs_LoonDagenWeek.AddValue(Bsn)
-                Bsn = GetValueFromArray("UrenWeek", 10, BerLaatste)
+                If Val(waarde) > 5 Then waarde = "5"
+                lgs_LoonDagenWeek.AddValue(waarde)
+                waarde = GetValueFromArray("UrenWeek", 10, BerLaatste)
                 ' Weekly hours are capped the same way: "45" becomes "40".
-                If Val(Bsn) > 40 Then Bsn = "40"
-                lgs_UrenWeek.AddValue(Bsn)
+                If Val(waarde) > 40 Then waarde = "40"
+                lgs_UrenWeek.AddValue(waarde)
 
                 Fase = 3100
-                Bsn = GetValueFromArray("LhKort", 10, BerLaatste)
+                waarde = GetValueFromArray("LhKort", 10, BerLaatste)
                 ' "Ja" selects 1, "Nee" selects 2, and anything else selects 0.
-                If Bsn = "Ja" Then
+                If waarde = "Ja" Then
                     lst_LoonHeffingTijdvak1.SelectedIndex = 1
-                ElseIf Bsn = "Nee" Then
+                ElseIf waarde = "Nee" Then
                     lst_LoonHeffingTijdvak1.SelectedIndex = 2
                 Else
                     lst_LoonHeffingTijdvak1.SelectedIndex = 0
                 End If
 
                 Fase = 3110
-                Bsn = GetValueFromArray("Betaaltijdvak", 10, BerLaatste)
+                waarde = GetValueFromArray("Betaaltijdvak", 10, BerLaatste)
                 ' The comparisons are case-sensitive: "Maand" is capitalised while the other
                 ' values are lowercase. An unknown value falls back to index 0, the same as
                 ' "Maand".
-                If Bsn = "Maand" Then
+                If waarde = "Maand" Then
                     lst_TabelPeriode.SelectedIndex = 0
-                ElseIf Bsn = "4weken" Then
+                ElseIf waarde = "4weken" Then
                     lst_TabelPeriode.SelectedIndex = 2
-                ElseIf Bsn = "week" Then
+                ElseIf waarde = "week" Then
                     lst_TabelPeriode.SelectedIndex = 1
-                ElseIf Bsn = "dag" Then
+                ElseIf waarde = "dag" Then
                     lst_TabelPeriode.SelectedIndex = 4
-                ElseIf Bsn = "kwartaal" Then
+                ElseIf waarde = "kwartaal" Then
                     lst_TabelPeriode.SelectedIndex = 3
                 Else
                     lst_TabelPeriode.SelectedIndex = 0
                 End If
 
                 Fase = 3120
-                Bsn = GetValueFromArray("BruNet", 10, BerLaatste)
+                waarde = GetValueFromArray("BruNet", 10, BerLaatste)
                 ' The comma is replaced because Val only accepts a period as the decimal point.
                 ' "1234,56" becomes "1234.56", giving 1234.56; without the replacement Val would
                 ' stop at the comma and return 1234.
                 Bruto = GetValueFromArray("Salaris", 10, BerLaatste).Replace(",", ".")
                 ' A zero, empty or non-numeric salary adds no pay code.
                 If Val(Bruto) > 0 Then
-                    If Bsn = "Netto" Then
+                    If waarde = "Netto" Then
                         ' WlkLaatste is raised before writing, so each new pay code takes the slot
                         ' after the last used one. Row 1 holds the code and row 2 the amount.
                         WlkLaatste = WlkLaatste + 1
@@ -283,64 +283,64 @@ Partial Public Class frm_WerkNemer
                 End If
 
                 Fase = 3130
-                Bsn = GetValueFromArray("Afd", 10, BerLaatste)
+                waarde = GetValueFromArray("Afd", 10, BerLaatste)
                 ' The imported department number counts from 1 and the combo index from 0, so "3"
                 ' selects index 2.
-                B = ConvertToInt32(Val(Bsn) - 1)
+                afdeling = ConvertToInt32(Val(waarde) - 1)
                 ' A missing or zero department gives -1 and is clamped to 0. Numbers above 100
                 ' also fall back to 0.
-                If B < 0 Then B = 0
-                If B > 99 Then B = 0
-                cbo_Afdeling.SelectedIndex = B
+                If afdeling < 0 Then afdeling = 0
+                If afdeling > 99 Then afdeling = 0
+                cbo_Afdeling.SelectedIndex = afdeling
 
                 Fase = 3140
-                Bsn = GetValueFromArray("Bank", 10, BerLaatste)
+                waarde = GetValueFromArray("Bank", 10, BerLaatste)
                 ' Values of five characters or fewer are ignored. A stored account number is
                 ' passed through the field's Leave handler so that its follow-up processing runs
                 ' as if the user had left the field.
-                If Bsn.Length > 5 Then
-                    lgs_Netto1RekNr.AddValue(Bsn, True)
+                If waarde.Length > 5 Then
+                    lgs_Netto1RekNr.AddValue(waarde, True)
                     If lgs_Netto1RekNr.IsEmpty = False Then
                         lgs_Netto1RekNr_Leave(Me, e)
                     End If
                 End If
 
                 Fase = 3150
-                Bsn = GetValueFromArray("Oproepkracht", 10, BerLaatste)
+                waarde = GetValueFromArray("Oproepkracht", 10, BerLaatste)
                 ' Other values leave the current selection unchanged.
-                If Bsn = "Zonder verplichting" Then
+                If waarde = "Zonder verplichting" Then
                     cbo_InvloedVerzekeringsPlicht.SelectedIndex = 4
-                ElseIf Bsn = "Met verplichting" Then
+                ElseIf waarde = "Met verplichting" Then
                     cbo_InvloedVerzekeringsPlicht.SelectedIndex = 5
                 End If
 
                 Fase = 3160
-                Bsn = GetValueFromArray("AutoZaak", 10, BerLaatste)
+                waarde = GetValueFromArray("AutoZaak", 10, BerLaatste)
                 ' This amount is stored as read, without the comma replacement used for Reisk and
                 ' Onk.
-                If Val(Bsn) > 0 Then
+                If Val(waarde) > 0 Then
                     WlkLaatste = WlkLaatste + 1
                     'GrootboekRekening 118 
                     Wlk(1, WlkLaatste) = "118"
-                    Wlk(2, WlkLaatste) = Bsn
+                    Wlk(2, WlkLaatste) = waarde
                 End If
 
                 Fase = 3170
-                Bsn = GetValueFromArray("Reisk", 10, BerLaatste).Replace(",", ".")
-                If Val(Bsn) > 0 Then
+                waarde = GetValueFromArray("Reisk", 10, BerLaatste).Replace(",", ".")
+                If Val(waarde) > 0 Then
                     WlkLaatste = WlkLaatste + 1
                     'GrootboekRekening 182
                     Wlk(1, WlkLaatste) = "182"
-                    Wlk(2, WlkLaatste) = Bsn
+                    Wlk(2, WlkLaatste) = waarde
                 End If
 
                 Fase = 3180
-                Bsn = GetValueFromArray("Onk", 10, BerLaatste).Replace(",", ".")
-                If Val(Bsn) > 0 Then
+                waarde = GetValueFromArray("Onk", 10, BerLaatste).Replace(",", ".")
+                If Val(waarde) > 0 Then
                     WlkLaatste = WlkLaatste + 1
                     'GrootboekRekening 180
                     Wlk(1, WlkLaatste) = "180"
-                    Wlk(2, WlkLaatste) = Bsn
+                    Wlk(2, WlkLaatste) = waarde
                 End If
 
                 Fase = 3200

@@ -30,8 +30,8 @@ Partial Public Class frm_WerkNemer
             ' Copying every slot first means any index this method does not assign keeps its
             ' stored value, so the final comparison sees no change there; the arrays are used from
             ' index 1, not 0.
-            For iff As Integer = 1 To 211
-                TydEmp(iff) = Emp(iff)
+            For i As Integer = 1 To 211
+                TydEmp(i) = Emp(i)
             Next
             Fase = 654
             ' These helpers run after the copy and before the form fields are written, so any slot
@@ -423,11 +423,11 @@ Partial Public Class frm_WerkNemer
             TydEmp(97) = lgs_AfwijkendBrutoUurLoon.GetalAsFormatted
             TydEmp(98) = lgs_AfwijkendNettoUurLoon.GetalAsFormatted
 
-            Dim aDing As String()
+            Dim schakelaars As String()
             ' Thirty employer-share flags, in order: positions 1–10 pension, 11–20 insurance,
             ' 21–30 social funds. Concatenated they form a 30-character string of 0/1 digits in
             ' which position n is box n.
-            aDing = {CStr(Convert.ToInt32(chk_PensioenWgDeel1.Checked)),
+            schakelaars = {CStr(Convert.ToInt32(chk_PensioenWgDeel1.Checked)),
                                 CStr(Convert.ToInt32(chk_PensioenWgDeel2.Checked)),
                                 CStr(Convert.ToInt32(chk_PensioenWgDeel3.Checked)),
                                 CStr(Convert.ToInt32(chk_PensioenWgDeel4.Checked)),
@@ -457,11 +457,11 @@ Partial Public Class frm_WerkNemer
                                 CStr(Convert.ToInt32(chk_SocialeFondsenWgDeel28.Checked)),
                                 CStr(Convert.ToInt32(chk_SocialeFondsenWgDeel29.Checked)),
                                 CStr(Convert.ToInt32(chk_SocialeFondsenWgDeel30.Checked))}
-            Dim mulch As String = String.Concat(aDing)
+            Dim schakelaarsWg As String = String.Concat(schakelaars)
 
             ' The employee-share flags use the same 30-position order, so position n in slot 95
             ' matches position n in slot 94.
-            aDing = {CStr(Convert.ToInt32(chk_PensioenWnDeel1.Checked)),
+            schakelaars = {CStr(Convert.ToInt32(chk_PensioenWnDeel1.Checked)),
                                             CStr(Convert.ToInt32(chk_PensioenWnDeel2.Checked)),
                                             CStr(Convert.ToInt32(chk_PensioenWnDeel3.Checked)),
                                             CStr(Convert.ToInt32(chk_PensioenWnDeel4.Checked)),
@@ -492,22 +492,22 @@ Partial Public Class frm_WerkNemer
                                             CStr(Convert.ToInt32(chk_SocialeFondsenWnDeel29.Checked)),
                                             CStr(Convert.ToInt32(chk_SocialeFondsenWnDeel30.Checked))}
 
-            Dim mulch2 As String = String.Concat(aDing)
+            Dim schakelaarsWn As String = String.Concat(schakelaars)
 
-            TydEmp(94) = mulch
-            TydEmp(95) = mulch2
+            TydEmp(94) = schakelaarsWg
+            TydEmp(95) = schakelaarsWn
 
             ' Only differing slots are written back. Changed is set to True but never reset here,
             ' so an earlier change stays flagged. Under VB string comparison Nothing equals "", so
             ' a Nothing stored in Emp counts as unchanged when the new value is "".
-            For iffy As Integer = 1 To 211
-                If Emp(iffy) <> TydEmp(iffy) Then
+            For i As Integer = 1 To 211
+                If Emp(i) <> TydEmp(i) Then
                     Changed = True
-                    Emp(iffy) = TydEmp(iffy)
+                    Emp(i) = TydEmp(i)
                 End If
                 ' Each scratch slot is cleared after comparison, so TydEmp holds no values from
                 ' this employee once the method finishes.
-                TydEmp(iffy) = ""
+                TydEmp(i) = ""
             Next
         Catch ex As Exception
             ' If any step throws, Emp keeps its previous content and TydEmp keeps the partial
