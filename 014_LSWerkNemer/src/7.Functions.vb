@@ -95,9 +95,7 @@ Partial Public Class frm_WerkNemer
                 GeneralFunctions.Oude = "000000" & CStr(Math.Round(lgs_ReserveringPB.GetalAsDouble * 100, 0))
                 Reservering = Reservering & "00000" & GeneralFunctions.Oude.Substring(GeneralFunctions.Oude.Length - 7, 7)
             Else
-                '24.02.2021 UI-14
                 GeneralFunctions.Oude = "000000" & CStr(Math.Round(lgs_ReserveringPB.GetalAsDouble * 100, 0))
-                '20210511
                 If (chk_ReserveringOpbouw.Visible = True) And (chk_ReserveringOpbouw.Checked = False) Then
                     GeneralFunctions.Oude = "00999"
                 End If
@@ -270,7 +268,6 @@ Partial Public Class frm_WerkNemer
                 Emp(19) = "00-00-0000"
                 Emp(44) = ""
                 ArbeidsVerhouding2 = False
-                '20210511
                 For j = 111 To 119
                     Emp(j) = Emp(j).Substring(0, 17) & "0000000"
                 Next
@@ -629,12 +626,10 @@ Partial Public Class frm_WerkNemer
                         ' in sectorOverig. A WG(25) shorter than three characters throws and makes
                         ' the function return False.
                         If WG(25).Substring(0, 3) = "433" Then
-                            '20191204
                             '+ uitzondering op Bouw Bouw-blad voor afwijkend loon
                             currentSector = eSector.sectorSchoonmaak
                         End If
 
-                        '20210331 UI-14
                         '+Uitzondering op Bouw-blad voor afwijkend loon (verlof/Beperkte werkgeverheffing)
                         If WG(25).Substring(0, 3) = "822" Or
                            WG(25).Substring(0, 3) = "824" Or
