@@ -108,7 +108,7 @@ Partial Public Class frm_WerkNemer
                 txt_GeboorteNaam.Text = GetValueFromArray("GeboorNm", 10, BerLaatste)
                 txt_GeboorteNaamVoorVoegsel.Text = GetValueFromArray("VoorvGN", 10, BerLaatste)
                 txt_Straat.Text = GetValueFromArray("Str", 10, BerLaatste)
-                txt_HuisNummer.Text = (GetValueFromArray("Huisnr", 10, BerLaatste) & " " & GetValueFromArray("HuisnrToev", 10, BerLaatste)).ToString.Trim
+                txt_HuisNummer.Text = (GetValueFromArray("Huisnr", 10, BerLaatste) & " " & GetValueFromArray("HuisnrToev", 10, BerLaatste)).Trim
                 txt_Postcode.Text = GetValueFromArray("Pc", 10, BerLaatste)
                 txt_PlaatsNaam.Text = GetValueFromArray("Woonpl", 10, BerLaatste)
                 txt_Email.Text = GetValueFromArray("Email", 10, BerLaatste)

@@ -570,7 +570,7 @@ Partial Public Class frm_WerkNemer
     ''' that dialog closes or after an error is reported.
     ''' </summary>
     Private Sub cmd_MsvPrint_Click(sender As System.Object, e As System.EventArgs) Handles cmd_MsvPrint.Click
-        Dim stamGegevens As StamKaartGegevens = CType(Nothing, StamKaartGegevens)
+        Dim stamGegevens As StamKaartGegevens = Nothing
         Dim samengeVoegdeNaam As String
 
         Try
