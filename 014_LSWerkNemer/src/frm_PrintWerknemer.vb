@@ -2030,7 +2030,7 @@ Public Class frm_PrintWerknemer
     ''' an employer flag in WG.
     ''' </summary>
     Private Sub PrintVerzekeringGegevens(reportItems As ReportLayOutItems)
-        Dim linkerhelft As Int32
+        Dim blokBegin As Int32
         Dim rij As Int32
         Dim i As Int32
         Try
@@ -2062,8 +2062,8 @@ Public Class frm_PrintWerknemer
                 ' Fase holds the row number, so a failure shows which row was being filled.
                 GeneralFunctions.Fase = i
                 If Emp(95).Substring(i - 1, 1) = "1" Then
-                    linkerhelft = ((i - 1) * 30) + 50
-                    If WG(linkerhelft + 1) = "N" Then
+                    blokBegin = ((i - 1) * 30) + 50
+                    If WG(blokBegin + 1) = "N" Then
                         rptFunctions.FillTableCell(report, "Verzekeringen", "Neen", i, 1, False)
                     Else
                         rptFunctions.FillTableCell(report, "Verzekeringen", "Ja", i, 1, False)

@@ -258,8 +258,8 @@ Partial Public Class frm_WerkNemer
 	''' </summary>
 	Private Sub lst_InvloedVerzPlicht_SelectedIndexChanged(sender As Object, e As EventArgs)
 		Dim NwWgCode As Integer
-		Dim wnszvwv As String = ""
-		Dim wnszvw As String = ""
+		Dim schakelaarsWg As String = ""
+		Dim schakelaarsWn As String = ""
 		NwWgCode = 0
 		Try
 			ErBnaam = ""
@@ -304,19 +304,19 @@ Partial Public Class frm_WerkNemer
 								' record iWgr + 1. For example, iWgr = 12 reads WG(412), slot 22
 								' of record 13.
 								If WG(52 + iWgr * 30) = "WNSZVWV*" Then
-									wnszvwv += "1"
-									wnszvw += "1"
+									schakelaarsWg += "1"
+									schakelaarsWn += "1"
 								Else
-									wnszvwv += "0"
-									wnszvw += "0"
+									schakelaarsWg += "0"
+									schakelaarsWn += "0"
 								End If
 							Else
-								wnszvwv += Emp(94).Substring(iWgr, 1)
-								wnszvw += Emp(95).Substring(iWgr, 1)
+								schakelaarsWg += Emp(94).Substring(iWgr, 1)
+								schakelaarsWn += Emp(95).Substring(iWgr, 1)
 							End If
 						Next
-						Emp(94) = wnszvwv
-						Emp(95) = wnszvw
+						Emp(94) = schakelaarsWg
+						Emp(95) = schakelaarsWn
 						'Werk de WG-stam bij
 						'Het Nummer van de nieuwe WG-code ophalen
 						Fase = 271
@@ -346,19 +346,19 @@ Partial Public Class frm_WerkNemer
 					For iWgr As Integer = 0 To 29
 						If iWgr >= 10 And iWgr <= 19 Then
 							If WG(52 + iWgr * 30) = "WNSZVWV*" Or WG(52 + iWgr * 30) = "WNSZVW*" Then
-								wnszvwv += Emp(94).Substring(iWgr, 1)
-								wnszvw += Emp(95).Substring(iWgr, 1)
+								schakelaarsWg += Emp(94).Substring(iWgr, 1)
+								schakelaarsWn += Emp(95).Substring(iWgr, 1)
 							Else
-								wnszvwv += "0"
-								wnszvw += "0"
+								schakelaarsWg += "0"
+								schakelaarsWn += "0"
 							End If
 						Else
-							wnszvwv += Emp(94).Substring(iWgr, 1)
-							wnszvw += Emp(95).Substring(iWgr, 1)
+							schakelaarsWg += Emp(94).Substring(iWgr, 1)
+							schakelaarsWn += Emp(95).Substring(iWgr, 1)
 						End If
 					Next
-					Emp(94) = wnszvwv
-					Emp(95) = wnszvw
+					Emp(94) = schakelaarsWg
+					Emp(95) = schakelaarsWn
 					SetTabInstelling()
 
 					Fase = 657

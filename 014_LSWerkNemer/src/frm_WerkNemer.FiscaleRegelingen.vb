@@ -125,9 +125,9 @@ Partial Public Class frm_WerkNemer
     ''' nothing here.
     ''' </summary>
     Private Sub chk_ProstitutieRegeling_CheckedChanged(sender As Object, e As EventArgs) Handles chk_ProstitutieRegeling.CheckedChanged
-        Dim PensioenWgString As String = ""
-        Dim PensioenWnString As String = ""
-        Dim CaoVolgorde As Integer = 0
+        Dim schakelaarsWg As String = ""
+        Dim schakelaarsWn As String = ""
+        Dim zvwBlok As Integer = 0
         Dim n As Integer = 0
         Try
             ErBnaam = ""
@@ -150,20 +150,20 @@ Partial Public Class frm_WerkNemer
                 For n = 0 To 29
                     ' A WNSZVW* slot is switched off for both sides.
                     If WG(52 + n * 30) = "WNSZVW*" Then
-                        PensioenWgString += "0"
-                        PensioenWnString += "0"
+                        schakelaarsWg += "0"
+                        schakelaarsWn += "0"
                     ElseIf WG(52 + n * 30) = "WNSZVWV*" Then
-                        PensioenWgString += "1"
-                        PensioenWnString += "1"
+                        schakelaarsWg += "1"
+                        schakelaarsWn += "1"
                     Else
                         ' Any other slot keeps its current flag. Emp(94) and Emp(95) must
                         ' therefore be at least 30 characters long, or Substring throws.
-                        PensioenWgString += Emp(94).Substring(n, 1)
-                        PensioenWnString += Emp(95).Substring(n, 1)
+                        schakelaarsWg += Emp(94).Substring(n, 1)
+                        schakelaarsWn += Emp(95).Substring(n, 1)
                     End If
                 Next n
-                Emp(94) = PensioenWgString
-                Emp(95) = PensioenWnString
+                Emp(94) = schakelaarsWg
+                Emp(95) = schakelaarsWn
 
                 Fase = 72
 
@@ -243,16 +243,16 @@ Partial Public Class frm_WerkNemer
                 'look for item number
                 For n = 1 To 30
                     If WG(22 + n * 30) = "WNSZVWV*" Then
-                        CaoVolgorde = n
+                        zvwBlok = n
                         Exit For
                     End If
                 Next n
-                If CaoVolgorde <> 0 Then
+                If zvwBlok <> 0 Then
                     ' WG(21 + n*30) is the cell just before the matched code. Only an "N" there is
                     ' changed to "J", and only then are the employer record written and the tab
                     ' settings refreshed. Any other value is left as it is.
-                    If WG(21 + CaoVolgorde * 30) = "N" Then
-                        WG(21 + CaoVolgorde * 30) = "J"
+                    If WG(21 + zvwBlok * 30) = "N" Then
+                        WG(21 + zvwBlok * 30) = "J"
                         SchrijfWgStam()
                         SetTabInstelling()
                     End If
