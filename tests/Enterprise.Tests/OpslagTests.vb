@@ -118,4 +118,18 @@ Public Class OpslagTests
         Assert.False(geopend)
         Assert.Contains(Beantwoord, Function(b) b.Contains("percentage"))
     End Sub
+
+    <Fact>
+    Public Sub NaPrintGeenTweedeVerhoging()
+        Dim map = Opzet()
+        Keuze = 1 : EmpNr = "0001" : EmpNaam = "0001 Jansen"
+        MetAntwoord(Sub()
+                        Dim frm = Kies("3", True, True)
+                        Lid(Of Button)(frm, "CmdDoe").PerformClick()
+                        Lid(Of Button)(frm, "CmdPrint").PerformClick()
+                        Open("FrmPrOpslag").Close()
+                        Lid(Of Button)(frm, "CmdDoe").PerformClick()
+                    End Sub)
+        Assert.Equal("2062", File.ReadAllLines(map & "001/001EM0001.dat")(90).Trim(""""c, " "c))
+    End Sub
 End Class
