@@ -232,4 +232,46 @@ Public Class EindheffingTests
         Assert.Equal({"""3""", """31/03/2026"""}, {wg(26), wg(27)})
         Assert.Equal("31-03", datum)
     End Sub
+
+    <Fact>
+    Public Sub LumpsumVraagEenKeer()
+        Opzet()
+        MetAntwoord(Sub() Boek(Start(), 5, "250"), DialogResult.No)
+        Assert.Single(Beantwoord, Function(b) b.Contains("lupsum"))
+        Assert.DoesNotContain(Beantwoord, Function(b) b.Contains("Eindheffingenhalen"))
+    End Sub
+
+    <Fact>
+    Public Sub OnleesbaarEindheffingBestandGemeld()
+        Dim map = Opzet()
+        File.WriteAllLines(map & "001/001EINDH.DAT", {Regel(Enumerable.Repeat("1", 16).ToArray)})
+        MetAntwoord(Sub() Start())
+        Assert.Contains(Beantwoord, Function(b) b.Contains("Eindheffingenhalen"))
+    End Sub
+
+    <Fact>
+    Public Sub SpeurwerkLatePeriodeToontAdvies()
+        Opzet("21")
+        MetAntwoord(Sub()
+                        Dim frm = Start("FrmSubs")
+                        Lid(Of TextBox)(frm, "GPeriode").Text = "2"
+                        BoekSubsidie(frm, 10, "500")
+                    End Sub)
+        Assert.Contains(Beantwoord, Function(b) b.Contains("voorwaartse"))
+    End Sub
+
+    <Fact>
+    Public Sub DatumNaKalenderNogOvergenomen()
+        Opzet()
+        Dim datum As String = ""
+        MetAntwoord(Sub()
+                        Dim frm = Start()
+                        For Each h In {"DtpPerDatum_DropDown", "DtpPerDatum_CloseUp"}
+                            frm.GetType.GetMethod(h, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {frm, EventArgs.Empty})
+                        Next
+                        Lid(Of DateTimePicker)(frm, "DtpPerDatum").Value = New Date(2026, 5, 15)
+                        datum = Lid(Of MaskedTextBox)(frm, "MebPerDatum").Text
+                    End Sub)
+        Assert.Equal("15-05", datum)
+    End Sub
 End Class
