@@ -221,4 +221,27 @@ Public Class SlipKillTests
         GeneralFunctions.quitingApplication = False
         Assert.Contains("U bent niet gerechtigd tot deze actie", String.Join("|", Beantwoord))
     End Sub
+
+    <Fact>
+    Public Sub VraagUitgezetVerwijdertZonderVraag()
+        Opzet()
+        MetAntwoord(Sub()
+                        Dim frm = Keuze("0001")
+                        Veld(Of Button)(frm, "cmdVraag").PerformClick()
+                        Dim lijst = Veld(Of ListBox)(frm, "LstSL")
+                        lijst.SelectedIndex = 2
+                        GetType(FrmKeuze).GetMethod("LstSL_Click", Vlag).Invoke(frm, {lijst, EventArgs.Empty})
+                    End Sub, DialogResult.Yes)
+        Assert.Equal(2, Perioden("0001").Length)
+        Assert.DoesNotContain("Weet u zeker", String.Join("|", Beantwoord))
+    End Sub
+
+    <Fact>
+    Public Sub GeblokkeerdeEersteWerkgeverNietGemeld()
+        Opzet()
+        File.WriteAllLines(Pad & "dexwg.kop", {"""001 Bakker""", """002 Visser"""})
+        instellingen.multiUser = "199959" : gebruiker.administratieBlocked1 = "001" : instellingen.werkGeverLaatstGeopend = "002"
+        MetAntwoord(Sub() Call New FrmEmpKies().Show())
+        Assert.DoesNotContain("geen toegang", String.Join("|", Beantwoord))
+    End Sub
 End Class
