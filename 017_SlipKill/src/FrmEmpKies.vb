@@ -99,7 +99,7 @@ Public Class FrmEmpKies
 
     End Sub
 
-    Private Sub frm_KiesWerknemer_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FrmEmpKies_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             ErBnaam = ""
             Fase = 0
@@ -335,7 +335,7 @@ Public Class FrmEmpKies
 
             ' Setting Checked in code does not raise Click, so the radio handlers do not run here.
             ' WerkNemerSorteer then gets the resulting number flag.
-            If instellingen.werkNemerVolgorde = "0" Then
+            If instellingen.werkNemerVolgorde = sorteerOpNummer Then
                 rdb_WerknemerNummer.Checked = True
             Else
                 rdb_WerknemerNaam.Checked = True
