@@ -6,7 +6,6 @@ Imports LogiSal.GeneralFunctions
 ''' to report on.
 ''' </summary>
 Public Class FrmOpslag
-    Private Wloos As String
 
     ''' <summary>
     ''' KeyPreview is on, so this runs before the focused control sees the key. Enter is turned into

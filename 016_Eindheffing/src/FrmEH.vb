@@ -791,8 +791,6 @@ Public Class FrmEH
             WgNr = Strings.Left(List1.Text, 3)
 
             Fase = 70
-            Dim MemS As String
-            MemS = ""
             ' A lump sum gives one record with no employee and rate "0", and the amount is the
             ' entered base. Unlike the other branches, field 1 receives the period date instead of
             ' the period number.

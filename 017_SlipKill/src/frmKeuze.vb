@@ -13,11 +13,6 @@ Public Class FrmKeuze
     ''' at that point, so it cannot be turned back on.
     ''' </summary>
     Dim Vraag As Boolean            'Vraag tegemoet herstel
-    ''' <summary>
-    ''' Never set, so no longer read: KiesSlip shows the "no slips" message box only when the first
-    ''' booking read is the end marker.
-    ''' </summary>
-    Dim was88 As Boolean
 #Region "ff"
     ''' <summary>
     ''' Runs each time the form gets focus, including after message boxes close. It clears the error
