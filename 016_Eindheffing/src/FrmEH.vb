@@ -35,7 +35,7 @@ Public Class FrmEH
             ' the field position, both starting at 1. Row 0 and column 0 are never written, so Val
             ' turns them into 0.
             Dim Fix(70, 7) As String, Teller As Integer
-            Dim xDummy As String
+            Dim Lijn As String
             Dim tmp() As String
             ' ErBnaam always holds the file or position being worked on, so ErPres can report
             ' where a failure happened.
@@ -47,8 +47,8 @@ Public Class FrmEH
 
                     ' Double quotes are removed before splitting, so a line such as "12";"5" gives
                     ' the fields 12 and 5.
-                    xDummy = rdr.ReadLine.Replace(Chr(34), "")
-                    tmp = xDummy.Split(";"c)
+                    Lijn = rdr.ReadLine.Replace(Chr(34), "")
+                    tmp = Lijn.Split(";"c)
                     Teller = Teller + 1
                     Aantal = 0
                     For X = 0 To tmp.Length - 1
@@ -95,8 +95,8 @@ Public Class FrmEH
                 Using rdr As New System.IO.StreamReader(ErBnaam)
                     While Not rdr.EndOfStream
 
-                        xDummy = rdr.ReadLine.Replace(Chr(34), "")
-                        tmp = xDummy.Split(";"c)
+                        Lijn = rdr.ReadLine.Replace(Chr(34), "")
+                        tmp = Lijn.Split(";"c)
                         Teller = Teller + 1
                         Aantal = 0
                         For x = 0 To tmp.Length - 1
@@ -132,8 +132,8 @@ Public Class FrmEH
                 Using rdr As New System.IO.StreamReader(ErBnaam)
                     While Not rdr.EndOfStream
 
-                        xDummy = rdr.ReadLine.Replace(Chr(34), "")
-                        tmp = xDummy.Split(";"c)
+                        Lijn = rdr.ReadLine.Replace(Chr(34), "")
+                        tmp = Lijn.Split(";"c)
                         Teller = Teller + 1
                         Aantal = 0
                         For x = 0 To tmp.Length - 1
