@@ -398,13 +398,13 @@ Public Class FrmKeuze
     ''' <summary>
     ''' Rebuilds all bookings except the selected one. Each booking is read in turn; the selected
     ''' one goes to VerwijderBoekingInLess, and rows 1..SlLaatste of the others are appended to
-    ''' Tijd. Tijd is then copied to lsf and written with SchrijfSlipFile.
+    ''' BewaardeRijen. BewaardeRijen is then copied to lsf and written with SchrijfSlipFile.
     ''' </summary>
     Sub VerwijderEenBoeking()   'verwijder boeke 
         Try
             Dim r As String
             Dim BoekNrr As Integer, m As Integer
-            Dim Tijd(,) As String
+            Dim BewaardeRijen(,) As String
             Dim tel, prgtel, volgtel As Integer
 
 
@@ -418,7 +418,7 @@ Public Class FrmKeuze
             volgtel = 0
             ' Room for 10000 rows of 15 cells. A larger total raises an index error, the Catch
             ' takes over, and SchrijfSlipFile is not reached.
-            ReDim Tijd(10000, 15)
+            ReDim BewaardeRijen(10000, 15)
 
             r = SK(LstSL.SelectedIndex + 1) ' creatietijd slip onthouden
             BoekNrr = LstSL.SelectedIndex + 1
@@ -434,7 +434,7 @@ Public Class FrmKeuze
                     Exit Do
                 End If
                 Fase = 5671
-                ' Example: 3 bookings of 4 rows each, second line clicked (BoekNrr 2). Tijd gets
+                ' Example: 3 bookings of 4 rows each, second line clicked (BoekNrr 2). BewaardeRijen gets
                 ' rows 1-4 from booking 1 and rows 5-8 from booking 3, so volgtel ends at 8.
                 If tel = BoekNrr Then
                     LeesBoeking(tel)
@@ -445,7 +445,7 @@ Public Class FrmKeuze
 
                         volgtel = volgtel + 1
                         For m = 1 To 15
-                            Tijd(volgtel, m) = SL(prgtel, m)
+                            BewaardeRijen(volgtel, m) = SL(prgtel, m)
                         Next
                     Next
                 End If
@@ -456,7 +456,7 @@ Public Class FrmKeuze
 
             For prgtel = 1 To volgtel
                 For m = 1 To 15
-                    lsf(prgtel, m) = Tijd(prgtel, m)
+                    lsf(prgtel, m) = BewaardeRijen(prgtel, m)
                 Next
             Next
             ' lsfLaatste tells SchrijfSlipFile how many rows of lsf to write; it equals the number
