@@ -581,4 +581,70 @@ Public Class LoonaangifteTests
         Assert.Equal(0, Ainglbph(2))
         Assert.Equal(0, TeKorrigerenTV(1))
     End Sub
+
+    ''' <summary>Een aangifte voor januari 2026 van 001 in de historie (bij het kiezen telt alleen de naam).</summary>
+    Private Shared Sub JanuariIngediend(map As String)
+        File.WriteAllText(map & "001/LOGI123456782L01LA26010001261218.XLH", "")
+    End Sub
+
+    <Fact>
+    Public Sub ReedsIngediendTijdvakAfwijzenLaatDeKeuzeOpen()
+        JanuariIngediend(Opzet())
+        Dim keuzeOpen As Boolean
+        MetAntwoord(Sub()
+                        Kies("cmdAangifte")
+                        Tijdvak(1, "cmdOK")
+                        Application.DoEvents()
+                        keuzeOpen = Venster("Frm1Tijdvak") IsNot Nothing AndAlso Venster("Frm2Log1") Is Nothing
+                    End Sub, DialogResult.No)
+        Assert.Contains("reeds een aangifte ingediend", String.Join("|", Beantwoord))
+        Assert.True(keuzeOpen)
+    End Sub
+
+    <Fact>
+    Public Sub ReedsIngediendTijdvakTochIndienenGaatDoor()
+        JanuariIngediend(Opzet())
+        Dim startZichtbaar As Boolean = True, f3 As Form = Nothing
+        MetAntwoord(Sub()
+                        Kies("cmdAangifte")
+                        Tijdvak(1, "cmdOK")
+                        Dim f2 = Wacht("Frm2Log1")
+                        Klaar(f2, "Act1Gedaan")
+                        CType(Knop(f2, "cmdOK"), Button).PerformClick()
+                        f3 = Wacht("Frm3Log2")
+                        startZichtbaar = Application.OpenForms.OfType(Of Frm0WgKies).Any(Function(f) f.Visible)
+                    End Sub, DialogResult.Yes)
+        Assert.NotNull(f3)
+        Assert.False(startZichtbaar)
+    End Sub
+
+    <Fact>
+    Public Sub EindheffingVanEenAndereCategorieStoptHetProgrammaNiet()
+        Dim map = Opzet()
+        File.WriteAllLines(map & "001/001EINDH.DAT", {"2C Vrij", "2G Tijdelijke knelpunten"}.Select(
+                           Function(c) String.Join(",", {"1", "31/01/2026", "", "Reis", "100", c, "", "", "", "", "", "0", "100", "", ""}.Select(Function(v) """" & v & """"))))
+        MetAntwoord(Sub()
+                        Kies("cmdAangifte")
+                        Tijdvak(1, "cmdOK")
+                        Klaar(Wacht("Frm2Log1"), "Act1Gedaan")
+                    End Sub)
+        Assert.Contains("EINDHEFFING 2C Vrij KAN NIET", String.Join("|", Beantwoord))
+        Assert.Equal(100, EHPublUitk(1, 0))
+    End Sub
+
+    <Fact>
+    Public Sub Sector52MetRisicogroepBuiten7Tot11IsFataal()
+        Opzet()
+        WgNr = "001" : LeesWgStam() : WG(378) = "SRCODE=05202" : SchrijfWgStam()
+        Dim logboek As String = ""
+        MetAntwoord(Sub()
+                        Kies("cmdAangifte")
+                        Tijdvak(1, "cmdOK")
+                        Dim f2 = Wacht("Frm2Log1")
+                        Klaar(f2, "Act1Gedaan")
+                        logboek = Log(f2)
+                    End Sub)
+        Assert.Contains("FATAAL: RISICOGROEP > 2 BIJ SECTOR 52", logboek)
+        Assert.True(FataalFout)
+    End Sub
 End Class
