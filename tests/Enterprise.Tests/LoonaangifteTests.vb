@@ -647,4 +647,15 @@ Public Class LoonaangifteTests
         Assert.Contains("FATAAL: RISICOGROEP > 2 BIJ SECTOR 52", logboek)
         Assert.True(FataalFout)
     End Sub
+
+    <Fact>
+    Public Sub AwfGrondslagZonderPremieIsFataalInDeSerie()
+        Dim map = Opzet()
+        For Each f In Directory.GetFiles(map & "001", "001SL*.dat")
+            File.WriteAllLines(f, File.ReadAllLines(f).Where(Function(r) Not r.Contains("WNSWE*")))
+        Next
+        MetAntwoord(Sub() Serie(1, 2))
+        Assert.Contains("L3-xmlkop FATAAL: Awf grondslag > 0 maar premie =0 (L0032)", PrFouten)
+        Assert.Empty(Directory.GetFiles(map & "exp"))
+    End Sub
 End Class
