@@ -18,7 +18,7 @@ Partial Public Class Frm2Log1
         ' Set by the marker scans below. It starts True, turns False when a matching block has "N"
         ' in its flag column, and ends True again as soon as a matching block without "N" is
         ' found.
-        Dim ItIsCool As Boolean
+        Dim BlokActief As Boolean
         Dim AowJr As Boolean
         Dim AowMo As Boolean
         Dim SchrTeNorm As Boolean
@@ -380,20 +380,20 @@ Partial Public Class Frm2Log1
                 ' block with "N" in its flag column keeps the scan going, while any other ends it.
                 ' If no block matches, L1 stays 0 and the flag stays "N".
                 L1 = 0
-                ItIsCool = True
+                BlokActief = True
                 For L2 = 50 To 920 Step 30
                     If WG(L2 + 2) = "WNSWAOBASIS*" Then
                         L1 = ConvertToInt32((L2 - 20) / 30)
                         If WG(L2 + 1) = "N" Then
-                            ItIsCool = False
+                            BlokActief = False
                         Else
-                            ItIsCool = True
+                            BlokActief = True
                             Exit For
                         End If
                     End If
                 Next L2
                 Oude = "N"
-                If ItIsCool = True Then
+                If BlokActief = True Then
                     If L1 > 0 Then
                         If Mid(Emp(94), L1, 1) = "1" Then Oude = "J"
                     End If
@@ -415,21 +415,21 @@ Partial Public Class Frm2Log1
                 Fase = 70
                 ' Same scan and rules as above, but for the "WNSWE*" block. The result becomes the
                 ' next flag character.
-                ItIsCool = True
+                BlokActief = True
                 L1 = 0
                 For L2 = 50 To 920 Step 30
                     If WG(L2 + 2) = "WNSWE*" Then
                         L1 = ConvertToInt32((L2 - 20) / 30)
                         If WG(L2 + 1) = "N" Then
-                            ItIsCool = False
+                            BlokActief = False
                         Else
-                            ItIsCool = True
+                            BlokActief = True
                             Exit For
                         End If
                     End If
                 Next L2
                 Oude = "N"
-                If ItIsCool = True Then
+                If BlokActief = True Then
                     If L1 > 0 Then
                         If Mid(Emp(94), L1, 1) = "1" Then Oude = "J"
                     End If

@@ -63,11 +63,11 @@ Partial Public Class Frm5Log3
     Sub WgfRubriek() 'is samengevoegd met de vorige wet gelijk
         Try
             Dim Jj, J, M, Jw As Integer, Teller As Integer
-            ' Geweest marks risk groups 1 to 9 already written in this call; Nylon turns True
-            ' after the first block is written.
-            Dim ExitLoop, Geweest(10), Nylon As Boolean
+            ' Geweest marks risk groups 1 to 9 already written in this call; BlokGeschreven turns
+            ' True after the first block is written.
+            Dim ExitLoop, Geweest(10), BlokGeschreven As Boolean
             Fase = 100
-            Nylon = False
+            BlokGeschreven = False
             ' Each slot is written if any of the branches below, or the employee scan, sets
             ' ExitLoop.
             For Teller = 1 To WgfSrTeller 'ter bepaling of er riscogroep in de loonstaat zijn
@@ -89,7 +89,7 @@ Partial Public Class Frm5Log3
                 ' Only until the first block is written: any employee in EmpDex whose DivCod
                 ' characters 5 to 7 are not "NNN", or whose premiums in positions 0 to 4 sum to
                 ' non-zero, forces the slot out.
-                If Not ExitLoop And Not Nylon Then
+                If Not ExitLoop And Not BlokGeschreven Then
                     For M = 1 To EmpLaatste 'voor niks bestaande risicogroep voordat deze een tranche heeft
                         Jw = ConvertToInt32(EmpDex(M))
                         Getal = PrWgf(1, Jw, GTV, 0) + PrWgf(1, Jw, GTV, 1) + PrWgf(1, Jw, GTV, 2) + PrWgf(1, Jw, GTV, 3) + PrWgf(1, Jw, GTV, 4)
@@ -97,7 +97,7 @@ Partial Public Class Frm5Log3
                     Next M
                 End If
                 If ExitLoop Then
-                    Nylon = True
+                    BlokGeschreven = True
                     X = vbTab + vbTab + vbTab + vbTab + vbTab
                     X = X + "<Wgf>"
                     myStreamWriter.WriteLine(X)

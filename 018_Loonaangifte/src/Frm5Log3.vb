@@ -113,26 +113,26 @@ Partial Public Class Frm5Log3
 
 
                 Fase = 206
-                Dim Dztr As Boolean = False
+                Dim InTijdvak As Boolean = False
                 ' Second rule: report when the date in Emp(14), or a valid date in Emp(19), falls
                 ' inside DatAanvTv to DatEindTv, both ends included. With a period of 1-3 to 31-3,
                 ' an Emp(14) of 15-3 qualifies.
                 If StuurVanafRegel = False Then
                     Fase = 207
                     If DateDiff("d", CDatum(DatAanvTv, "00/00/0000"), CDatum(Emp(14), "00/00/0000")) >= 0 And DateDiff("d", CDatum(DatEindTv, "00/00/0000"), CDatum(Emp(14), "00/00/0000")) <= 0 Then
-                        Dztr = True
+                        InTijdvak = True
                     End If
 
                     Fase = 208
                     If IsDatum(Emp(19)) = True Then
                         If DateDiff("d", CDatum(DatAanvTv, "00/00/0000"), CDatum(Emp(19), "00/00/0000")) >= 0 And DateDiff("d", CDatum(DatEindTv, "00/00/0000"), CDatum(Emp(19), "00/00/0000")) <= 0 Then
-                            Dztr = True
+                            InTijdvak = True
                         End If
                     End If
                     Fase = 209
-                    If Dztr = True Then
+                    If InTijdvak = True Then
                         StuurVanafRegel = True
-                        Dztr = False
+                        InTijdvak = False
                     End If
                 End If
                 Fase = 220
@@ -141,23 +141,23 @@ Partial Public Class Frm5Log3
                 ' 1-1 and no Emp(19) is reported; Emp(19) = 28-2 is not.
                 If StuurVanafRegel = False Then
                     Fase = 220
-                    Dztr = True
+                    InTijdvak = True
                     Getal = DateDiff("n", CDatum(DatEindTv, "00/00/0000"), CDatum(Emp(14), "00/00/0000"))
                     If Getal > 0 Then
-                        Dztr = False
+                        InTijdvak = False
                     End If
 
                     Fase = 230
-                    If Dztr = True Then
+                    If InTijdvak = True Then
                         If IsDatum(Emp(19)) = True Then
                             Getal = DateDiff("n", CDatum(DatAanvTv, "00/00/0000"), CDatum(Emp(19), "00/00/0000"))
                             If Getal < 0 Then
-                                Dztr = False
+                                InTijdvak = False
                             End If
                         End If
                     End If
                     Fase = 240
-                    If Dztr = True Then
+                    If InTijdvak = True Then
                         StuurVanafRegel = True
                     End If
                 End If
