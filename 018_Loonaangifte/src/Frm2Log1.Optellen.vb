@@ -849,12 +849,12 @@ Partial Public Class Frm2Log1
 
             Fase = 60
             ' DivCod is rebuilt from scratch from character 1 of SL(2,1), then its characters 3-5.
-            ' For a "DAG" slip, with case ignored and Byzertje False, character 5 is replaced by
+            ' For a "DAG" slip, with case ignored and VasteLbTab False, character 5 is replaced by
             ' "5". Example: "X 123" gives "X123", or "X125" for such a slip.
             DivCod(1, EN, TN) = Strings.Left(SL(2, 1), 1)
             Oude = Mid(SL(2, 1), 3, 3)
 
-            If UCase(SL(2, 3)) = "DAG" And Byzertje = False Then
+            If UCase(SL(2, 3)) = "DAG" And VasteLbTab = False Then
                 Oude = Mid(SL(2, 1), 3, 2) & "5"
             End If
 

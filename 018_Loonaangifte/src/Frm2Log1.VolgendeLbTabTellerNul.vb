@@ -75,7 +75,7 @@ Partial Public Class Frm2Log1
     End Sub
 
     ''' <summary>
-    ''' Leaves the table code in Oude and sets Byzertje to tell callers whether it is one of the
+    ''' Leaves the table code in Oude and sets VasteLbTab to tell callers whether it is one of the
     ''' fixed codes (True) or a composed code (False). The checks run in order and the first match
     ''' wins, so Emp(72) = 1 gives "220" whatever Emp(71) holds.
     ''' </summary>
@@ -84,7 +84,7 @@ Partial Public Class Frm2Log1
             ' Oude keeps "999" only if an exception occurs before the final assignment.
             Oude = "999"
             Fase = 41
-            Byzertje = True
+            VasteLbTab = True
             If Val(Emp(72)) = 1 Then
                 Oude2 = "220"
             ElseIf Val(Emp(78)) = 1 Then
@@ -116,7 +116,7 @@ Partial Public Class Frm2Log1
                 ' Emp(68), and the third from Emp(90), or from Emp(77) when Emp(90) is none of
                 ' 1–4. For example, Emp(71) "2", Emp(68) "0" and Emp(90) "3" give "5" & "1" & "1"
                 ' = "511".
-                Byzertje = False
+                VasteLbTab = False
                 If Emp(71) = "1" Or Emp(71) = "7" Then
                     Oude2 = "3"
                 ElseIf Emp(71) = "2" Or Emp(71) = "8" Then

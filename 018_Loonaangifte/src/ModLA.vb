@@ -37,7 +37,7 @@ Public Module ModLA
     Public InpBoxDefault As String = ""
     Public InpBoxAntw As String = ""
     Public SjowLevNiet, LaXmlGemaakt, Tweedekeer, VerschilTell, NULversie As Boolean
-    Public ErIsEenVerz, DezeEmpIsUitDienst, EmpIsVerz, JeZitInCorr, HistTelCorr, Byzertje As Boolean
+    Public ErIsEenVerz, DezeEmpIsUitDienst, EmpIsVerz, JeZitInCorr, HistTelCorr, VasteLbTab As Boolean
 
     'tellers per werknemer en tijdvak
     Public LnLbPh(1, 9999, 12), LnSV(1, 9999, 12), LnTabBB(1, 9999, 12), VakBsl(1, 9999, 12) As Double
