@@ -186,7 +186,7 @@ Public Class Frm3Log2
             Dim R(100) As String
             Dim SvRub As Integer
             Dim H2 As Integer
-            Dim EindHTot As Integer
+            Dim BerRegel As Integer
             Dim gevonden As Boolean
             ' PSR marks, per period index, whether a file for that period has already been kept
             ' while the list is walked from its last file back to its first.
@@ -216,7 +216,7 @@ Public Class Frm3Log2
             End If
 
             Fase = 2
-            Dim POppik As Integer
+            Dim BestandNr As Integer
             'Als dit een los bestand betreft dan horen we het aantal werknemers niet te weten van de klant
             If LaSerie = False Then
                 ' The log line is only written when not in LaSerie mode; the same LaSerie test
@@ -254,23 +254,23 @@ Public Class Frm3Log2
                     ' found, or 0 when there is none.
                     LeesXML(Bnaam, False)
                     TA2 = 1
-                    EindHTot = 0
+                    BerRegel = 0
                     Fase = 1014
                     ' Walks every TijdvakCorrectie element of this return; TA2 moves one line past
                     ' each hit so the next search starts after it, and the loop ends when no
                     ' further element is found.
                     Do
-                        EindHTot = ZoekInX("<TijdvakCorrectie>", TA2, BerLaatste)
-                        If EindHTot > 0 Then
+                        BerRegel = ZoekInX("<TijdvakCorrectie>", TA2, BerLaatste)
+                        If BerRegel > 0 Then
                             Fase = 40
                             ' Both dates must lie within five lines after the element. If either
                             ' is missing, Exit For leaves the loop over files, so the remaining
                             ' files of this first pass are not read.
-                            Z1 = ZoekInX("<DatAanvTv>", EindHTot, EindHTot + 5)
+                            Z1 = ZoekInX("<DatAanvTv>", BerRegel, BerRegel + 5)
                             If Z1 = 0 Then
                                 Exit For
                             Else
-                                Z2 = ZoekInX("<DatEindTv>", EindHTot, EindHTot + 5)
+                                Z2 = ZoekInX("<DatEindTv>", BerRegel, BerRegel + 5)
                                 If Z2 = 0 Then
                                     Exit For
                                 End If
@@ -306,9 +306,9 @@ Public Class Frm3Log2
                             End If
                         End If
 
-                        TA2 = EindHTot + 1
+                        TA2 = BerRegel + 1
                         Fase = 1027
-                    Loop While EindHTot > 0
+                    Loop While BerRegel > 0
 
                     '******************************************************************************************************************************
                     Fase = 2001
@@ -317,19 +317,19 @@ Public Class Frm3Log2
                     ' The personnel-number check below runs only for returns whose GebrSwPakket
                     ' value begins with the eight characters compared here; for any other return
                     ' it is skipped.
-                    EindHTot = ZoekInX("<GebrSwPakket>", TA2, BerLaatste)
-                    If EindHTot > 0 Then
-                        Dim SwPakket As String = Mid(Ber(EindHTot), P1, P2 - P1)
+                    BerRegel = ZoekInX("<GebrSwPakket>", TA2, BerLaatste)
+                    If BerRegel > 0 Then
+                        Dim SwPakket As String = Mid(Ber(BerRegel), P1, P2 - P1)
                         If Strings.Left(SwPakket, 8) = "SWO00222" Then gevonden = True
                     End If
                     If gevonden = True Then
                         TA2 = 1
 
                         Do
-                            EindHTot = ZoekInX("<PersNr>", TA2, BerLaatste)
-                            If EindHTot > 0 Then
+                            BerRegel = ZoekInX("<PersNr>", TA2, BerLaatste)
+                            If BerRegel > 0 Then
                                 Fase = 2011
-                                Dim PersNrTekst As String = Mid(Ber(EindHTot), P1, P2 - P1)
+                                Dim PersNrTekst As String = Mid(Ber(BerRegel), P1, P2 - P1)
                                 Dim PersNrKort As String = PersNrTekst
                                 ' Only the last four characters of the personnel number are
                                 ' compared with EmpDex. Example: a nine-character number ending in
@@ -355,14 +355,14 @@ Public Class Frm3Log2
                                     IntrekN(PerX, IntrekTeller(PerX)) = ""
                                     IntrekS(PerX, IntrekTeller(PerX)) = ""
                                     IntrekP(PerX, IntrekTeller(PerX)) = PersNrTekst
-                                    ZoekPos = ZoekInX("NumIV", EindHTot - 5, EindHTot + 5)
+                                    ZoekPos = ZoekInX("NumIV", BerRegel - 5, BerRegel + 5)
                                     If ZoekPos > 0 Then IntrekN(PerX, IntrekTeller(PerX)) = Mid(Ber(ZoekPos), P1, P2 - P1)
-                                    ZoekPos = ZoekInX("SofiNr", EindHTot - 5, EindHTot + 5)
+                                    ZoekPos = ZoekInX("SofiNr", BerRegel - 5, BerRegel + 5)
                                     If ZoekPos > 0 Then IntrekS(PerX, IntrekTeller(PerX)) = Mid(Ber(ZoekPos), P1, P2 - P1)
                                 End If
                             End If
-                            TA2 = EindHTot + 1
-                        Loop While EindHTot > 0
+                            TA2 = BerRegel + 1
+                        Loop While BerRegel > 0
                     End If
                 End If
             Next
@@ -425,8 +425,8 @@ Public Class Frm3Log2
                 If SvRub <> -1 Then PSR(SvRub) = True
                 If XLHlaatste > 1 Then
                     Fase = 29
-                    For POppik = XLHlaatste - 1 To 1 Step -1
-                        Xnr = POppik
+                    For BestandNr = XLHlaatste - 1 To 1 Step -1
+                        Xnr = BestandNr
                         If Val(Mid(R(Xnr), 21, 2)) < 13 Then
                             SvRub = ConvertToInt32(Mid(R(Xnr), 21, 2))
                         Else
