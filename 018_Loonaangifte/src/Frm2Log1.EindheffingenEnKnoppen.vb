@@ -123,7 +123,7 @@ Partial Public Class Frm2Log1
         End Try
     End Sub
     Public Sub Afdrachtverminderingen6()
-        Dim TimeN, Temis, ATV, VATV, SBX As Integer
+        Dim TimeN, ATV, VATV, SBX As Integer
         Dim SBElem, SBrecord As Integer
         Dim SBbuffer() As String
         Dim SBc As Integer
@@ -172,7 +172,6 @@ Partial Public Class Frm2Log1
                     Catch ex As Exception
                         ' Any error other than a malformed line is reported, and the records read
                         ' before it are kept, as SBlaatste is still set below.
-                        SBX = Err.Number
                         ErPres()
                     End Try
                 End With
@@ -183,13 +182,12 @@ Partial Public Class Frm2Log1
             '*****************************
             For SBX = 1 To SBlaatste
                 For TimeN = 0 To 12
-                    Temis = TimeN
                     ' Uses the same inclusive period lookup as the levy records, on the date in
                     ' column 2.
-                    VATV = ConvertToInt32(DateDiff("d", CDatum(LaTV(Temis, 0), "00/00/0000"), CDatum(SB(SBX, 2), "00/00/0000")))
-                    Getal = DateDiff("d", CDatum(SB(SBX, 2), "00/00/0000"), CDatum(LaTV(Temis, 1), "00/00/0000"))
+                    VATV = ConvertToInt32(DateDiff("d", CDatum(LaTV(TimeN, 0), "00/00/0000"), CDatum(SB(SBX, 2), "00/00/0000")))
+                    Getal = DateDiff("d", CDatum(SB(SBX, 2), "00/00/0000"), CDatum(LaTV(TimeN, 1), "00/00/0000"))
                     If (VATV >= 0 And Getal >= 0) Then
-                        TN = Temis : Exit For
+                        TN = TimeN : Exit For
                     End If
                 Next
                 ' The code in column 3 is upper-cased first, so "3h" also matches. The amount
