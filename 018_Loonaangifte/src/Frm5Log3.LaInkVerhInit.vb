@@ -419,7 +419,7 @@ Partial Public Class Frm5Log3
                     ' 940. For any other LbTab an invalid Emp(10) is still rearranged and
                     ' written.
                     Vr = True
-                    If Not IsDatum(CStr(Emp(10))) Then
+                    If Not IsDatum(Emp(10)) Then
                         If LbTab = "940" Then Vr = False
                     End If
                     If Vr Then
