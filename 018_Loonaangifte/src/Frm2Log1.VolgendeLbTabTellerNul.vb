@@ -6,7 +6,7 @@ Partial Public Class Frm2Log1
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
         Try
             Dim Xreeks As Integer
-            Dim Xaantal As Integer
+            Dim XlhNr As Integer
             ' Only the first character of WG(21) is read, and Val turns an empty or non-digit
             ' character into 0. When it is 0, the period code is AangifteTijdvak + 1, padded to
             ' two digits (AangifteTijdvak 4 gives "05"). Otherwise 40 is added and there is no
@@ -28,13 +28,13 @@ Partial Public Class Frm2Log1
             If JaarCorr = False Then
                 ' Records are scanned from index 1 up to XLHlaatste, so index 0 is never examined.
                 ' If XLHlaatste is below 1, the loop does not run at all.
-                For Xaantal = 1 To XLHlaatste
-                    Xreeks = ConvertToInt32(Mid(XLHs(Xaantal), 22, 2))
+                For XlhNr = 1 To XLHlaatste
+                    Xreeks = ConvertToInt32(Mid(XLHs(XlhNr), 22, 2))
                     ' Characters 21–22 of each record are compared with Oude numerically, so "05"
                     ' and "5" count as equal. Oude is reused for the message text on a match, and
                     ' the loop or the Sub is left after the answer, so no later records are
                     ' compared.
-                    If Val(Mid(XLHs(Xaantal), 21, 2)) = Val(Oude) Then
+                    If Val(Mid(XLHs(XlhNr), 21, 2)) = Val(Oude) Then
                         Oude = "Voor dit tijdvak is reeds een aangifte ingediend."
                         Oude += Chr(13)
                         Oude += "U kunt de aangifte WEL (nog een keer) indienen als dat binnen de indientermijn van 1 maand"
