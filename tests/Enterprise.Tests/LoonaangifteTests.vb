@@ -658,4 +658,60 @@ Public Class LoonaangifteTests
         Assert.Contains("L3-xmlkop FATAAL: Awf grondslag > 0 maar premie =0 (L0032)", PrFouten)
         Assert.Empty(Directory.GetFiles(map & "exp"))
     End Sub
+
+    <Fact>
+    Public Sub EindeVanDeJaarloonopgaafSluitAlleenHetPrintscherm()
+        Opzet()
+        MetAntwoord(Sub()
+                        Kies("cmdJop")
+                        Tijdvak(1, "cmdOK")
+                        CType(Knop(Wacht("Frm4Afzender"), "cmdOK"), Button).PerformClick()
+                        Roep(Wacht("Frm6PrLA"), "CmdEinde_Click")
+                    End Sub)
+        Assert.DoesNotContain("geen loonaangifte gemaakt", String.Join("|", Beantwoord))
+        Assert.False(quitingApplication)
+    End Sub
+
+    <Fact>
+    Public Sub PensioenaangifteZonderMailEnWebknop()
+        Opzet("72")
+        Dim zichtbaar As New List(Of Boolean)
+        MetAntwoord(Sub()
+                        Dim pr = NaarPrint()
+                        zichtbaar.Add(Knop(pr, "cmdEmail").Visible Or Knop(pr, "cmdWebLA").Visible)
+                        CType(Knop(pr, "cmdXmlBapi"), Button).PerformClick()
+                        zichtbaar.Add(Knop(pr, "cmdEmail").Visible Or Knop(pr, "cmdWebLA").Visible)
+                    End Sub)
+        Assert.Equal({False, False}, zichtbaar)
+    End Sub
+
+    <Fact>
+    Public Sub HistorieToontHalfjaaraangiften()
+        Dim map = Opzet()
+        File.WriteAllText(map & "001/LOGI123456782L01LA26910001261218.XLH", "")
+        File.WriteAllText(map & "001/LOGI123456782L01LA26920002261218.XLH", "")
+        Dim lijst As String = ""
+        MetAntwoord(Sub()
+                        Kies("cmdHist")
+                        lijst = String.Join("|", CType(Knop(Wacht("FrmHist"), "lstHist"), ListBox).Items.Cast(Of Object))
+                    End Sub)
+        Assert.Contains("0101 tm 3006 LOGI123456782L01LA2691", lijst)
+        Assert.Contains("0107 tm 3112 LOGI123456782L01LA2692", lijst)
+    End Sub
+
+    <Fact>
+    Public Sub WebspecificatieToontDeDatumsVanDeSector()
+        Opzet()
+        Dim t As String = ""
+        MetAntwoord(Sub()
+                        NaarPrint()
+                        Dim xml = File.ReadAllText(AangifteZien)
+                        Dim s = xml.IndexOf("<SectorRisicogroep>")
+                        File.WriteAllText(AangifteZien, xml.Substring(0, s) & xml.Substring(s).Replace("<DatAanv>2026-01-01<", "<DatAanv>2026-01-15<"))
+                        Dim web As New FrmPrWebLA
+                        web.Show()
+                        t = Tekst(web)
+                    End Sub)
+        Assert.Matches("Begindatum\s+2026-01-15", t)
+    End Sub
 End Class
