@@ -714,4 +714,20 @@ Public Class LoonaangifteTests
                     End Sub)
         Assert.Matches("Begindatum\s+2026-01-15", t)
     End Sub
+    <Fact>
+    Public Sub NegatievePremieSectorfondsInDePrint()
+        Opzet()
+        Dim t As String = ""
+        MetAntwoord(Sub()
+                        NaarPrint()
+                        Dim xml = File.ReadAllText(AangifteZien)
+                        Dim b = xml.IndexOf("<CollectieveAangifte>"), e = xml.IndexOf("</CollectieveAangifte>")
+                        File.WriteAllText(AangifteZien, xml.Substring(0, b) & Regex.Replace(xml.Substring(b, e - b), "<(PrLnWgf|PrWgf)>", "<$1>-") & xml.Substring(e))
+                        Dim pr As New Frm6PrLA
+                        pr.Show()
+                        t = Tekst(pr)
+                    End Sub)
+        Assert.Matches("PrLnSectP\s+5500\s+5500\s+-5500", t)
+        Assert.Matches("Totaal\s+770\s+330\s+55\s+148\s+-82\s", t)
+    End Sub
 End Class
