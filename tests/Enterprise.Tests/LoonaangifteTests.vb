@@ -730,4 +730,18 @@ Public Class LoonaangifteTests
         Assert.Matches("PrLnSectP\s+5500\s+5500\s+-5500", t)
         Assert.Matches("Totaal\s+770\s+330\s+55\s+148\s+-82\s", t)
     End Sub
+    <Fact>
+    Public Sub SerieNaEenFoutWeerTeGebruiken()
+        Dim map = Opzet()
+        Dim knoppen As New List(Of Boolean)
+        MetAntwoord(Sub()
+                        Kies("cmdSerie")
+                        Dim se = Venster("FrmLaSerie")
+                        Knop(se, "lblOpslag").Text = map & "bestaatniet"
+                        Serie(1, 1)
+                        knoppen.AddRange({"cmdOK", "cmdScrippie", "cmdTerug", "cmdEinde"}.Select(Function(k) Knop(se, k).Enabled))
+                    End Sub)
+        Assert.Contains("CmdOk_click", String.Join("|", Beantwoord))
+        Assert.DoesNotContain(False, knoppen)
+    End Sub
 End Class
