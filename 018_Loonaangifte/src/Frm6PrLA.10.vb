@@ -27,8 +27,7 @@ Partial Public Class Frm6PrLA
                 Exit Sub
             End If
             Dim PadNaam, MijnFile As String
-            Dim i, j, t As Integer
-            t = 0
+            Dim i, j As Integer
             ' Fase gets a new number before each stage, so the shared state shows how far the
             ' handler got when the outer catch reports an error.
             GeneralFunctions.Fase = 103
@@ -250,9 +249,8 @@ Partial Public Class Frm6PrLA
     End Sub
     '========================================================================================================================================
     Private Sub cmdLis_Click(sender As Object, e As EventArgs) Handles cmdLis.Click
-        Dim MijnFile, FNm, PAd As String
+        Dim FNm, PAd As String
         Dim EncryptError As Boolean
-        Dim k As Integer
         Dim PadNaam As String
         ' Saves the return under its reference in the employer folder, encrypts it and hands it to
         ' the mail helper for sending. The opening checks, the history lookup, the hidden buttons,
@@ -268,7 +266,6 @@ Partial Public Class Frm6PrLA
                 Exit Sub
             End If
             Dim i, j As Integer
-            k = 0
             If GeneralFunctions.DemoVersie = True Or NULversie = True Then
                 GeneralFunctions.Oude = "U kunt met de demoversie loonaangiften niet echt indienen."
                 MessKop = "LogiSal Loonaangifte"

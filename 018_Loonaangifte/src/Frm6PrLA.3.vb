@@ -20,8 +20,6 @@ Partial Public Class Frm6PrLA
             LogiSal.GeneralFunctions.ErBnaam = ""
             LogiSal.GeneralFunctions.Fase = 0
 
-            Dim CorrStart As Integer = 0
-
             CP.DefaultUnit = UnitTypeEnum.Mm
             LogiSal.GeneralFunctions.Fase = 711
 
@@ -147,8 +145,6 @@ Partial Public Class Frm6PrLA
 
             LogiSal.GeneralFunctions.ErBnaam = ""
             LogiSal.GeneralFunctions.Fase = 0
-
-            Dim CorrStart As Integer = 0
 
             CP.DefaultUnit = UnitTypeEnum.Mm
             LogiSal.GeneralFunctions.Fase = 5

@@ -37,7 +37,6 @@ Partial Public Class Frm6PrLA
                 ETBijdrZvw = Int(ETBijdrZvw)
                 ETWghZvw = Int(ETWghZvw)
 
-                Dim V As Integer = 0
                 VerschilTell = False
                 ' A difference of exactly 1 is tolerated; for example, employer 1236 against
                 ' employees 1234 gives 2, which is more than 1 and sets VerschilTell.

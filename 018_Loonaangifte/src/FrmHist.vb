@@ -181,7 +181,6 @@ Public Class FrmHist
             Dim maanden(12) As String
             Dim maandenTot(13) As String
             Dim MndCde As Integer
-            Dim Qjaar As Integer
             Dim accJaar As String
             Dim jaarCde As String
             Dim Tijdvakken(2) As String
