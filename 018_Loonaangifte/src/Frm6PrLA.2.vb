@@ -133,13 +133,13 @@ Partial Public Class Frm6PrLA
         Dim MenuKnoppen As String
 
         Dim CR As Integer
-        Dim CertNr As Integer
+        Dim ZoekVanaf As Integer
 
         Dim P4 As Integer
         Dim P3 As Integer
-        Dim level As Integer
+        Dim KnopKleur As Integer
 
-        Dim puls As String
+        Dim waarschuwing As String
 
         Try
             Try
@@ -209,31 +209,31 @@ Partial Public Class Frm6PrLA
             ' the tag and the slash.
             P3 = InStr(MenuKnoppen, "/KNO", CompareMethod.Binary) + 3
             P4 = InStr(P3 + 1, MenuKnoppen, "/", CompareMethod.Binary)
-            level = ConvertToInt32(MenuKnoppen.Substring(P3, P4 - P3 - 1))
+            KnopKleur = ConvertToInt32(MenuKnoppen.Substring(P3, P4 - P3 - 1))
 
-            If level = 123456 Then ' 123456 omdat er geen of niet geldig menunummer is opgegeven
+            If KnopKleur = 123456 Then ' 123456 omdat er geen of niet geldig menunummer is opgegeven
                 ' The same parse is repeated for the "/LOA" entry when the "/KNO" value is the
                 ' 123456 placeholder.
                 P3 = InStr(MenuKnoppen, "/LOA", CompareMethod.Binary) + 3
                 P4 = InStr(P3 + 1, MenuKnoppen, "/", CompareMethod.Binary)
-                level = ConvertToInt32(MenuKnoppen.Substring(P3, P4 - P3 - 1)) 'this screen is a submenu for loonaangifte
+                KnopKleur = ConvertToInt32(MenuKnoppen.Substring(P3, P4 - P3 - 1)) 'this screen is a submenu for loonaangifte
             End If
 
             ' gelijkschakelen van iconen in button van afdrukscherm met de rest
-            cmdPrint.BackColor = System.Drawing.ColorTranslator.FromOle(level)
+            cmdPrint.BackColor = System.Drawing.ColorTranslator.FromOle(KnopKleur)
             ' Each button gets the same OLE colour value converted by ColorTranslator.FromOle, so
             ' all buttons on this form share one colour.
-            cmdSetup.BackColor = System.Drawing.ColorTranslator.FromOle(level)
-            cmdPDF.BackColor = System.Drawing.ColorTranslator.FromOle(level)
-            cmdEmail.BackColor = System.Drawing.ColorTranslator.FromOle(level)
-            cmdTerug.BackColor = System.Drawing.ColorTranslator.FromOle(level)
-            CmdEinde.BackColor = System.Drawing.ColorTranslator.FromOle(level)
-            btnSepa.BackColor = System.Drawing.ColorTranslator.FromOle(level)
-            cmdXmlBapi.BackColor = System.Drawing.ColorTranslator.FromOle(level)
-            cmdLis.BackColor = System.Drawing.ColorTranslator.FromOle(level)
-            cmdXml.BackColor = System.Drawing.ColorTranslator.FromOle(level)
-            cmdCentraal.BackColor = System.Drawing.ColorTranslator.FromOle(level)
-            cmdWebLA.BackColor = System.Drawing.ColorTranslator.FromOle(level)
+            cmdSetup.BackColor = System.Drawing.ColorTranslator.FromOle(KnopKleur)
+            cmdPDF.BackColor = System.Drawing.ColorTranslator.FromOle(KnopKleur)
+            cmdEmail.BackColor = System.Drawing.ColorTranslator.FromOle(KnopKleur)
+            cmdTerug.BackColor = System.Drawing.ColorTranslator.FromOle(KnopKleur)
+            CmdEinde.BackColor = System.Drawing.ColorTranslator.FromOle(KnopKleur)
+            btnSepa.BackColor = System.Drawing.ColorTranslator.FromOle(KnopKleur)
+            cmdXmlBapi.BackColor = System.Drawing.ColorTranslator.FromOle(KnopKleur)
+            cmdLis.BackColor = System.Drawing.ColorTranslator.FromOle(KnopKleur)
+            cmdXml.BackColor = System.Drawing.ColorTranslator.FromOle(KnopKleur)
+            cmdCentraal.BackColor = System.Drawing.ColorTranslator.FromOle(KnopKleur)
+            cmdWebLA.BackColor = System.Drawing.ColorTranslator.FromOle(KnopKleur)
 
             Fase = 129
             ' The form and every panel and toolbar of the preview control are set to white. This
@@ -354,19 +354,19 @@ Partial Public Class Frm6PrLA
 
             Fase = 120
             ' The search is case-insensitive because of UCase. When "SALARIS" starts at position
-            ' 10, CertNr becomes 16, the position of its last letter. When it is absent, the
+            ' 10, ZoekVanaf becomes 16, the position of its last letter. When it is absent, the
             ' search starts at 1.
-            CertNr = InStr(UCase(AangifteZien), "SALARIS")
-            If CertNr < 1 Then
-                CertNr = 1
+            ZoekVanaf = InStr(UCase(AangifteZien), "SALARIS")
+            If ZoekVanaf < 1 Then
+                ZoekVanaf = 1
             Else
-                CertNr = CertNr + 6 'zet na SALARIS of ja/nee
+                ZoekVanaf = ZoekVanaf + 6 'zet na SALARIS of ja/nee
             End If
 
             Fase = 208
-            ' Unlike the search above, this one is case-sensitive. The first "LA" from CertNr
+            ' Unlike the search above, this one is case-sensitive. The first "LA" from ZoekVanaf
             ' onward is used.
-            P4 = InStr(CertNr, AangifteZien, "LA") ''1e keer de zoektekst
+            P4 = InStr(ZoekVanaf, AangifteZien, "LA") ''1e keer de zoektekst
             If P4 > 0 And P4 < Len(AangifteZien) - 2 Then
                 ' The two characters four and five positions after the start of "LA" are read. If
                 ' "LA" starts at 20, these are characters 24 and 25. Only the value "98" sets
@@ -388,15 +388,15 @@ Partial Public Class Frm6PrLA
                 TellingFout = False
             End If
 
-            puls = ""
+            waarschuwing = ""
             If Mid(WG(40) + "          ", 19, 1) = "2" And FataalFout = False And VermoedFout = False Then
-                puls = Chr(13) + Chr(13)
-                puls = puls + "U heeft het printen van de werknemersspecificatie onderdrukt."
-                puls = puls + Chr(13)
-                puls = puls + "Hierdoor is niet gecontroleerd op mogelijke verschillen in de totalen."
-                puls = puls + Chr(13)
-                puls = puls + "De kans daarop is heel klein maar toch neemt u hiermee een risico."
-                MessageBox.Show(puls)
+                waarschuwing = Chr(13) + Chr(13)
+                waarschuwing = waarschuwing + "U heeft het printen van de werknemersspecificatie onderdrukt."
+                waarschuwing = waarschuwing + Chr(13)
+                waarschuwing = waarschuwing + "Hierdoor is niet gecontroleerd op mogelijke verschillen in de totalen."
+                waarschuwing = waarschuwing + Chr(13)
+                waarschuwing = waarschuwing + "De kans daarop is heel klein maar toch neemt u hiermee een risico."
+                MessageBox.Show(waarschuwing)
             End If
 
             ' Below, no message is shown when there are no errors, when there is a fatal or counting

@@ -205,14 +205,14 @@ Partial Public Class Frm6PrLA
 
         Try
 
-            Dim SchuifcBage As Integer = XcB
+            Dim ZoekVanaf As Integer = XcB
             JeBentInPrintCorr = True
 
-            ' Each pass handles one block, then moves SchuifcBage past its closing tag. The loop
+            ' Each pass handles one block, then moves ZoekVanaf past its closing tag. The loop
             ' ends when no further opening tag (Co1 = 0) or closing tag (Co2 = 0) is found.
             Do
 
-                Co1 = ZoekInX("<TijdvakCorrectie>", SchuifcBage, LogiSal.GeneralFunctions.BerLaatste)
+                Co1 = ZoekInX("<TijdvakCorrectie>", ZoekVanaf, LogiSal.GeneralFunctions.BerLaatste)
                 Co2 = ZoekInX("</TijdvakCorrectie>", Co1, LogiSal.GeneralFunctions.BerLaatste)
 
                 If Co1 > 0 And Co2 > 0 Then
@@ -277,7 +277,7 @@ Partial Public Class Frm6PrLA
 
                 ' Moving past Co2 ensures the next search finds the following block rather than
                 ' the same one again.
-                SchuifcBage = Co2 + 1
+                ZoekVanaf = Co2 + 1
 
             Loop Until Co1 = 0 Or Co2 = 0
 

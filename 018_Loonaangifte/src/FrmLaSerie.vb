@@ -257,7 +257,7 @@ Public Class FrmLaSerie
         Try
             Dim lijstMailGegevens As List(Of objMailGegevens) = New List(Of objMailGegevens)
             Dim wgCod As String
-            Dim summier As String
+            Dim mailLijstBestand As String
             Dim nw As String
             Dim TvNaam As String
             Dim uitersteBetaaldatum As String
@@ -288,13 +288,13 @@ Public Class FrmLaSerie
                 ' otherwise one shared file is used. If it exists, answering No leaves the run
                 ' before anything has changed.
                 If instellingen.multiUser = "199959" Then
-                    summier = Pad & "LogiMailLa" & gebruiker.loginNaam & ".tmp"
+                    mailLijstBestand = Pad & "LogiMailLa" & gebruiker.loginNaam & ".tmp"
                 Else
-                    summier = Pad & "LogiMailLa.tmp"
+                    mailLijstBestand = Pad & "LogiMailLa.tmp"
                 End If
-                If System.IO.File.Exists(summier) Then
+                If System.IO.File.Exists(mailLijstBestand) Then
                     temp = "Er bestaat al een maillijst-bestand (van de vorige keer)." & System.Environment.NewLine
-                    temp = temp + "Bestand " & summier & System.Environment.NewLine
+                    temp = temp + "Bestand " & mailLijstBestand & System.Environment.NewLine
                     temp = temp + "Als u doorgaat wordt deze overschreven." & System.Environment.NewLine
                     temp = temp + "Wilt u doorgaan?"
                     DlgRes = MessageBox.Show(temp, "Loonaangifte in serie", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
@@ -642,9 +642,9 @@ Klaar:
         Try
             Fase = 0
             ErBnaam = ""
-            Using TkDi As New frmScript()
-                TkDi.lgs_Scripts.Pad = Pad
-                TkDi.ShowDialog()
+            Using ScriptVenster As New frmScript()
+                ScriptVenster.lgs_Scripts.Pad = Pad
+                ScriptVenster.ShowDialog()
             End Using
             Fase = 12
             For i As Integer = 1 To 5
