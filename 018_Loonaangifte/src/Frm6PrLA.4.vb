@@ -216,7 +216,7 @@ Partial Public Class Frm6PrLA
                 .Style.TextAlignVert = C1.C1Preview.AlignVertEnum.Center
                 ' When the 17th character of WG(40) is "1", the header row stays white; otherwise
                 ' it is shaded light gray.
-                If Mid(WG(40), 17, 1) = "1" Then 'LW 5031
+                If Mid(WG(40), 17, 1) = "1" Then
                 Else
                     .Rows(0).Style.BackColor = Color.LightGray
                 End If
@@ -318,7 +318,7 @@ Partial Public Class Frm6PrLA
                 .Cols(0).Width = "20mm"
                 .Cols(1).Width = "20mm"
                 .Cols(2).Width = "20mm"
-                If Mid(WG(40), 17, 1) = "1" Then 'LW 5031
+                If Mid(WG(40), 17, 1) = "1" Then
                 Else
                     .Rows(0).Style.BackColor = Color.LightGray
                 End If
