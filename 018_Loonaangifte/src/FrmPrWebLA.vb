@@ -204,11 +204,11 @@ Public Class FrmPrWebLA
             Me.Prev.TopToolStripPanel.BackColor = Color.White
             ' The toolbars are cast to PreviewToolBar to reach the ToolStrip behind each one,
             ' because the colour has to be set on that ToolStrip.
-            CType(Me.Prev.ToolBars.Navigation, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            CType(Me.Prev.ToolBars.File, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            CType(Me.Prev.ToolBars.Page, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            CType(Me.Prev.ToolBars.Text, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
-            CType(Me.Prev.ToolBars.Zoom, C1.Win.C1Preview.C1PrintPreviewControl.PreviewToolBar).ToolStrip.BackColor = Color.White
+            Me.Prev.ToolBars.Navigation.ToolStrip.BackColor = Color.White
+            Me.Prev.ToolBars.File.ToolStrip.BackColor = Color.White
+            Me.Prev.ToolBars.Page.ToolStrip.BackColor = Color.White
+            Me.Prev.ToolBars.Text.ToolStrip.BackColor = Color.White
+            Me.Prev.ToolBars.Zoom.ToolStrip.BackColor = Color.White
             Me.Prev.BottomToolStripPanel.BackColor = Color.White
             Me.Prev.ContentPanel.BackColor = Color.White
 
@@ -732,7 +732,7 @@ Public Class FrmPrWebLA
                 ' When the 17th character of WG(40) is anything other than "1", the header row
                 ' gets a light gray background; with "1" it stays white.
                 If Mid(WG(40), 17, 1) <> "1" Then
-                    DirectCast(.Rows(0), C1.C1Preview.TableVector).Style.BackColor = Color.LightGray
+                    .Rows(0).Style.BackColor = Color.LightGray
                 End If
                 .CellStyle.Padding.All = "0.5mm"
                 ' GrowOnly lets a row grow taller when its text needs more room, but never shrink.
@@ -797,7 +797,7 @@ Public Class FrmPrWebLA
                 .Style.TextAlignVert = AlignVertEnum.Center
                 .Style.TextAlignHorz = AlignHorzEnum.Left
                 If Mid(WG(40), 17, 1) <> "1" Then
-                    DirectCast(.Rows(0), C1.C1Preview.TableVector).Style.BackColor = Color.LightGray
+                    .Rows(0).Style.BackColor = Color.LightGray
                 End If
                 .CellStyle.Padding.All = "0.5mm"
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.GrowOnly
@@ -865,7 +865,7 @@ Public Class FrmPrWebLA
                 .Style.TextAlignVert = AlignVertEnum.Center
                 .Style.TextAlignHorz = AlignHorzEnum.Left
                 If Mid(WG(40), 17, 1) <> "1" Then
-                    DirectCast(.Rows(0), C1.C1Preview.TableVector).Style.BackColor = Color.LightGray
+                    .Rows(0).Style.BackColor = Color.LightGray
                 End If
                 .CellStyle.Padding.All = "0.5mm"
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.GrowOnly
@@ -930,7 +930,7 @@ Public Class FrmPrWebLA
                 .Style.TextAlignVert = AlignVertEnum.Center
                 .Style.TextAlignHorz = AlignHorzEnum.Left
                 If Mid(WG(40), 17, 1) <> "1" Then
-                    DirectCast(.Rows(0), C1.C1Preview.TableVector).Style.BackColor = Color.LightGray
+                    .Rows(0).Style.BackColor = Color.LightGray
                 End If
                 .CellStyle.Padding.All = "0.5mm"
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.GrowOnly
@@ -989,7 +989,7 @@ Public Class FrmPrWebLA
                 ' Right alignment applies to both columns, labels included.
                 .Style.TextAlignHorz = AlignHorzEnum.Right
                 If Mid(WG(40), 17, 1) <> "1" Then
-                    DirectCast(.Rows(0), C1.C1Preview.TableVector).Style.BackColor = Color.LightGray
+                    .Rows(0).Style.BackColor = Color.LightGray
                 End If
                 .CellStyle.Padding.All = "0.5mm"
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.GrowOnly
@@ -1047,7 +1047,7 @@ Public Class FrmPrWebLA
                 .Style.TextAlignVert = AlignVertEnum.Center
                 .Style.TextAlignHorz = AlignHorzEnum.Right
                 If Mid(WG(40), 17, 1) <> "1" Then
-                    DirectCast(.Rows(0), C1.C1Preview.TableVector).Style.BackColor = Color.LightGray
+                    .Rows(0).Style.BackColor = Color.LightGray
                 End If
                 .CellStyle.Padding.All = "0.5mm"
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.GrowOnly
@@ -1109,7 +1109,7 @@ Public Class FrmPrWebLA
                 .Style.TextAlignVert = AlignVertEnum.Center
                 .Style.TextAlignHorz = AlignHorzEnum.Right
                 If Mid(WG(40), 17, 1) <> "1" Then
-                    DirectCast(.Rows(0), C1.C1Preview.TableVector).Style.BackColor = Color.LightGray
+                    .Rows(0).Style.BackColor = Color.LightGray
                 End If
                 .CellStyle.Padding.All = "0.5mm"
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.GrowOnly
@@ -1348,7 +1348,7 @@ Public Class FrmPrWebLA
                 .Cols(0).Style.TextAlignHorz = AlignHorzEnum.Left
                 .Cols(1).Style.TextAlignHorz = AlignHorzEnum.Right
                 If Mid(WG(40), 17, 1) <> "1" Then
-                    DirectCast(.Rows(0), C1.C1Preview.TableVector).Style.BackColor = Color.LightGray
+                    .Rows(0).Style.BackColor = Color.LightGray
                 End If
                 .CellStyle.Padding.All = "0.5mm"
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.GrowOnly
