@@ -126,7 +126,7 @@ Partial Public Class Frm6PrLA
                 .RowSizingMode = C1.C1Preview.TableSizingModeEnum.Auto
                 .Width = C1.C1Preview.Unit.Auto
                 .Cols(0).Width = "25mm"
-                For i = 1 To 7
+                For i = 1 To xn
                     .Cols(i).Width = "17mm"
                 Next
                 .Style.GridLines.All = New C1.C1Preview.LineDef("0.5pt", Color.Gray)
