@@ -179,7 +179,7 @@ Partial Public Class Frm6PrLA
             Dim i As Integer
             ' The first pass only counts flagged employees so the array can be sized. Rijen =
             ' count + 1 gives rows 0..count+1, so 3 employees produce 5 rows.
-            For i = 1 To 9999 '500-22-03-2018
+            For i = 1 To 9999
                 If EmpsDone(i) Then TotAantWkn += 1
             Next
             Rijen = TotAantWkn + 1
@@ -198,7 +198,7 @@ Partial Public Class Frm6PrLA
 
             Fase = 76
             Dim j As Integer
-            For i = 1 To 9999 '500-22-03-2018
+            For i = 1 To 9999
                 If EmpsDone(i) Then
                     TotAantWkn += 1
                     Oude = ""
