@@ -43,7 +43,6 @@ Public Class FrmHist
         Try
             Dim chh As String
             Dim anxj As Integer
-            Dim xB(100) As String
             Fase = 2
             ' SelectedIndex is -1 when nothing is selected, including when the list is empty.
             If lstHist.SelectedIndex = -1 Then
@@ -259,7 +258,6 @@ Public Class FrmHist
 
             Fase = 0
             ErBnaam = ""
-            Dim XB(100) As String
             ' The buttons are locked and the status shown before the work starts, and Refresh
             ' paints this at once because everything runs on the UI thread. Activated unlocks them
             ' again.
