@@ -41,7 +41,7 @@ Public Class FrmHist
 
     Private Sub CmdWeg_Click(sender As Object, e As EventArgs) Handles CmdWeg.Click
         Try
-            Dim chh As String
+            Dim HistBestand As String
             Dim anxj As Integer
             Fase = 2
             ' SelectedIndex is -1 when nothing is selected, including when the list is empty.
@@ -53,7 +53,7 @@ Public Class FrmHist
             ' List indexes start at 0 while XLHs is filled from 1, so index 0 maps to XLHs(1).
             anxj = lstHist.SelectedIndex + 1
             ErBnaam = Pad & WgNr & "\" & XLHs(anxj)
-            chh = ErBnaam
+            HistBestand = ErBnaam
             ' The warning is built in the shared Oude variable, one line per vbCr.
             Oude = "Aangiften die eenmaal zijn ingediend mag u NIET verwijderen. SelnoDor kan dat niet controleren."
             Oude = Oude & vbCr
@@ -81,9 +81,9 @@ Public Class FrmHist
                 Fase = 36
                 ' The copy with ".KIL" appended is made before the delete, so the file still
                 ' exists under that name afterwards.
-                FileCopy(chh, Pad & WgNr & "\" & XLHs(anxj) & ".KIL")
+                FileCopy(HistBestand, Pad & WgNr & "\" & XLHs(anxj) & ".KIL")
 
-                Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(chh)
+                Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(HistBestand)
                 ' The list is cleared before refilling because HistListVullen only appends rows;
                 ' without the clear every row would appear twice.
                 Indexeer()
