@@ -258,13 +258,13 @@ Public Class FrmLaSerie
             Dim lijstMailGegevens As List(Of objMailGegevens) = New List(Of objMailGegevens)
             Dim wgCod As String
             Dim mailLijstBestand As String
-            Dim nw As String
+            Dim doelMap As String
             Dim TvNaam As String
             Dim uitersteBetaaldatum As String
-            Dim Chth As Integer
+            Dim tijdvakNr As Integer
             Dim datum As Date
             Fase = 3
-            nw = DoelPad
+            doelMap = DoelPad
             TvNaam = ""
             uitersteBetaaldatum = ""
             Dim DlgRes As System.Windows.Forms.DialogResult
@@ -302,7 +302,7 @@ Public Class FrmLaSerie
                 End If
             End If
             Fase = 10
-            nw = lblOpslag.Text
+            doelMap = lblOpslag.Text
             ' The buttons are re-enabled at the normal end of the Try, and in the catch block
             ' after an exception.
             cmdOK.Enabled = False
@@ -315,34 +315,34 @@ Public Class FrmLaSerie
             Fase = 11
             If chkMaillijst.Checked Then TvNaam = lstTV.Text
             Fase = 13
-            Dim zTV As String
-            Dim Opaat As Integer
-            ' For months, the selected index is the month number. Index 3 gives Oude and zTV "03",
-            ' Opaat 0, and a deadline text of DagenFix(45) plus "/" and Jaar.
+            Dim tijdvakCode As String
+            Dim tijdvakSoort As Integer
+            ' For months, the selected index is the month number. Index 3 gives Oude and tijdvakCode "03",
+            ' tijdvakSoort 0, and a deadline text of DagenFix(45) plus "/" and Jaar.
             If OptKalder0.Checked Then
                 Oude = IntegerToString(lstTV.SelectedIndex)
                 If Len(Oude) = 1 Then Oude = "0" & Oude
-                zTV = Oude
-                Opaat = 0
+                tijdvakCode = Oude
+                tijdvakSoort = 0
                 uitersteBetaaldatum = DagenFix(39 + ConvertToInt32(Oude) * 2) & "/" & Jaar
             ElseIf OptKalder1.Checked Then     'referte tijdvak notatie 41 t/m 52
-                Chth = lstTV.SelectedIndex
-                Oude = IntegerToString(Chth)
-                Opaat = 1
-                uitersteBetaaldatum = DagenFix(69 + Chth * 2) & "/" & Jaar
-                Chth = Chth + 40
-                zTV = IntegerToString(Chth)
+                tijdvakNr = lstTV.SelectedIndex
+                Oude = IntegerToString(tijdvakNr)
+                tijdvakSoort = 1
+                uitersteBetaaldatum = DagenFix(69 + tijdvakNr * 2) & "/" & Jaar
+                tijdvakNr = tijdvakNr + 40
+                tijdvakCode = IntegerToString(tijdvakNr)
             ElseIf OptKalder2.Checked Then
-                Chth = lstTV.SelectedIndex
-                If Chth = 1 Then : Oude = "91" : uitersteBetaaldatum = "30-06-" & Jaar
-                ElseIf Chth = 2 Then : Oude = "92" : uitersteBetaaldatum = "31-12-" & Jaar
+                tijdvakNr = lstTV.SelectedIndex
+                If tijdvakNr = 1 Then : Oude = "91" : uitersteBetaaldatum = "30-06-" & Jaar
+                ElseIf tijdvakNr = 2 Then : Oude = "92" : uitersteBetaaldatum = "31-12-" & Jaar
                 End If
-                Opaat = 2
-                zTV = Oude
+                tijdvakSoort = 2
+                tijdvakCode = Oude
             Else    '90
                 Oude = "90" : uitersteBetaaldatum = "31-12-" & Jaar
-                Opaat = 3
-                zTV = Oude
+                tijdvakSoort = 3
+                tijdvakCode = Oude
             End If
             ' Chth2 turns the period code into a 1-based number, and AangifteTijdvak below takes
             ' one off. So March ("03") gives 2, the second half year gives 1, and the year gives
@@ -362,7 +362,7 @@ Public Class FrmLaSerie
             ' date, datum keeps its default Date value and the mail list gets that.
             If IsDatum(uitersteBetaaldatum) Then
                 Fase = 812
-                If Opaat = 1 Then
+                If tijdvakSoort = 1 Then
                     datum = DateAdd("m", 1, uitersteBetaaldatum)
                 Else
                     datum = CDatum(uitersteBetaaldatum, "00/00/0000")
@@ -396,7 +396,7 @@ Public Class FrmLaSerie
                 PB1.Value = PB1.Value + 1
                 Fase = 105
                 AangifteTijdvak = ConvertToInt32(Chth2) - 1
-                XmlAangTijdvak = zTV
+                XmlAangTijdvak = tijdvakCode
                 Fase = 109
                 ' The calls that follow take no arguments and work from WgNr, so it must be set
                 ' first. The employer data in WG is read before the display name is built from it.
@@ -419,10 +419,10 @@ Public Class FrmLaSerie
                 LL.Items.Add(vbCrLf)
                 LL.Items.Add("Begin " & wgCod)
                 Fase = 114
-                ' The first character of WG(21) must equal Opaat: 0 for month, 1 for four weeks, 2
+                ' The first character of WG(21) must equal tijdvakSoort: 0 for month, 1 for four weeks, 2
                 ' for half year, 3 for year. Val of an empty string is 0, so a blank value passes
                 ' only a monthly run.
-                If Opaat <> Val(Strings.Left(WG(21), 1)) Then
+                If tijdvakSoort <> Val(Strings.Left(WG(21), 1)) Then
                     LL.Items.Add("VERKEERD AANGIFTETIJDVAK. OVERGESLAGEN. ")
                     foutDeadline = True
                     GoTo Klaar
@@ -529,7 +529,7 @@ Public Class FrmLaSerie
                 ' The XML goes to the chosen folder as XKenmerk plus ".XML", and an existing file
                 ' of that name is overwritten. A second copy with ".XLH" stays in the employer's
                 ' folder under Pad, after a two-unit Pause.
-                XMLopslag = nw + "\" + XKenmerk + ".XML"
+                XMLopslag = doelMap + "\" + XKenmerk + ".XML"
                 ErBnaam = "Kopieer " & Pad & WgNr & "\tempxml.tmp naar " & XMLopslag
                 FileCopy(Pad & WgNr & "\tempxml.tmp", XMLopslag)
                 LL.Items.Add(XMLopslag)
