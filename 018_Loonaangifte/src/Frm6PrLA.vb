@@ -40,7 +40,6 @@ Partial Public Class Frm6PrLA
     ''' </summary>
     Private reportItems As LogiSal.ReportLayOutItems = Nothing
     Dim Lhnrtje As String
-    Dim Trijen As Integer
     Dim JeBentInPrintCorr As Boolean
     Dim CtrlIsIn As Boolean
     Dim IntrekkingenInAangiftetijdvak As Boolean = False

@@ -26,20 +26,13 @@ Public Class FrmPrWebLA
     Dim reportItems As LogiSal.ReportLayOutItems = New LogiSal.ReportLayOutItems()
     Dim ReportFunctions As New LogiSal.ReportFunctions
 
-    Dim Lhnrtje As String
-    Dim Trijen As Integer
-    Dim Effe As String
     Dim SectT As Double
-    Dim Meeprinten As Boolean
-    Dim ValtErIn As Boolean
-    Dim Aangeven As Boolean
     ''' <summary>
     ''' Ber positions of opening and closing tags for the sector, collective return, Wgf and
     ''' correction blocks; PrintDoc1 and PrintTabelWerkgever both reassign them before each search,
     ''' so no value carries meaning between the two methods.
     ''' </summary>
     Dim D1, D2, D3, D4 As Integer
-    Dim CodeVerz As String
     ''' <summary>
     ''' Each of A to F pairs an XML tag in column 0 with its printed label in column 1; row 0 is
     ''' never filled or read, the loops run from 1 to the matching Aantal count, and the bound of 20
