@@ -1,4 +1,12 @@
 Partial Public Module GeneralFunctions
+    ''' <summary>Het antwoord op de laatste MsgBox (004, 011, 015, 016, 018).</summary>
+    Public Resp As MsgBoxResult
+    ''' <summary>Regels van een ingelezen XML-bestand (aangiften), vanaf 1.</summary>
+    Public Ber(10000) As String
+    ''' <summary>Laatste gevulde regel van Ber().</summary>
+    Public BerLaatste As Integer
+    ''' <summary>The office's customer number; with WgNr it names the company in the self-service portal.</summary>
+    Public LogiKlantnr As String = ""
     Public Oude As String = ""
     Public Getal As Double
     Public Fout As Integer
