@@ -160,20 +160,17 @@ Public Class frm_Export
                     ExportToExcel2018(FileNaam)
                     PB.PerformStep()
                     Me.Refresh()
-                    ' In this single-line If, everything after Then runs only when the export set
-                    ' Oude to "fout". In that case the flag is cleared, the buttons are enabled
-                    ' and the success prompt is skipped.
-                    If Oude = "fout" Then Oude = "" : KnoppenZien() : Exit Sub
                 ElseIf rdb_ExpExc2017.Checked Then
                     ExportToExcelOud(FileNaam)
-                    If Oude = "fout" Then Oude = "" : KnoppenZien() : Exit Sub
                 ElseIf rdb_ExportToWord.Checked Then
                     ExportToWord(FileNaam)
-                    If Oude = "fout" Then Oude = "" : KnoppenZien() : Exit Sub
                 ElseIf rdb_ExportToVerloning.Checked Then
                     ExportVerloning(FileNaam)
-                    If Oude = "fout" Then Oude = "" : KnoppenZien() : Exit Sub
                 End If
+                ' In this single-line If, everything after Then runs only when the export set
+                ' Oude to "fout". In that case the flag is cleared, the buttons are enabled
+                ' and the success prompt is skipped.
+                If Oude = "fout" Then Oude = "" : KnoppenZien() : Exit Sub
                 ' Two more steps for every format. For the other formats the bar is not made
                 ' visible here, so these steps only change its value.
                 PB.PerformStep() : PB.PerformStep()
