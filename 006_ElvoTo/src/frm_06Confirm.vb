@@ -12,7 +12,7 @@ Public Class frm_06Confirm
 
     ''' <summary>
     ''' Position in listAdministraties of the employer whose employees are listed; Load sets it
-    ''' when importEenWerkgever is on and again when exactly one employer is listed.
+    ''' to the last selected employer.
     ''' </summary>
     Private indexAdministratie As Integer
     Private listAdministraties As List(Of objAdministratie)
@@ -51,13 +51,11 @@ Public Class frm_06Confirm
             Text = "Importeren administraties uit " & importSettings.importJaar & "."
             lbl_FormTitle.Text = "Hieronder staat een samenvatting van uw selectie." & Environment.NewLine & "Klik op volgende om de import daadwerkelijk te laten beginnen."
 
-            If importSettings.importEenWerkgever Then
-                ' The loop never stops early, so the last selected entry wins: with entries 1 and
-                ' 3 selected, the index ends at 3.
-                For i As Integer = 0 To listAdministraties.Count - 1
-                    If listAdministraties(i).userSelected Then indexAdministratie = i
-                Next
-            End If
+            ' The loop never stops early, so the last selected entry wins: with entries 1 and
+            ' 3 selected, the index ends at 3.
+            For i As Integer = 0 To listAdministraties.Count - 1
+                If listAdministraties(i).userSelected Then indexAdministratie = i
+            Next
             For Each admin As objAdministratie In listAdministraties
                 If admin.userSelected Then lst_WerkgeversSelected.Items.Add(admin.nummer & " " & admin.naam)
             Next
@@ -67,7 +65,6 @@ Public Class frm_06Confirm
             If lst_WerkgeversSelected.Items.Count = 1 Then ' het is 1 werkgevers, welke werknemers?
                 lbl_WerknemersSelected.Visible = True
                 lst_WerknemersSelected.Visible = True
-                indexAdministratie = listAdministraties.FindIndex(Function(a) a.userSelected)
                 For Each werknemer As objWerknemer In listAdministraties(indexAdministratie).listWerknemers
                     If werknemer.userSelected Then
                         lst_WerknemersSelected.Items.Add(werknemer.nummer & " " & werknemer.naam)
