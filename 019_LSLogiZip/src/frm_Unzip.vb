@@ -279,9 +279,9 @@ Public Class frm_Unzip
 
             Fase = 9
             ' For example, "001/x.dat" gives "001" and then 1, which passes. "000" gives 0 and is
-            ' rejected with the message below.
+            ' rejected with the message below, as is text that is no number (TryParse gives 0).
             zipadmEerste = entr.FileName.Substring(0, 3)
-            If Not Integer.TryParse(zipadmEerste, ZIPadm) Then ZIPadm = 0
+            Integer.TryParse(zipadmEerste, ZIPadm)
 
             If ZIPadm > 0 And ZIPadm < 1000 Then
             Else
