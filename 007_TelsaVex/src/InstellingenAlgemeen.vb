@@ -526,8 +526,8 @@ Module InstellingenAlgemeen
                 ' A user limited to one employer has alleenToegangTot set to a three-character
                 ' number from 1 to 999. The WGdex entry whose first three characters match is
                 ' moved to slot 1 and WGDexlaatste is set to 1, so only that employer is reported.
-                ' The shared WGdex stays shortened after this call. If no entry matches, all
-                ' employers are listed.
+                ' The shared WGdex stays shortened after this call. If no entry matches, the count
+                ' is set to 0 and no employer is listed.
                 If Val(gebruiker.alleenToegangTot) > 0 And Val(gebruiker.alleenToegangTot) < 1000 And Len(gebruiker.alleenToegangTot) = 3 Then           'is nummer bij alleentoegangtot ingevuld 
                     Oude = ""
                     For rij = 1 To WGDexlaatste
@@ -540,6 +540,8 @@ Module InstellingenAlgemeen
                         WGdex(1) = Oude
                         WGDexlaatste = 1
 
+                    Else
+                        WGDexlaatste = 0
                     End If
                 End If
             End If

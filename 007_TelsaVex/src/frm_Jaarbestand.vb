@@ -72,11 +72,13 @@ Public Class frm_JaarBestand
                             End If
                         Next
                         ' On a match, slot 1 is overwritten and the count is set to 1, so the loop
-                        ' below handles only that employer. With no match, the full list stays and
-                        ' every employer is processed.
+                        ' below handles only that employer. With no match, the count is set to 0 and
+                        ' no employer is processed.
                         If GeneralFunctions.Oude <> "" Then
                             GeneralFunctions.WGdex(1) = GeneralFunctions.Oude
                             GeneralFunctions.WGDexlaatste = 1
+                        Else
+                            GeneralFunctions.WGDexlaatste = 0
                         End If
                     End If
                 End If

@@ -315,6 +315,21 @@ Public Class TelsaVexTests
     End Sub
 
     <Fact>
+    Public Sub JaarbestandNietVoorEenAndereWerkgever()
+        Dim map = Opzet()
+        instellingen.multiUser = "199959" : gebruiker.alleenToegangTot = "003"
+        Dim voor = File.ReadAllText(map & "001/001wg.dat") & File.ReadAllText(map & "002/002wg.dat")
+        MetAntwoord(Sub()
+                        Dim frm As New frm_JaarBestand
+                        frm.Show()
+                        Veld(Of Button)(frm, "cmd_Start").PerformClick()
+                        Veld(Of Button)(frm, "cmd_Print").PerformClick()
+                        Assert.Equal("", Rij(Application.OpenForms.OfType(Of frm_JaarBestandPrint).Single, "Jaarbestand", 1))
+                    End Sub)
+        Assert.Equal(voor, File.ReadAllText(map & "001/001wg.dat") & File.ReadAllText(map & "002/002wg.dat"))
+    End Sub
+
+    <Fact>
     Public Sub FondsenLijstOpAlfabet()
         Opzet()
         MetAntwoord(Sub()
