@@ -128,9 +128,11 @@ Public Class frm_CheckList
                                 ' The first matching entry is moved to index 1 and the count is
                                 ' set to 1, so the shared list itself is shortened and
                                 ' PrintActions prints one row; if nothing matched, Oude stays
-                                ' empty and the list is left unchanged.
+                                ' empty, the count is set to 0 and no row is printed.
                                 WGdex(1) = GeneralFunctions.Oude
                                 WGDexlaatste = 1
+                            Else
+                                WGDexlaatste = 0
                             End If
                         End If
                     End If

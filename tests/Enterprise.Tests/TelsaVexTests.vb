@@ -262,6 +262,17 @@ Public Class TelsaVexTests
     End Sub
 
     <Fact>
+    Public Sub ChecklistWerkgeversNietVoorEenAndereWerkgever()
+        Opzet()
+        instellingen.multiUser = "199959" : gebruiker.alleenToegangTot = "003"
+        MetAntwoord(Sub()
+                        Dim frm As New frm_CheckList
+                        frm.Show()
+                        Assert.Equal("", Rij(frm, "Checklist", 2))
+                    End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MinimumLonenGewoonEnBbl()
         Dim map = Opzet()
         File.WriteAllLines(map & "minloon.fix", Enumerable.Range(1, 173).Select(Function(i) (i * 1.5).ToString(Globalization.CultureInfo.InvariantCulture)))
