@@ -9,7 +9,7 @@ Public Class objListWerkGever
     ''' <summary>
     ''' Returns the employers of the index. A filter other than "" keeps only the lines that contain it
     ''' (ignoring case). A multi-user login limited to one employer (alleenToegangTot a three-digit
-    ''' number from 1 to 999, as 007 tests it) gets only that employer when it is in the index. When
+    ''' number from 1 to 999, as 007 tests it) gets only that employer, none when it is not in the index. When
     ''' anything throws, such as a missing index, the error is shown and the list read so far returned.
     ''' </summary>
     Public Function ReadFile(ByVal instellingen As objInstellingen, ByVal gebruiker As objUser, ByVal filter As String) As List(Of objListWerkGever)
@@ -33,8 +33,7 @@ Public Class objListWerkGever
             Fase = 10
             Dim toegang As String = gebruiker.alleenToegangTot
             If instellingen.multiUser = "199959" AndAlso Val(toegang) > 0 AndAlso Val(toegang) < 1000 AndAlso Len(toegang) = 3 Then
-                Dim eigen As List(Of objListWerkGever) = listWerkGevers.FindAll(Function(w) w.nummer = toegang)
-                If eigen.Count > 0 Then listWerkGevers = eigen
+                listWerkGevers = listWerkGevers.FindAll(Function(w) w.nummer = toegang)
             End If
         Catch ex As Exception
             ErModule = "DataClasses - objListWerkGever - ReadFile"

@@ -84,13 +84,15 @@ Public Class ControlsTests
         Dim map As String = NieuwePad()
         File.WriteAllLines(map & "dexwg.kop", {"""002 Zeeman""", """001 Bakker""", """010 Aarts"""})
         Dim lijst As New objListWerkGever
-        Dim werkGevers, gefilterd, eigen As List(Of objListWerkGever)
+        Dim werkGevers, gefilterd, eigen, geen As List(Of objListWerkGever)
         MetAntwoord(Sub()
                         werkGevers = lijst.ReadFile(instellingen, gebruiker, "")
                         gefilterd = lijst.ReadFile(instellingen, gebruiker, "ak")
                         instellingen.multiUser = "199959"
                         gebruiker.alleenToegangTot = "002"
                         eigen = lijst.ReadFile(instellingen, gebruiker, "")
+                        gebruiker.alleenToegangTot = "003"
+                        geen = lijst.ReadFile(instellingen, gebruiker, "")
                     End Sub)
         lijst.Sorteer(werkGevers, True)
         Assert.Equal({"001", "002", "010"}, werkGevers.Select(Function(w) w.nummer))
@@ -98,5 +100,6 @@ Public Class ControlsTests
         Assert.Equal({"Aarts", "Bakker", "Zeeman"}, werkGevers.Select(Function(w) w.naam))
         Assert.Equal("Bakker", gefilterd.Single.naam)
         Assert.Equal("Zeeman", eigen.Single.naam)
+        Assert.Empty(geen)
     End Sub
 End Class
