@@ -340,7 +340,6 @@ Public Class frm_LoonCode
                 'Bij looncode = 100 altijd de defaultwaarde gebruiken
                 If MessageBox.Show("Weet u zeker dat u de soortinstelling van deze looncode" + Environment.NewLine + currentLoonCode.ToString + " " + LK2(currentLoonCode - 100).Trim + " wilt veranderen?", "LogiSal", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.No Then
                     lst_Soort.SelectedIndex = ConvertToInt32(LK3(currentLoonCode - 100))
-                    gegevensGewijzigd = False
                     Exit Sub
                 End If
             End If
@@ -352,15 +351,14 @@ Public Class frm_LoonCode
                     If MessageBox.Show("Wilt u terug naar de standaard instelling?", LogiSal.GeneralFunctions.applicationTitle, System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question) = DialogResult.Yes Then
                         gegevensGewijzigd = True
                     Else
-                        gegevensGewijzigd = False
+                        Exit Sub
                     End If
                 Else
-                    gegevensGewijzigd = False
+                    Exit Sub
                 End If
             Else
                 gegevensGewijzigd = True
             End If
-            If Not gegevensGewijzigd Then Exit Sub
 
             'Reset in the program ook de Overurenfactor voor toeslagloon of voor insolventieheffing
             If LK4(currentLoonCode - 100).Substring(14, 1) = "J" Or LK4(currentLoonCode - 100).Substring(15, 1) = "J" Then

@@ -67,6 +67,7 @@ Public Class LSLoonCodesTests
                         Roep(lc, "txt_Naam_LostFocus")
                         CType(lc.Controls.Find("lst_Soort", True)(0), ListBox).SelectedIndex = 2
                         Roep(lc, "lst_Soort_Click")
+                        Roep(lc, "lst_Soort_Click")
                         lc.Close()
                     End Sub, DialogResult.Yes)
         Assert.Equal("""5"";""Bonus                         "";""02"";""" & Srt(2) & """;""1"";""50"";""0.0000"";""12.50""", File.ReadAllLines(map & "001/001lk.dat")(5))
