@@ -369,19 +369,24 @@ Public Class frm_LoonCode
             End If
 
             'De gebruiker heeft de LoonCodeSoort gewijzigd. LK3(currentLoonCode - 100) bevat de nieuwe soort
+            Dim oudLK3 As String = LK3(currentLoonCode - 100), oudLK4 As String = LK4(currentLoonCode - 100)
             LK3(currentLoonCode - 100) = lst_Soort.SelectedItem.ToString.Substring(0, 2)
             SoortLK = ConvertToInt32(LK3(currentLoonCode - 100))
             LK4(currentLoonCode - 100) = Srt(SoortLK)
 
             ' Type 15 asks for a sub-choice until a number from 1 to 3 is entered; any other input
-            ' repeats the question. Cancel leaves the sub now, after LK3 and LK4 have already been
-            ' replaced.
+            ' repeats the question. Cancel puts the old LK3 and LK4 and the old type in the list back
+            ' and leaves the sub.
             If SoortLK = 15 Then
                 'Als de betreffende looncode gaat functioneren als een handmatige pensioenpremie (veranderen van LK3 = 15),
                 'dan wordt gevraagd waar dit premiedeel voor is bestemd:
                 'Welk soort premie komt het toe (Pensioen = 1, VUT/Vroegpensioen = 2, of overigen = 3):
                 Do
-                    If UW.ShowDialog("Fijninstelling handmatige premie", "1 = Pensioen" + Environment.NewLine + "2 = Vroegpensioen of Vut" + Environment.NewLine + "3 = Overigen" + Environment.NewLine + "Geef uw keuze", "", weet, False, 0, 0) = DialogResult.Cancel Then Exit Sub
+                    If UW.ShowDialog("Fijninstelling handmatige premie", "1 = Pensioen" + Environment.NewLine + "2 = Vroegpensioen of Vut" + Environment.NewLine + "3 = Overigen" + Environment.NewLine + "Geef uw keuze", "", weet, False, 0, 0) = DialogResult.Cancel Then
+                        LK3(currentLoonCode - 100) = oudLK3 : LK4(currentLoonCode - 100) = oudLK4
+                        lst_Soort.SelectedIndex = ConvertToInt32(LK3(currentLoonCode - 100))
+                        Exit Sub
+                    End If
                 Integer.TryParse(weet, SoortInd)
                 Loop Until SoortInd >= 1 And SoortInd <= 3
                 ' The three choices replace the template with fixed detail strings that differ

@@ -74,6 +74,20 @@ Public Class LSLoonCodesTests
     End Sub
 
     <Fact>
+    Public Sub HandmatigePremieAnnulerenHoudtDeOudeSoort()
+        MaakWerkgever()
+        MetAntwoord(Sub()
+                        Dim lc = OpenLoonCodes(New LS_LoonCodes.frm_KiesWerkgever)
+                        KiesCode(lc, 5)
+                        Dim soort = CType(lc.Controls.Find("lst_Soort", True)(0), ListBox)
+                        soort.SelectedIndex = 15
+                        Roep(lc, "lst_Soort_Click")
+                        Assert.Equal({"00", Srt(0), "0", "0"}, {LK3(5), LK4(5), LK5(5), LK6(5)})
+                        Assert.Equal(0, soort.SelectedIndex)
+                    End Sub, DialogResult.Cancel)
+    End Sub
+
+    <Fact>
     Public Sub GeavanceerdSchrijftGrondslagenEnKostprijsInLK4()
         MaakWerkgever()
         MetAntwoord(Sub()
