@@ -472,6 +472,7 @@ Partial Public Class Frm_05PrJourn
       Dim BestemmingsBestand As String = ""
       Dim Regel As String = ""
       Dim Bedrg As Double
+      Dim Bewaard As Double
       Dim J As Int32
       Dim A As Integer
       Dim Colo As Integer
@@ -566,9 +567,11 @@ Partial Public Class Frm_05PrJourn
                         Z = 1
                         ' The column total is stored in row 1 so XPakketkeus, which gets only
                         ' indexes, picks it up; for example, 10, -4 and 0 make Aa(1, Colo, J) 6.
-                        ' Rows 2 to 100 keep their values, so this export changes Aa.
+                        ' Row 1 gets its own value back afterwards, so Aa is left as it was.
+                        Bewaard = Aa(Z, Colo, J)
                         Aa(Z, Colo, J) = Bedrg
                         XPakketkeus(J, Colo, Z)
+                        Aa(Z, Colo, J) = Bewaard
 
                         If UCase(BHP(1)) <> "INFORMER ONLINE" Then
                            F.WriteLine(ExpRegel)

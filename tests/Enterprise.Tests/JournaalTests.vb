@@ -278,6 +278,26 @@ Public Class JournaalTests
     End Sub
 
     <Fact>
+    Public Sub ExportMetKolomtotalenTweemaalGeeftDezelfdeBedragen()
+        Dim map = Opzet()
+        Dim regels = File.ReadAllLines(map & "001/001SL0002.dat")
+        regels(0) = Boeking(1, "STARTSLIP", "1", "31/01/2026", "", "2")
+        File.WriteAllLines(map & "001/001SL0002.dat", regels)
+        SchrijfRegels(map & "001/001bhp.dat", {"EXCEL", Pad & "export.csv", "4", "0", "0", "0", "2", "0", "0", "MEM"})
+        Dim eerste As String() = {}
+        MetAntwoord(Sub()
+                        Kies("CmdOpen_Click")
+                        Dim pr = Journaal("01", "01")
+                        Knop(pr, "CmdExport").PerformClick()
+                        eerste = File.ReadAllLines(map & "export.csv")
+                        File.Delete(map & "export.csv")
+                        Knop(pr, "CmdExport").PerformClick()
+                    End Sub, invullen:=Klik(Nothing, "Save"))
+        Assert.Contains("1;MEM;0001;1;31012026;1;Rekening 1;5500.00", eerste)
+        Assert.Equal(eerste, File.ReadAllLines(map & "export.csv"))
+    End Sub
+
+    <Fact>
     Public Sub ExportZonderPakketMeldtWerkgeverExport()
         Opzet()
         MetAntwoord(Sub()
