@@ -434,9 +434,9 @@ Partial Public Class Frm_05PrJourn
 
             ' Regel 9 belbas 12, 2 char debit 
             Getal = Aa(xY, xT, xPerPr)
-            ' The sign decides the layout of the next four fields; J below is BHP(10). A
-            ' non-negative amount gives "0;;J;80;" for 80. A negative amount puts its absolute
-            ' value first, so -80 gives "80;;J;0;".
+            ' Both signs give the same four fields; J below is BHP(10). A non-negative amount
+            ' gives "0;;J;80;" for 80. A negative amount keeps its minus sign in the amount
+            ' column, so -80 gives "0;;J;-80;".
             If Getal >= 0 Then
                 'Rek/Relatie
                 Oude = "0"
@@ -453,15 +453,15 @@ Partial Public Class Frm_05PrJourn
 
             Else
                 ' Regel 9 belbas 12, 2 char credit 
-                Getal = Math.Abs(Aa(xY, xT, xPerPr))
-                Oude = Bedrag(Getal)
+                Getal = Aa(xY, xT, xPerPr)
+                Oude = "0"
                 ExpTmp = ExpTmp & Oude & ";"
                 'Credit leger
                 ExpTmp = ExpTmp & "" & ";"
                 'Credit ledger
                 ExpTmp = ExpTmp & BHP(10) & ";"
                 'Amount credit
-                Oude = "0"
+                Oude = Bedrag(Getal)
                 ExpTmp = ExpTmp & Oude & ";"
             End If
 

@@ -278,6 +278,19 @@ Public Class JournaalTests
     End Sub
 
     <Fact>
+    Public Sub Unit42013ExportZetCreditInDeBedragkolom()
+        Dim map = Opzet()
+        SchrijfRegels(map & "001/001bhp.dat", {"UNIT4-2013", Pad & "export.csv", "4", "0", "0", "0", "0", "0", "0", "MEM"})
+        MetAntwoord(Sub()
+                        Kies("CmdOpen_Click")
+                        Knop(Journaal("01", "01"), "CmdExport").PerformClick()
+                    End Sub, invullen:=Klik(Nothing, "Save"))
+        Dim regels = File.ReadAllLines(map & "export.csv")
+        Assert.Contains("0;31012026;2026;;0;;MEM;5500.00;;;;0001;1;1;Rekening 1;0;EUR", regels)
+        Assert.Contains("0;31012026;2026;;0;;MEM;-5511.00;;;;0050;1;1;Rekening 50;0;EUR", regels)
+    End Sub
+
+    <Fact>
     Public Sub ExportMetKolomtotalenTweemaalGeeftDezelfdeBedragen()
         Dim map = Opzet()
         Dim regels = File.ReadAllLines(map & "001/001SL0002.dat")
