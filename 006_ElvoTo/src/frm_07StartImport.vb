@@ -493,6 +493,7 @@ Public Class frm_07StartImport
             If ditJaar = 2018 Then
                 If SectorID = "009" Then
                     GrafischEerste = 0
+                    GrafischTweede = 0
                     Dim loop1 As Integer
                     Dim SectorWeg As String = ""
                     ' Steps 350, 380, …, 650, which is eleven slots. Clearing only starts once
@@ -1042,10 +1043,11 @@ Public Class frm_07StartImport
                         ' Turns the slot bases found in WerkGeverImportActions into one-based
                         ' positions in Emp(94) using (base − 50) / 30 + 1. Example: GrafischEerste
                         ' 380 gives 12, so position 12 becomes "1". The emptied slot's position
-                        ' becomes "0".
-                        If SectorID = "009" Then
+                        ' becomes "0". Without a slot found there (another year, an existing
+                        ' administration) Emp(94) stays as it is.
+                        If SectorID = "009" And GrafischEerste > 0 Then
                             Emp(94) = VervangDeelString(Emp(94), ConvertToInt32((GrafischEerste - 50) / 30 + 1), "1")
-                            Emp(94) = VervangDeelString(Emp(94), ConvertToInt32((GrafischTweede - 50) / 30 + 1), "0")
+                            If GrafischTweede > 0 Then Emp(94) = VervangDeelString(Emp(94), ConvertToInt32((GrafischTweede - 50) / 30 + 1), "0")
                         End If
                         Fase = 200
                         ' Emp(80) is rebuilt as four flag characters, all "0" first. Emp(84) is 18
