@@ -1284,7 +1284,7 @@ Public Class frm_07StartImport
     ''' Loads the nine reservation balances from Emp(111) to Emp(119). The last seven characters are
     ''' an amount in cents, and a trailing "-" marks it negative; Val stops at the sign. Example:
     ''' "…0012345" gives 123.45 and "…012345-" gives −123.45. Fields shorter than 24 characters are
-    ''' skipped, so their element is not assigned here.
+    ''' skipped, so their balance starts from 0.
     ''' </summary>
     Private Sub GetCumulatieven()
         Dim loop1 As Integer
@@ -1294,6 +1294,7 @@ Public Class frm_07StartImport
             Fase = 50
             ErBnaam = "cum begin jaar"
             For loop1 = 1 To 9
+                reserveringenCum(loop1) = 0
                 If Emp(110 + loop1).Length >= 24 Then
 
                     If Emp(110 + loop1).Substring(Emp(110 + loop1).Length - 1) = "-" Then
