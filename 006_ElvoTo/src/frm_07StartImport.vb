@@ -1498,10 +1498,10 @@ Public Class frm_07StartImport
                         Else
 
                             ' Without the holiday-pay option, each reservation keeps its first 17
-                            ' characters and its amount becomes "0000000". This repeats for every
-                            ' booking with the same result.
+                            ' characters, a shorter or empty one padded with spaces, and its amount
+                            ' becomes "0000000". This repeats for every booking with the same result.
                             For loop1 = 111 To 119
-                                Emp(loop1) = Emp(loop1).Substring(0, 17) & "0000000"
+                                Emp(loop1) = Emp(loop1).PadRight(17).Substring(0, 17) & "0000000"
                             Next
                         End If
                     End If
@@ -1525,7 +1525,8 @@ Public Class frm_07StartImport
                     ' rounded to cents, and its absolute value is zero-padded to seven digits;
                     ' negatives keep the last six digits plus "-". Example: −123.45 gives 12345,
                     ' then "0012345", then "012345-". Values over seven digits keep their first
-                    ' seven, and a zero balance becomes "0000000".
+                    ' seven, and a zero balance becomes "0000000". A field shorter than 17
+                    ' characters, such as an empty one, is padded with spaces first.
                     For loop1 = 111 To 119
                         If reserveringenCum(loop1 - 110) = 0 Then
 
@@ -1549,7 +1550,7 @@ Public Class frm_07StartImport
                                 Progressie = Strings.Right(Progressie, 6) & "-"
                             End If
                         End If
-                        Emp(loop1) = Emp(loop1).Substring(0, 17) & Progressie
+                        Emp(loop1) = Emp(loop1).PadRight(17).Substring(0, 17) & Progressie
                     Next
                     Oude = Emp(111)
                 End If
