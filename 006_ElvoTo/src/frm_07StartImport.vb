@@ -648,8 +648,8 @@ Public Class frm_07StartImport
                     If LvpNummer = 5 Then importGegevens(Yplek * 30 + 20) = "Zvw bijdrage"
                     Fase = 3
                     ' Employer letters come from fund field 9. One character is doubled, two are
-                    ' used as they are, and anything longer gives "NN". "MM" is then turned into
-                    ' "TT".
+                    ' used as they are, and anything longer, or an empty field, gives "NN". "MM"
+                    ' is then turned into "TT".
                     If lvp6(LvpNummer, 9) <> Nothing Then
                         If lvp6(LvpNummer, 9).ToString.Length = 1 Then
                             ZvwWg = lvp6(LvpNummer, 9) + lvp6(LvpNummer, 9)
@@ -658,15 +658,17 @@ Public Class frm_07StartImport
                         Else
                             ZvwWg = "NN"
                         End If
+                    Else
+                        ZvwWg = "NN"
                     End If
                     If ZvwWg = "MM" Then ZvwWg = "TT"
                     Fase = 31
                     ' Example: letters "JJ", field 5 "250" and field 21 "1.5" give "JJ", then
                     ' "250" padded with zeros to ten characters, then 1.5 × 100 = "150" padded to
-                    ' ten. The result goes to base+3. A zero or missing field 5 gives twenty zeros
-                    ' instead, and "*" in field 21 gives an amount of 0.
+                    ' ten. The result goes to base+3. A zero or missing field 5 gives the letters
+                    ' and twenty zeros instead, and "*" in field 21 gives an amount of 0.
                     If Val(lvp6(LvpNummer, 5)) <= 0 Then
-                        ZvwWg = "00000000000000000000"
+                        ZvwWg = ZvwWg & "00000000000000000000"
                     Else
                         ZvwWg = ZvwWg & AddCharToString(lvp6(LvpNummer, 5), "0", 10, GeneralFunctions.StartPosition.Behind, 0)
                         Dim hoeveel As String
