@@ -830,8 +830,8 @@ Public Class frm_07StartImport
                     ' AP. "WNSWA*" is tested at base+2, the others at base+22. The WNSWAO* and
                     ' WNSWAODIFF* markers take AP(120) and AP(125), WNSWE* takes AP(100) and
                     ' AP(105), and both ZVW markers take AP(110) and AP(115). Each value goes
-                    ' through AddCharToString to ten characters before comparing.
-                    If AddCharToString(importGegevens(Yplek * 30 + 22), " ", 10, GeneralFunctions.StartPosition.Left, 0) = "WNSWA*" Then
+                    ' through AddCharToString to ten characters and is trimmed before comparing.
+                    If AddCharToString(importGegevens(Yplek * 30 + 22), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSWA*" Then
                         importGegevens(Yplek * 30 + 23) = AP(90).ToString
                         importGegevens(Yplek * 30 + 24) = AP(95).ToString
                     ElseIf AddCharToString(importGegevens(Yplek * 30 + 42), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSWAO*" Then
