@@ -827,26 +827,26 @@ Public Class frm_07StartImport
 
                     Fase = 16
                     ' Marker codes swap the two rate strings at base+3 and base+4 for pairs from
-                    ' AP. "WNSWA*" is tested at base+2, the others at base+22. The WNSWAO* and
+                    ' AP. All markers are tested in the code field at base+2. The WNSWAO* and
                     ' WNSWAODIFF* markers take AP(120) and AP(125), WNSWE* takes AP(100) and
                     ' AP(105), and both ZVW markers take AP(110) and AP(115). Each value goes
                     ' through AddCharToString to ten characters and is trimmed before comparing.
                     If AddCharToString(importGegevens(Yplek * 30 + 22), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSWA*" Then
                         importGegevens(Yplek * 30 + 23) = AP(90).ToString
                         importGegevens(Yplek * 30 + 24) = AP(95).ToString
-                    ElseIf AddCharToString(importGegevens(Yplek * 30 + 42), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSWAO*" Then
+                    ElseIf AddCharToString(importGegevens(Yplek * 30 + 22), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSWAO*" Then
                         importGegevens(Yplek * 30 + 23) = AP(120).ToString
                         importGegevens(Yplek * 30 + 24) = AP(125).ToString
-                    ElseIf AddCharToString(importGegevens(Yplek * 30 + 42), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSWAODIFF*" Then
+                    ElseIf AddCharToString(importGegevens(Yplek * 30 + 22), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSWAODIFF*" Then
                         importGegevens(Yplek * 30 + 23) = AP(120).ToString
                         importGegevens(Yplek * 30 + 24) = AP(125).ToString
-                    ElseIf AddCharToString(importGegevens(Yplek * 30 + 42), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSWE*" Then
+                    ElseIf AddCharToString(importGegevens(Yplek * 30 + 22), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSWE*" Then
                         importGegevens(Yplek * 30 + 23) = AP(100).ToString
                         importGegevens(Yplek * 30 + 24) = AP(105).ToString
-                    ElseIf AddCharToString(importGegevens(Yplek * 30 + 42), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSZVW*" Then
+                    ElseIf AddCharToString(importGegevens(Yplek * 30 + 22), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSZVW*" Then
                         importGegevens(Yplek * 30 + 23) = AP(110).ToString
                         importGegevens(Yplek * 30 + 24) = AP(115).ToString
-                    ElseIf AddCharToString(importGegevens(Yplek * 30 + 42), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSZVWV*" Then
+                    ElseIf AddCharToString(importGegevens(Yplek * 30 + 22), " ", 10, GeneralFunctions.StartPosition.Left, 0).Trim = "WNSZVWV*" Then
                         importGegevens(Yplek * 30 + 23) = AP(110).ToString
                         importGegevens(Yplek * 30 + 24) = AP(115).ToString
                     End If
