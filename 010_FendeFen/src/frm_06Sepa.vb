@@ -268,8 +268,8 @@ Public Class frm_06Sepa
                 Me.lst_Bestanden.Items.Add("Lezen " & Pad & WgNr & "\" & WgNr & "wg.dat")
 
                 ' One gewijzigd flag covers both fields, so the employer record is written once if
-                ' either matched. An unmatched field in that record is written back trimmed, cut
-                ' to 20 characters and stripped, as EditBankRekeningNummer returns it.
+                ' either matched. An unmatched field in that record is written back as it was,
+                ' trimmed.
                 WG(11) = EditBankRekeningNummer(WG(11).Trim, gewijzigd)
                 WG(37) = EditBankRekeningNummer(WG(37).Trim, gewijzigd)
                 If gewijzigd Then
@@ -340,6 +340,7 @@ Public Class frm_06Sepa
 
 
     Private Function EditBankRekeningNummer(rekeningNummer As String, ByRef gewijzigd As Boolean) As String
+        Dim gegeven As String = rekeningNummer
         Try
             Fase = 0
             ErBnaam = ""
@@ -369,9 +370,8 @@ Public Class frm_06Sepa
                 Next
             End If
 
-            ' When nothing matches, the result is still the cut and stripped number rather than
-            ' the original text.
-            Return rekeningNummer
+            ' When nothing matches, the field is returned as it was given.
+            Return gegeven
 
         Catch ex As Exception
             ErModule = "Kasstaat - frm_Sepa - EditBankRekeningNummer"

@@ -195,6 +195,7 @@ Public Class FendeFenTests
         Dim map = Opzet()
         File.WriteAllLines(map & "iban.csv", {"417164300;NL91ABNA0417164300;ABNANL2A;x", "123456789;NL20INGB0001234567;INGBNL2A;x",
                                               "987654321;NL44RABO0123456789;RABONL2U;x", "555666777;NL02ABNA0123456789;ABNANL2A;x"})
+        WgNr = "002" : LeesWgStam() : WG(37) = "0001234567" : SchrijfWgStam()
         LeesWgDex()
         MetAntwoord(Sub()
                         Dim kies As New frm_06WerkgeverKies
@@ -206,10 +207,11 @@ Public Class FendeFenTests
                         BestandKiezen(frm, "ofd_OpenFile", map & "iban.csv")
                         Veld(Of Button)(frm, "cmd_Import").PerformClick()
                     End Sub)
-        Assert.Equal({"417164300;002WG-veld11", "555666777;002RE-res1", "123456789;002EM0001-veld16", "987654321;002EM0001-veld27"}, File.ReadAllLines(map & "rek.csv"))
+        Assert.Equal({"417164300;002WG-veld11", "1234567;002WG-veld37", "555666777;002RE-res1", "123456789;002EM0001-veld16", "987654321;002EM0001-veld27"}, File.ReadAllLines(map & "rek.csv"))
         WgNr = "002" : EmpNr = "0001"
         LeesWgStam() : LeesEmpStam() : LeesReserveringen(WgNr)
         Assert.Equal(Slot("NL91ABNA0417164300", "ABNANL2A").Substring(0, 45), WG(11))
+        Assert.Equal("0001234567", WG(37))
         Assert.Equal(Slot("NL20INGB0001234567", "INGBNL2A", "Netto loon"), Emp(16))
         Assert.Equal(Slot("NL44RABO0123456789", "RABONL2U", "Sparen", "", "", "150"), Emp(27))
         Assert.Equal({"NL02ABNA0123456789", "ABNANL2A"}, {ResStam(1, 24), ResStam(1, 26)})
