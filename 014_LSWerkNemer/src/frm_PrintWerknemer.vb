@@ -1533,9 +1533,8 @@ Public Class frm_PrintWerknemer
             'uren op papier
             reportItems.positionLeft = 90
             reportItems.positionTop = 213
-            ' Prints Val(Emp(92)) multiplied by four, as text: "5" prints "20", and non-numeric
-            ' text prints "0".
-            rptFunctions.AddText(report, reportItems, (Val(Emp(92)) * 4).ToString)        'standaard
+            ' Prints the hours per week, Emp(93), as PrintPien does.
+            rptFunctions.AddText(report, reportItems, Emp(93).Trim)        'standaard
         Catch ex As Exception
             GeneralFunctions.ErModule = "Emp - frm_PrintWerknemer - PrintGak"
             GeneralFunctions.ErPres()

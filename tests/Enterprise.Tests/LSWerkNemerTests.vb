@@ -341,6 +341,23 @@ Public Class LSWerkNemerTests
     End Sub
 
     <Fact>
+    Public Sub MeldingSocialeVerzekeringOpGakformulierMetUrenPerWeek()
+        Opzet()
+        Werknemer("0001", "Jansen")
+        Dim tekst = ""
+        MetAntwoord(Sub() Klik(Open("0001"), "cmd_MsvPrint"), DialogResult.Yes, Venster(Of frm_PrintWerknemer)(Sub(afdruk) tekst = Voorbeeld(afdruk),
+                    Function(f)
+                        If Not f.Controls.OfType(Of TextBox).Any Then Return False
+                        f.Controls.OfType(Of TextBox).First.Text = "2"
+                        f.DialogResult = DialogResult.OK
+                        f.Close()
+                        Return True
+                    End Function))
+        Assert.Contains("1234.56.782", tekst)
+        Assert.Contains("40.00", tekst)
+    End Sub
+
+    <Fact>
     Public Sub EerstedagsmeldingXml()
         Opzet()
         Werknemer("0001", "Berg")
