@@ -1099,7 +1099,7 @@ Public Class frm_PrintWerknemer
             reportItems.positionOnSameLine = True
             reportItems.positionLeft = leftPos3
             GeneralFunctions.Fase = 1780
-            rptFunctions.AddText(report, reportItems, ConvertToJaNee(Emp(58)), col31, 0)      'waarden in normaal
+            rptFunctions.AddText(report, reportItems, ConvertToJaNee(Emp(58).Substring(3, 1)), col31, 0)      'waarden in normaal
 
             reportItems.positionOnSameLine = False
             reportItems.positionLeft = leftPosStart
@@ -1220,9 +1220,8 @@ Public Class frm_PrintWerknemer
             reportItems.positionOnSameLine = True
             reportItems.positionLeft = leftPos3
             GeneralFunctions.Fase = 1804
-            ' Only the character at index 4 of Emp(58) is passed on here, whereas the
-            ' Personeelslening row above converts the whole of Emp(58). Emp(58) needs at least
-            ' five characters for this row.
+            ' Only the character at index 4 of Emp(58) is passed on here, as index 3 is for the
+            ' Personeelslening row above. Emp(58) needs at least five characters for this row.
             rptFunctions.AddText(report, reportItems, ConvertToJaNee(Emp(58).Substring(4, 1)), col31, 0)      'waarden in normaal
 
             reportItems.positionOnSameLine = False

@@ -617,11 +617,16 @@ Public Class LSWerkNemerTests
         Opzet()
         Werknemer("0001", "Jansen")
         Dim tekst = ""
-        MetAntwoord(Sub() Klik(Open("0001"), "cmd_StamKaart"), DialogResult.Yes, Venster(Of frm_PrintWerknemer)(Sub(afdruk) tekst = Voorbeeld(afdruk)))
+        MetAntwoord(Sub()
+                        Dim frm = Open("0001")
+                        Veld(Of CheckBox)(frm, "chk_PersoneelsLening").Checked = True
+                        Klik(frm, "cmd_StamKaart")
+                    End Sub, DialogResult.Yes, Venster(Of frm_PrintWerknemer)(Sub(afdruk) tekst = Voorbeeld(afdruk)))
         Dim regels = Split(tekst, vbCrLf).Select(Function(r) r.Trim)
         For Each begin In {"Straat", "Huisnummer", "Postcode", "Banken Jansen", "Looncodes"}
             Assert.Contains(regels, Function(r) r.StartsWith(begin))
         Next
+        Assert.Matches("Personeelslening +Ja", tekst)
     End Sub
 
     <Fact>
